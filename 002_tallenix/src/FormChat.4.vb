@@ -1,0 +1,498 @@
+Partial Public Class FormChat
+    Inherits System.Windows.Forms.Form
+
+    Public debugform As FormDebug
+
+    Friend WithEvents ShowMessControl1 As tallenix.ShowMessControl
+
+    ''' <summary>
+    ''' Returns True only when the response contains "&lt;/HTML&gt;". On any other response nothing
+    ''' in JHZT changes, so the previous values stay in place.
+    ''' </summary>
+    Public Function Get_zt() As Boolean
+        Get_zt = False
+
+        Dim html As String
+        html = SockExe2("/chat/zhuangt.asp", "GET", "", "http://%host%/chat/jhchat.asp", "</BODY></HTML>##版权所有：##</html>##", 20)
+
+        If InStr(html, "</HTML>") > 0 Then
+            Get_zt = True
+            ' Each value must sit within the given window of characters after its label, e.g. 500
+            ' after ">体力<". If the page layout pushes it further away, the parse misses it.
+            JHZT.Tl = Val(Separation2(Get_Str_html(html, ">体力<", "<TD align=middle width=100><FONT color=#ffcc00>", "</FONT>", 500)))
+            JHZT.tl_max = Val(Separation2(Get_Str_html(html, ">体力<", "</FONT>/<FONT color=#ffcc00>", "</FONT></TD>", 500)))
+
+            JHZT.Nl = Val(Separation2(Get_Str_html(html, ">内力<", "<TD align=middle width=117><FONT color=#ffcc00>", "</FONT>", 500)))
+            JHZT.nl_max = Val(Separation2(Get_Str_html(html, ">内力<", "/<FONT color=#ffcc00>", "</FONT> </TD>", 500)))
+
+            JHZT.yl = Val(Separation2(Get_Str_html(html, ">银两<", "<TD align=middle width=117 bgColor=#644e49><font color=#ffcc00>", "</font></TD>", 200)))
+            JHZT.ck = Val(Separation2(Get_Str_html(html, ">存款<", "<TD align=middle width=141 bgColor=#644e49><font color=#ffcc00>", "</font></TD>", 500)))
+            JHZT.jb = Val(Separation2(Get_Str_html(html, ">金币<", "<TD align=middle width=117 bgColor=#644e49><FONT color=#ffcc00>", "</font></TD>", 500)))
+
+            JHZT.wg = Val(Separation2(Get_Str_html(html, ">武功<", "<TD align=middle width=100><FONT color=#ffcc00>", "</FONT>/<FONT color=#ffcc00>", 500)))
+            JHZT.wg_max = Val(Separation2(Get_Str_html(html, ">武功<", "</FONT>/<FONT color=#ffcc00>", "</FONT>", 500)))
+
+            JHZT.Job = Get_Str_html(html, ">职业<", "<TD align=middle width=141 bgColor=#644e49><font color=#ffcc00>", "</font></TD>", 300)
+            JHZT.dd = Val(Get_Str_html(html, ">道德<", "<TD align=middle bgColor=#644e49><font color=#ffcc00>", "</font></TD>", 300))
+            JHZT.ml = Val(Get_Str_html(html, ">魅力<", "<TD align=middle bgColor=#644e49><font color=#ffcc00>", "</font></TD>", 300))
+            JHZT.mp = Get_Str_html(html, ">门派<", "<FONT color=#ffcc00>", "</FONT></TD>", 300)
+            JHZT.srs = Val(Get_Str_html(html, ">杀人<", "<TD align=middle bgColor=#644e49><FONT color=#ffcc00>", "</FONT></TD>", 300))
+
+            JHZT.baowu = Get_Str_html(html, ">宝物<", "<TD align=middle bgColor=#644e49><font color=#ffcc00>", "</font></TD>", 200)
+            Dim t2 As String
+            ' Attack and defence arrive as one "current/max" text. With "30/100", gj becomes 30
+            ' and gj_max becomes 100.
+            t2 = GetSUBBstring(html, "<FONT color=#ffcc00>状态攻击：", "</FONT></font>")
+            If InStr(t2, "/", CompareMethod.Text) > 0 Then
+                Dim ArrTemp() As String
+                ArrTemp = Split(t2, "/")
+                ' Exactly one "/" is required. Any other shape leaves gj and gj_max unchanged.
+                If UBound(ArrTemp) = 1 Then
+                    JHZT.gj = Val(ArrTemp(0))
+                    JHZT.gj_max = Val(ArrTemp(1))
+
+                End If
+            End If
+            t2 = GetSUBBstring(html, "<FONT color=#ffcc00>状态防御：", "</FONT></font>")
+            If InStr(t2, "/", CompareMethod.Text) > 0 Then
+                Dim ArrTemp() As String
+                ArrTemp = Split(t2, "/")
+                If UBound(ArrTemp) = 1 Then
+                    JHZT.fy = Val(ArrTemp(0))
+                    JHZT.fy_max = Val(ArrTemp(1))
+                End If
+            End If
+
+        End If
+
+    End Function
+
+    ''' <summary>
+    ''' Returns "" when either marker is missing. Matching ignores case, and the end marker is
+    ''' searched only after the start marker.
+    ''' </summary>
+    Public Function GetSUBBstring(ByVal html As String, ByVal starts As String, ByVal ends As String) As String
+        Dim str As String
+        Dim num1, num2 As Long
+        str = ""
+        num1 = 0
+        num2 = 0
+        GetSUBBstring = ""
+        num1 = InStr(html, starts, CompareMethod.Text)
+        If num1 > 0 Then
+            num1 = num1 + Len(starts)
+            num2 = InStr(num1, html, ends, CompareMethod.Text)
+            If num2 > 0 Then
+                str = Mid(html, num1, num2 - num1)
+            End If
+        End If
+        GetSUBBstring = str
+    End Function
+
+    ''' <summary>
+    ''' Takes at most lens characters from the first match of finds, then looks for starts and ends
+    ''' only inside that window. If ends is not found, the rest of the window is returned. Returns
+    ''' "" when finds is absent.
+    ''' </summary>
+    Public Function Get_Str_html(ByVal html As String, ByVal finds As String, ByVal starts As String, ByVal ends As String, ByVal lens As Integer) As String
+        Dim str As String
+        Dim num2 As Long
+        num2 = 0
+        Get_Str_html = ""
+        num2 = InStr(html, finds, CompareMethod.Text)
+        If num2 <= 0 Then Exit Function
+        If starts = "" Then starts = finds
+        str = Mid(html, num2, lens)
+        num2 = InStr(str, starts, CompareMethod.Text)
+        If num2 > 1 Then str = Mid(str, num2 + Len(starts), Len(str) - (num2 + Len(starts)) + 1)
+        num2 = InStr(str, ends, CompareMethod.Text)
+        If num2 >= 1 Then str = Mid(str, 1, num2 - 1)
+        Get_Str_html = str
+    End Function
+
+    ''' <summary>
+    ''' An empty stored value counts as missing and gives the default.
+    ''' </summary>
+    Public Function GetINI(ByVal key As String, ByVal defaul As String) As String
+        GetINI = ini_r_w("", key)
+        If GetINI = "" Then GetINI = defaul
+    End Function
+
+    ''' <summary>
+    ''' A read that throws is treated like an empty value, so the caller gets the default.
+    ''' </summary>
+    Public Function GetValue(ByVal sname As String, ByVal defult As String) As String
+        GetValue = ""
+        Try
+            GetValue = userdata.ReadData(sname)
+        Catch ex As Exception
+            GetValue = ""
+        End Try
+        If GetValue = "" Then GetValue = defult
+    End Function
+
+    Public Sub Show_alertMessOK2(ByVal msg As String)
+        ShowMessControl1.ShowMess(msg)
+    End Sub
+
+    Public Sub Show_Mess(ByVal msg As String)
+        ' BeginInvoke queues the call on the UI thread and returns without waiting.
+        BeginInvoke(New Show_alertMessOK(AddressOf Show_alertMessOK2), New Object() {msg})
+    End Sub
+
+    Sub Show_alertMess(ByVal msg As String)
+        Dim num1, num2 As Long
+        num1 = InStr(msg, "alert('", CompareMethod.Text)
+        If num1 > 0 Then
+            num2 = InStr(num1, msg, "</script>", CompareMethod.Text)
+            If num2 > 0 Then
+                Try
+                    num1 = num1 + Len("alert('")
+                    Dim str As String
+                    ' The "- 3" drops the three characters before "</script>". For
+                    ' "alert('hi');</script>", the text between the markers is "hi');" (5 chars),
+                    ' and 5 - 3 leaves "hi".
+                    str = "【消息】" & Mid(msg, num1, num2 - num1 - 3)
+                    ' Invoke blocks until the UI thread has shown the message. Any exception,
+                    ' including one from Mid, drops the message silently.
+                    Invoke(New Show_alertMessOK(AddressOf Show_alertMessOK2), New Object() {str})
+                Catch ex As Exception
+
+                End Try
+            End If
+        End If
+
+    End Sub
+    Public Function ReadSource(ByVal ff As String) As String
+        ReadSource = ""
+        Try
+            ff = Application.StartupPath & "\source\" & ff
+            Dim Writelog As New WriteLogCls
+            ReadSource = Writelog.ReadFile(ff)
+        Catch ex As Exception
+
+        End Try
+
+    End Function
+    Public Sub Debug_Write2(ByVal msg As String)
+        ' The debug window is created on first use and reused after that.
+        If IsNothing(debugform) Then debugform = New FormDebug
+        debugform.Show()
+        debugform.addmsg(msg & vbCrLf)
+
+    End Sub
+    Public Sub Debug(ByVal msg As String)
+        ' Marshals to the UI thread, because the debug form must be touched there.
+        Invoke(New Debug_Write(AddressOf Debug_Write2), New Object() {msg})
+    End Sub
+
+    Public Function ReplaceMyData(ByVal str As String) As String
+        ' The whole template is lowercased before substitution, so placeholders match in any case.
+        ' The values inserted afterwards keep their own case.
+        str = Trim(LCase(str))
+        str = Replace(str, "%name%", OL.name, 1, -1, CompareMethod.Text)
+        str = Replace(str, "%pass%", userdata.ReadData("jh_pass"), 1, -1, CompareMethod.Text)
+        str = Replace(str, "%pass2%", userdata.ReadData("jh_pass2"), 1, -1, CompareMethod.Text)
+        str = Replace(str, "%sex%", userdata.ReadData("jh_sex"), 1, -1, CompareMethod.Text)
+        str = Replace(str, "%room%", userdata.ReadData("jh_room"), 1, -1, CompareMethod.Text)
+        str = Replace(str, "%mdtx%", userdata.ReadData("jh_mdtx"), 1, -1, CompareMethod.Text)
+        str = Replace(str, "%id%", OL.id, 1, -1, CompareMethod.Text)
+        ReplaceMyData = str
+    End Function
+
+    ''' <summary>
+    ''' Expands "%rnd&lt;n&gt;%" into n random digits and "%chr&lt;n&gt;%" into n letters a–z, then
+    ''' URL-encodes the values. An empty or non-positive n means 1. A non-numeric n makes CLng
+    ''' throw.
+    ''' </summary>
+    Public Function DataForMat(ByVal str As String) As String
+        str = ReplaceMyData(str)
+        Dim str2 As String
+        Dim num1 As Long
+        num1 = 0
+        str2 = str
+        num1 = InStr(str, "%rnd")
+        Do While num1 > 0
+            Dim num2 As Long
+            ' Positions are searched in str2, a snapshot taken before any replacement. This keeps
+            ' offsets valid while str changes length.
+            num2 = InStr(num1 + 1, str2, "%", CompareMethod.Text)
+            If num2 <= 0 Then Exit Do
+            Dim findstr As String
+            findstr = Mid(str2, num1, num2 - num1 + 1)
+            Dim newstr As String
+            newstr = Separation(findstr)
+            If newstr = "" Then newstr = "1"
+            Dim count As Long
+            count = CLng(newstr)
+            If count <= 0 Then count = 1
+            newstr = ""
+            For i As Long = 1 To count
+                Randomize()
+                newstr = newstr & Int(Rnd() * 10).ToString()
+            Next
+            ' Replace swaps every identical token at once, so repeated "%rnd3%" tokens all get the
+            ' same digits.
+            str = Replace(str, findstr, newstr, 1, -1, CompareMethod.Text)
+            num1 = InStr(num2, str2, "%rnd", CompareMethod.Text)
+        Loop
+
+        str2 = str
+        num1 = InStr(str, "%chr")
+        Do While num1 > 0
+            Dim num3 As Long
+            num3 = InStr(num1 + 1, str2, "%", CompareMethod.Text)
+            If num3 <= 0 Then Exit Do
+            Dim findstr2 As String
+            findstr2 = Mid(str2, num1, num3 - num1 + 1)
+            Dim newstr2 As String
+            newstr2 = Separation(findstr2)
+            If newstr2 = "" Then newstr2 = "1"
+            Dim count2 As Long
+            count2 = CLng(newstr2)
+            If count2 <= 0 Then count2 = 1
+            newstr2 = ""
+            For j As Long = 1 To count2
+                Randomize()
+                ' 97 is the code of "a", so Rnd() * 26 + 97 gives "a" through "z".
+                newstr2 = newstr2 & Chr(CInt(Int(Rnd() * 26 + 97)))
+            Next
+            str = Replace(str, findstr2, newstr2, 1, -1, CompareMethod.Text)
+            num1 = InStr(num3, str2, "%chr", CompareMethod.Text)
+        Loop
+
+        DataForMat = UrlEncodeData(str)
+    End Function
+
+    ''' <summary>
+    ''' Only values are encoded. Names are kept as they are, and pairs without "=" are dropped. An
+    ''' empty string is returned unchanged.
+    ''' </summary>
+    Public Function UrlEncodeData(ByVal str As String) As String
+        If str = "" Then Return str
+        Dim ArrTemp() As String
+        Dim ArrTemp2() As String
+        ArrTemp = Split(str, "&")
+        str = ""
+        For i As Long = 0 To UBound(ArrTemp)
+            ArrTemp2 = Split(ArrTemp(i), "=")
+            If UBound(ArrTemp2) > 0 Then
+                If str = "" Then
+                    str = ArrTemp2(0) & "=" & URLEncode(ArrTemp2(1))
+                Else
+                    str = str & "&" & ArrTemp2(0) & "=" & URLEncode(ArrTemp2(1))
+                End If
+            End If
+        Next
+        Return str
+    End Function
+
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
+        OL.showimg = CheckBox1.Checked
+    End Sub
+
+    Private Sub ComboBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboBox1.KeyDown
+        Dim str2, str_Towho As String
+        ' Names are stored trimmed and lowercased, so lookups and duplicate checks ignore case.
+        ' "大家" is never stored.
+        str2 = Trim(LCase(ComboBox1.Text))
+        If str2 = "大家" Or str2 = "" Then Exit Sub
+
+        Dim i As Short
+        Dim chk As Boolean
+        str_Towho = ""
+        If e.KeyCode = Keys.Enter Then
+            If str2 <> "" Then
+                Try
+                    chk = False
+                    For i = 0 To ComboBox1.Items.Count - 1
+                        ' A duplicate leaves both lists and the saved setting untouched.
+                        If ComboBox1.Items(i) = str2 Then Exit Sub
+                    Next
+                    ComboBox1.Items.Add(str2)
+                    Me.UserScriptCtr1.ComboBoxTowho.Items.Add(str2)
+                    str_Towho = ""
+                    For i = 0 To ComboBox1.Items.Count - 1
+                        Dim str3 As String
+                        str3 = Trim(ComboBox1.Items.Item(i))
+                        ' The saved list skips "大家" and duplicates, and it ends with a trailing
+                        ' comma.
+                        If str3 <> "大家" And InStr("," & str_Towho & ",", "," & str3 & ",") <= 0 Then
+                            str_Towho = str_Towho & str3 & ","
+                        End If
+                    Next
+                    ini_r_w("", "jhchat_act_name_list", , str_Towho, 1)
+                Catch ex As Exception
+
+                End Try
+            End If
+        ElseIf e.KeyCode = Keys.Delete Then
+            If str2 <> "" Then
+                Try
+                    For i = 0 To ComboBox1.Items.Count - 1
+                        If ComboBox1.Items(i) = str2 Then
+                            ComboBox1.Items.RemoveAt(i)
+                            Try
+                                ' This removes the same index from ComboBoxTowho, which assumes
+                                ' both lists hold the same items in the same order. A mismatch is
+                                ' ignored here.
+                                Me.UserScriptCtr1.ComboBoxTowho.Items.RemoveAt(i)
+                            Catch ex As Exception
+
+                            End Try
+                            Exit For
+                        End If
+                    Next
+                    str_Towho = ""
+                    For i = 0 To ComboBox1.Items.Count - 1
+                        str_Towho = str_Towho & ComboBox1.Items(i) & ","
+                    Next
+                    ini_r_w("", "jhchat_act_name_list", , str_Towho, 1)
+                Catch ex As Exception
+
+                End Try
+            End If
+        ElseIf e.KeyCode = Keys.Back Then
+            ' Backspace clears the whole entry, not just one character.
+            ComboBox1.Text = ""
+        End If
+
+    End Sub
+
+    Private Sub ComboBox1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ComboBox1.MouseDoubleClick
+        ComboBox1.Text = "大家"
+    End Sub
+
+
+    Private Sub ComboBox3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboBox3.KeyDown
+        Dim str2, str_Towho As String
+        str2 = Trim(LCase(ComboBox3.Text))
+        If str2 = "" Then Exit Sub
+
+        Dim i As Short
+        Dim chk As Boolean
+        str_Towho = ""
+        If e.KeyCode = Keys.Enter Then
+            ' "/ssss" is a command, not a list entry. It reveals ButtonGetHtml, starts the NPC
+            ' control and is not saved.
+            If str2 = "/ssss" Then
+                Me.ButtonGetHtml.Visible = True
+                Me.NpCcontrol1.StartHnpc()
+                Exit Sub
+            End If
+
+            If str2 <> "" Then
+                Try
+
+                    chk = False
+                    For i = 0 To ComboBox3.Items.Count - 1
+                        If ComboBox3.Items(i) = str2 Then Exit Sub
+                    Next
+                    ComboBox3.Items.Add(str2)
+                    str_Towho = ""
+                    For i = 0 To ComboBox3.Items.Count - 1
+                        str_Towho = str_Towho & ComboBox3.Items(i) & ","
+                    Next
+                    ini_r_w("", "jhchat_act_cmd_list", , str_Towho, 1)
+                Catch ex As Exception
+
+                End Try
+            End If
+        ElseIf e.KeyCode = Keys.Delete Then
+            If str2 <> "" Then
+                Try
+                    For i = 0 To ComboBox3.Items.Count - 1
+                        If ComboBox3.Items(i) = str2 Then
+                            ComboBox3.Items.RemoveAt(i)
+                            Exit For
+                        End If
+                    Next
+                    str_Towho = ""
+                    For i = 0 To ComboBox3.Items.Count - 1
+                        str_Towho = str_Towho & ComboBox3.Items(i) & ","
+                    Next
+                    ini_r_w("", "jhchat_act_cmd_list", , str_Towho, 1)
+                Catch ex As Exception
+
+                End Try
+            End If
+        ElseIf e.KeyCode = Keys.Back Then
+
+        End If
+
+    End Sub
+
+
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        Me.UserScriptCtr1.Visible = True
+
+    End Sub
+
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        If Not Me.NpCcontrol1.Visible Then
+            Me.NpCcontrol1.Visible = True
+            ' The setting key is per player name, with "1" as the default.
+            Me.NpCcontrol1.TextBoxWg.Text = ini_r_w("", OL.name & "_npcmiss_wg", "1")
+            Me.NpCcontrol1.liaotianF.SelectTab(1)
+            Me.addmsg("点击【任务】关闭任务栏")
+        Else
+            Me.NpCcontrol1.Visible = False
+        End If
+
+    End Sub
+
+    Private Sub Panel3_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Not Me.pkcontrol.Visible Then
+            Me.pkcontrol.Visible = True
+        Else
+            Me.pkcontrol.Visible = False
+        End If
+        ' Relayout is needed because the visibility of pkcontrol changes the space available.
+        Form_Resize()
+
+    End Sub
+
+    Private Sub webbe_BeforeNavigate2(ByVal sender As Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_BeforeNavigate2Event) Handles webbe.BeforeNavigate2
+
+        Dim str1, str2 As String
+        str1 = e.uRL
+        str2 = Trim(LCase(ini_r_w("", "sjjh_nogetttnew")))
+
+        ' ttnew.asp is blocked only when the setting is "true" and OL.GET_TT_SW is False.
+        If str2 = "true" Then
+            If InStr(str1, "ttnew.asp", CompareMethod.Text) > 0 And OL.GET_TT_SW = False Then
+                e.cancel = True
+            End If
+        End If
+
+        If InStr(str1, "/chat/talk1.asp", CompareMethod.Text) > 0 Then
+            ' The lock guards say_timeout because it is shared through OL.Say_timeoutLock.
+            SyncLock OL.Say_timeoutLock
+                OL.say_timeout = 0
+            End SyncLock
+        End If
+
+
+        ' Unlike ttnew.asp, this is blocked whenever OL.GET_TT_SW is False, whatever the setting
+        ' says.
+        If InStr(str1, "jhchata.asp?t=", CompareMethod.Text) > 0 And OL.GET_TT_SW = False Then
+            e.cancel = True
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Always returns False. Fills every INPUT named "name" or "pass" in the current document.
+    ''' </summary>
+    Public Function Add_html_name() As Boolean
+        Add_html_name = False
+        Dim doc As mshtml.IHTMLDocument2
+        doc = webbe.Document
+        For Each input As mshtml.IHTMLInputElement In doc.all.tags("INPUT")
+            If input.name = "name" Then input.value = OL.name
+            If input.name = "pass" Then input.value = userdata.ReadData("jh_pass")
+        Next
+    End Function
+End Class

@@ -1,0 +1,122 @@
+Imports System.Data.OleDb
+Imports System.Net.Dns
+
+
+#Region "类定义"
+''' <summary>
+''' WpJianClass accepts items offered in chat text on a background thread.
+''' </summary>
+Public Class WpJianClass
+    Public formchat As FormChat
+    Public myname As String = ""
+    Public towho As String = ""
+    Public says As String = ""
+    '//每个线程中只运行一个
+
+    Sub rndsj_pro(ByVal myn As String, ByVal who As String, ByVal sy As String, ByVal win As FormChat)
+        formchat = win
+        myname = myn
+        towho = who
+        says = sy
+        Dim TH As New System.Threading.Thread(AddressOf _run)
+        TH.Start()
+    End Sub
+
+    Sub _run()
+
+        Dim bb() As String
+        Dim i As Int64 = 0
+        Dim m As Int64 = 0
+        Dim fun As Int64 = 0
+        Dim fun0 As String = ""
+        Dim fun1 As String = ""
+        i = 0
+        ' Waits up to about 20 seconds (200 × 100 ms) for another run to clear _sys_wupinrun, then
+        ' proceeds anyway.
+        While _sys_wupinrun '//排队
+            i = i + 1
+            If i > 200 Then
+                Exit While
+            End If
+            System.Threading.Thread.Sleep(100)
+        End While
+        ''//开始处理
+        _sys_wupinrun = True '//锁定处理线程
+        i = InStr(says, "parent.chatfunc(", CompareMethod.Text) '//是否有回复
+        While i > 0
+            ''//分析是否一值物品
+            If InStr(says, ",'" & OL.name & "','一键物品','物品',", CompareMethod.Text) > 0 Then
+                bb = Split("不知道," & OL.name & ",一键物品,物品,1,1,,", ",")
+                Dim s1 As String = "s1=" & escape(bb(0)) & "&s2=" & escape(bb(1)) & "&s3=" & escape(bb(2)) & "&s4=" & escape(bb(3)) & "&s5=" & escape(bb(4)) & "&s6=" & escape(bb(5)) & "&s7=" & escape(bb(6))
+
+                Dim strRetPage As String = formchat.SockExe2("/chat/action.asp?" & s1, "POST", "submit=" & URLEncode("确定"), "http://%host%/chat/jhchat.asp", "", 3)
+                Exit While
+            End If
+
+            i = i + Len("parent.chatfunc(")
+            m = InStr(i, says, ")", CompareMethod.Text)
+            ' Stops at a call that has no closing bracket after it.
+            If m <= i Then Exit While
+            fun0 = Mid(says, i, m - i)
+            fun0 = Replace(fun0, "'", "") '//解析返回
+            bb = Split(fun0, ",")
+            ' Only calls with exactly seven arguments, addressed to this player or to 大家, are
+            ' handled. The fourth argument is the item name.
+            If UBound(bb) = 6 Then
+                If bb(1) = OL.name Or bb(1) = "大家" Then
+                    fun1 = ""
+                    ' Exclusion list. Items named here are never accepted, and the optional groups
+                    ' are added unless their OL flags are set.
+                    fun1 = "1级会员卡,3级会员卡,4级会员卡,2级会员卡,5级会员卡,"
+                    fun1 = fun1 & "精制当归,米酒,金创药,桃酥,仙芝草,大补丸,灵葫仙丹,药王圣水,天仙玉露,"
+                    If Not OL.jian_xiantian Then fun1 = fun1 & "圣战,天魔,战神,玄天,"
+                    If Not OL.jian_hudei Then fun1 = fun1 & "镇天,蝴蝶,极品灵芝草,小鲤鱼,大草鱼,冰水,矿石,铁块,金币,硝酸,"
+                    ' Matching is by substring, so an item whose name contains an excluded name is
+                    ' also skipped.
+                    If Not find_wu(bb(3), fun1) Then
+                        Dim s1 As String = "s1=" & escape(bb(0)) & "&s2=" & escape(bb(1)) & "&s3=" & escape(bb(2)) & "&s4=" & escape(bb(3)) & "&s5=" & escape(bb(4)) & "&s6=" & escape(bb(5)) & "&s7=" & escape(bb(6))
+
+                        Dim strRetPage As String = formchat.SockExe2("/chat/action.asp?" & s1, "POST", "submit=" & URLEncode("确定"), "http://%host%/chat/jhchat.asp", "", 3)
+                        fun = 0
+                        Threading.Thread.Sleep(200)
+                    End If
+                End If
+            End If
+            System.Threading.Thread.Sleep(100)
+            ' The next search starts at the closing bracket of the call just handled.
+            i = InStr(m, says, "parent.chatfunc(", CompareMethod.Text) '//是否有回复
+
+        End While
+        _sys_wupinrun = False
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Returns True if any trimmed, non-empty entry of the comma list occurs in htm, ignoring case.
+    ''' A list with no comma is never searched and gives False.
+    ''' </summary>
+    Function find_wu(ByVal htm As String, ByVal wu As String) As Boolean
+        '//当前物品的查找
+        Dim i As Long
+        Dim wu_arr() As String
+        Dim wu_i As String
+        Dim fun As Boolean = False
+        wu_arr = Split(wu, ",")
+        If UBound(wu_arr) > 0 Then
+            For i = 0 To UBound(wu_arr)
+                wu_i = Trim(wu_arr(i))
+                If (InStr(htm, wu_i, CompareMethod.Text) > 0) And (wu_i <> "") Then
+                    fun = True
+                    Exit For
+                End If
+            Next
+        End If
+        find_wu = fun
+    End Function
+    Function escape(ByVal ss As String) As String
+        escape = formchat.escape(ss)
+        Exit Function
+    End Function
+End Class
+#End Region
