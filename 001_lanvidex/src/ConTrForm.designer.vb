@@ -1423,6 +1423,4 @@ Partial Class ConTrForm
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents AutoScaleDimensions As System.Drawing.SizeF
-    Friend WithEvents ClientSize As System.Drawing.Size
 End Class

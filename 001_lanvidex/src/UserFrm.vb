@@ -171,7 +171,7 @@ Partial Public Class UserFrm
                     ' The arguments are "id,value". Fewer than two fields sends nothing.
                     vs = Split(sy, ",")
                     If UBound(vs) >= 1 Then
-                        a = SockExe2("/chat/rndsj.asp?rndvalue=" & escape(vs(1)) & "&rndid=" & escape(vs(0)), "POST", "", "http://%host%/chat/jhchat.asp", "", 5)
+                        a = SockExe2("/chat/rndsj.asp?rndvalue=" & JSEscapeUnescape.Escape(vs(1)) & "&rndid=" & JSEscapeUnescape.Escape(vs(0)), "POST", "", "http://%host%/chat/jhchat.asp", "", 5)
                         Dim sz As String = "sj1=" & URLEncode(vs(0)) & "&sj2=" & URLEncode(vs(1)) & "&yzm=" & "&Submit=" & URLEncode("确定")
 
                         a = SockExe2("/chat/rndsj.asp", "POST", sz, "http://%host%/chat/jhchat.asp", "", 5)

@@ -184,7 +184,7 @@ Partial Public Class FormChat
             xuid = Trim(LCase(pp(k)))
             If xuid <> "" Then
                 ' Navigation must happen on the UI thread, so it goes through Invoke.
-                Me.Invoke(New AddRndSjUrl(AddressOf AddRndSjURLOK), New Object() {"http://" & JH_Data.host & "/chat/rndsj.asp?rndvalue=" & escape("1") & "&rndid=" & escape(xuid)})
+                Me.Invoke(New AddRndSjUrl(AddressOf AddRndSjURLOK), New Object() {"http://" & JH_Data.host & "/chat/rndsj.asp?rndvalue=" & JSEscapeUnescape.Escape("1") & "&rndid=" & JSEscapeUnescape.Escape(xuid)})
                 ' Each event page gets ten seconds before the next id.
                 Thread.Sleep(10000)
             End If

@@ -190,7 +190,6 @@ Partial Public Class FormChat
     ''' These signatures are for calls marshalled onto the UI thread with Invoke, as Timer3_Tick
     ''' does with WritetoMsg0.
     ''' </summary>
-    Public Delegate Sub AddRndSjUrl(ByVal url As String)
     Public Delegate Sub Add_MsgOK(ByVal msg As String)
     Public Delegate Sub Addmyurl(ByVal url As String)
     Public Delegate Sub Addtotitlet(ByVal title As String)

@@ -115,7 +115,7 @@ Public Class WpJianClass
         find_wu = fun
     End Function
     Function escape(ByVal ss As String) As String
-        escape = formchat.escape(ss)
+        escape = JSEscapeUnescape.Escape(ss)
         Exit Function
     End Function
 End Class

@@ -347,7 +347,7 @@ breakpoint12:
         Return str
     End Function
 
-    Public Function ini_r_w(ByVal f As String, ByVal key As String, ByVal opt As String, ByVal str As String, ByVal i As Short) As String
+    Public Function ini_r_w(ByVal f As String, ByVal key As String, Optional ByVal opt As String = "", Optional ByVal str As String = "", Optional ByVal i As Short = 0) As String
         Dim sl As String = ""
         Dim GetSystemsetup As SystemSetupClass = Nothing
         ' Keys are lower-cased for both the cached list and the table, so lookups here ignore
