@@ -222,7 +222,7 @@ Module PBModule1
             Next
             For i = 1 To Len(str1)
                 nAsc = Asc(Mid(str1, i, 1))
-                If nAsc < 48 Or nAsc > 57 Then
+                If (nAsc < 48 Or nAsc > 57) And Not (i = 1 And nAsc = 45) Then
                     str1 = Mid(str1, 1, i - 1)
                     Exit For
                 End If
