@@ -10,7 +10,13 @@ Partial Public Class UserFrm
     End Function
 
     Public Function SockExe2(ByVal Url As String, ByVal method As String, ByVal InputData As String, ByVal ReFerer As String, ByVal keywords As String, ByVal timeout As Short) As String
-        Throw New NotImplementedException("issue 5")
+        Dim sss As New Winsock
+        sss.cookies = IIf(CF_Cookie <> "", CF_Cookie, UserData.ReadData("cookies"))
+        sss.ReFerer = ReFerer : sss.method = method : sss.InputData = InputData
+        sss.Url = Url : sss.KeyWord = keywords : sss.timeout = timeout
+        sss.jhip = JH_Data.ip : sss.jhport = JH_Data.port : sss.Host = JH_Data.host : sss.userfrmwh = Me
+        sss.SockExe()
+        Return sss.strRetPage
     End Function
 
     Public Sub Get_zt()

@@ -1,5 +1,3 @@
-Imports System.Text.RegularExpressions
-
 ''' <summary>
 ''' ChatClass checks game pages against "##"-separated word lists and reads form values and the
 ''' garden slots from them. lanvidex links this file.

@@ -1,8 +1,3 @@
-Imports System.IO
-Imports System.IO.Compression
-Imports System.Text
-Imports System.Text.RegularExpressions
-
 ''' <summary>
 ''' ClassEncode decodes one raw HTTP reply fed to it in pieces as they come from the socket: the
 ''' body is un-chunked, unzipped (gzip or deflate) and read as text in the page's charset, GB2312
