@@ -1,5 +1,4 @@
 'The script functions of table sjjh_func, found by name; lanvidex links this file.
-Imports System.Data.OleDb
 Public Class FuncWorkClass
     Public Funclist As Dictionary(Of String, FunctypeClass) = Nothing
 

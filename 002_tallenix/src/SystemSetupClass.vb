@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 Public Class SystemSetupClass
     Public sname As String = ""
     Public svalue As String = ""

@@ -2,7 +2,6 @@
 ' the OleDb calls the programs make are handed to SQLite through Mono.Data.Sqlite.
 ' The database file is the connection string's Data Source; where it does not exist yet it is
 ' made from xmvz.sql in the same folder. "?" parameters stay positional, as in OLE DB.
-Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.OleDb
 
