@@ -1,4 +1,12 @@
 Partial Public Class UserFrm
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal name As String, ByVal disp As dispFrm)
+        OL.name = name
+        DispFrmWh = disp
+    End Sub
+
     Public jhclient As JhClient
     Public CF_Cookie As String = ""
 

@@ -17,6 +17,7 @@ End Enum
 
 Public Enum ListType
     savevalue
+    login
 End Enum
 
 Public Structure Zt_Type
