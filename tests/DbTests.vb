@@ -33,8 +33,7 @@ Public Class DbTests
     Public Sub The_two_links_pass_commands_through_teltable()
         TestDb.Fresh()
         Dim disp As New lanvidex.dispFrm
-        Dim win As New lanvidex.UserFrm
-        win.OL.name = "测试一"
+        Dim win As New lanvidex.UserFrm("测试一", disp)
         disp.UserList.Add(win)
         Dim manager As New lanvidex.JHserver2 With {.disp = disp}
         Dim chat As New tallenix.JHserver2

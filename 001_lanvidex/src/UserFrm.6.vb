@@ -5,6 +5,9 @@ Partial Public Class UserFrm
     Public Sub New(ByVal name As String, ByVal disp As dispFrm)
         OL.name = name
         DispFrmWh = disp
+        UserData = New UserClass
+        UserData.Load_userdata(name)
+        OL.pass = UserData.ReadData("jh_pass")
     End Sub
 
     Public jhclient As JhClient
