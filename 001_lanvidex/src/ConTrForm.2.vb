@@ -14,7 +14,7 @@ Partial Public Class ConTrForm
     Inherits System.Windows.Forms.Form
 
 #Region "按钮定制"
-    Private Sub CheckBox23_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox23_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox23.CheckedChanged
         Dim www As String      '控制中心
         Dim i As Integer       '控制中心
 
@@ -55,10 +55,16 @@ Partial Public Class ConTrForm
     '参2=发送内容
     '参3=超时时间
     Function SetWork(ByVal myname As String, ByVal wkstr As String, ByVal timeout As Long) As Boolean
-
-
+        For Each win As UserFrm In DispFrmWh.UserList
+            If win.OL.name = myname Then
+                win.OL.timeout = timeout
+                If wkstr <> "" Then win.BackWork(wkstr)
+                Return True
+            End If
+        Next
+        Return False
     End Function
-    Private Sub CheckBox24_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox24_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox24.CheckedChanged
         Dim www As String      '控制中心
         Dim i As Integer       '控制中心
         Try
@@ -194,75 +200,75 @@ Partial Public Class ConTrForm
         comm.Focus()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         DanFa_PK1(ComboBox1)
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         DanFa_PK1(ComboBox2)
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         DanFa_PK1(ComboBox3)
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         DanFa_PK1(ComboBox4)
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         DanFa_PK1(ComboBox5)
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         DanFa_PK1(ComboBox6)
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         DanFa_PK1(ComboBox7)
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         DanFa_PK1(ComboBox8)
     End Sub
 
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         DanFa_PK2(ComboBox11)
     End Sub
 
-    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         DanFa_PK2(ComboBox12)
     End Sub
 
-    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         DanFa_PK2(ComboBox13)
     End Sub
 
-    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         DanFa_PK2(ComboBox14)
     End Sub
 
-    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         DanFa_PK2(ComboBox15)
     End Sub
 
-    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
         DanFa_PK2(ComboBox16)
     End Sub
 
-    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
         DanFa_PK2(ComboBox17)
     End Sub
 
-    Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
         DanFa_PK2(ComboBox18)
     End Sub
 
-    Private Sub Panel2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Panel2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel2.Paint
 
     End Sub
 
-    Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
         Dim www As String      '控制中心
 
         Try
@@ -288,7 +294,7 @@ Partial Public Class ConTrForm
         End Try
     End Sub
 
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
 
     End Sub
 
@@ -322,53 +328,53 @@ Partial Public Class ConTrForm
     End Sub
 
     '每个下拉列表添加调用事件
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         save_pk_text("com2", ComboBox2)
     End Sub
-    Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox3.SelectedIndexChanged
         save_pk_text("com3", ComboBox3)
     End Sub
-    Private Sub ComboBox4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox4.SelectedIndexChanged
         save_pk_text("com4", ComboBox4)
     End Sub
-    Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox5.SelectedIndexChanged
         save_pk_text("com5", ComboBox5)
     End Sub
-    Private Sub ComboBox6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox6.SelectedIndexChanged
         save_pk_text("com6", ComboBox6)
     End Sub
-    Private Sub ComboBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox7.SelectedIndexChanged
         save_pk_text("com7", ComboBox7)
     End Sub
-    Private Sub ComboBox8_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox8_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox8.SelectedIndexChanged
         save_pk_text("com8", ComboBox8)
     End Sub
-    Private Sub ComboBox11_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox11_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox11.SelectedIndexChanged
         save_pk_text("com11", ComboBox11)
     End Sub
-    Private Sub ComboBox12_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox12_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox12.SelectedIndexChanged
         save_pk_text("com12", ComboBox12)
     End Sub
-    Private Sub ComboBox13_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox13_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox13.SelectedIndexChanged
         save_pk_text("com13", ComboBox13)
     End Sub
-    Private Sub ComboBox14_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox14_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox14.SelectedIndexChanged
         save_pk_text("com14", ComboBox14)
     End Sub
-    Private Sub ComboBox15_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox15_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox15.SelectedIndexChanged
         save_pk_text("com15", ComboBox15)
     End Sub
-    Private Sub ComboBox16_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox16_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox16.SelectedIndexChanged
         save_pk_text("com16", ComboBox16)
     End Sub
-    Private Sub ComboBox17_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox17_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox17.SelectedIndexChanged
         save_pk_text("com17", ComboBox17)
     End Sub
-    Private Sub ComboBox18_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox18_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox18.SelectedIndexChanged
         save_pk_text("com18", ComboBox18)
     End Sub
 
-    Private Sub ListBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ListBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox7.SelectedIndexChanged
         Try
             ' With no selection the index is -1. The Catch then clears TextBox5.
             TextBox5.Text = ListBox7.Items(ListBox7.SelectedIndex)
@@ -377,7 +383,7 @@ Partial Public Class ConTrForm
         End Try
     End Sub
 
-    Private Sub TextBox5_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox5_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox5.KeyDown
         If e.KeyCode = Keys.Enter Then
             Dim tstr As String
             Dim i As Long
@@ -508,84 +514,84 @@ Partial Public Class ConTrForm
     End Sub
 
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         DanFa_PK12(Button9)
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         DanFa_PK12(Button10)
     End Sub
 
-    Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click
         DanFa_PK12(Button19)
     End Sub
 
-    Private Sub Button20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button20.Click
         DanFa_PK12(Button20)
     End Sub
 
-    Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button23.Click
         DanFa_PK12(Button23)
     End Sub
 
-    Private Sub Button26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button26.Click
         DanFa_PK12(Button26)
     End Sub
 
-    Private Sub Button25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button25.Click
         DanFa_PK12(Button25)
     End Sub
 
-    Private Sub Button36_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button36_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button36.Click
         DanFa_PK12(Button36)
     End Sub
 
-    Private Sub Button24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button24.Click
         DanFa_PK12(Button24)
     End Sub
 
-    Private Sub Button35_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button35_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button35.Click
         DanFa_PK12(Button35)
     End Sub
 
-    Private Sub Button38_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button38_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button38.Click
         DanFa_PK11(Button38)
     End Sub
 
-    Private Sub Button37_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button37_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button37.Click
         DanFa_PK11(Button37)
     End Sub
 
-    Private Sub Button34_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button34_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button34.Click
         DanFa_PK11(Button34)
     End Sub
 
-    Private Sub Button33_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button33_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button33.Click
         DanFa_PK11(Button33)
     End Sub
 
-    Private Sub Button32_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button32_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button32.Click
         DanFa_PK11(Button32)
     End Sub
 
-    Private Sub Button31_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button31_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button31.Click
         DanFa_PK11(Button31)
     End Sub
 
-    Private Sub Button30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button30.Click
         DanFa_PK11(Button30)
     End Sub
 
 
-    Private Sub Button27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button27.Click
         DanFa_PK11(Button27)
     End Sub
 
-    Private Sub Button29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button29.Click
         DanFa_PK11(Button29)
     End Sub
 
-    Private Sub Button28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button28.Click
         DanFa_PK11(Button28)
     End Sub
 
@@ -613,11 +619,11 @@ Partial Public Class ConTrForm
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub Button9_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button9_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button9.MouseEnter
         Show_mess(Button9)
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Try
             ' All four labels are cleared on every tick, whichever one was set.
             ToolStripStatusLabel1.Text = ""
@@ -629,96 +635,96 @@ Partial Public Class ConTrForm
         End Try
     End Sub
 
-    Private Sub Button10_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button10_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button10.MouseEnter
         Show_mess(Button10)
     End Sub
 
-    Private Sub Button19_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button19_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.MouseEnter
         Show_mess(Button19)
     End Sub
 
-    Private Sub Button20_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button20_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button20.MouseEnter
         Show_mess(Button20)
     End Sub
 
-    Private Sub Button23_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button23_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button23.MouseEnter
         Show_mess(Button23)
     End Sub
 
-    Private Sub Button26_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button26_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button26.MouseEnter
         Show_mess(Button26)
     End Sub
 
-    Private Sub Button25_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button25_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button25.MouseEnter
         Show_mess(Button25)
     End Sub
 
-    Private Sub Button36_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button36_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button36.MouseEnter
         Show_mess(Button36)
     End Sub
 
-    Private Sub Button24_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button24_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button24.MouseEnter
         Show_mess(Button24)
     End Sub
-    Private Sub Button35_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button35_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button35.MouseEnter
         Show_mess(Button35)
     End Sub
 
-    Private Sub Button38_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button38_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button38.MouseEnter
         Show_mess2(Button38)
     End Sub
 
-    Private Sub Button37_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button37_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button37.MouseEnter
         Show_mess2(Button37)
     End Sub
 
-    Private Sub Button34_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button34_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button34.MouseEnter
         Show_mess2(Button34)
     End Sub
 
-    Private Sub Button33_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button33_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button33.MouseEnter
         Show_mess2(Button33)
     End Sub
 
-    Private Sub Button32_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button32_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button32.MouseEnter
         Show_mess2(Button32)
     End Sub
 
-    Private Sub Button31_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button31_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button31.MouseEnter
         Show_mess2(Button31)
     End Sub
 
-    Private Sub Button30_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button30_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button30.MouseEnter
         Show_mess2(Button30)
     End Sub
 
-    Private Sub Button27_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button27_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button27.MouseEnter
         Show_mess2(Button27)
     End Sub
 
-    Private Sub Button29_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button29_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button29.MouseEnter
         Show_mess2(Button29)
     End Sub
 
-    Private Sub Button28_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button28_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button28.MouseEnter
         Show_mess2(Button28)
     End Sub
 
-    Private Sub CheckBox22_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox22_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox22.CheckedChanged
 
     End Sub
 
-    Private Sub CheckBox22_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub CheckBox22_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CheckBox22.MouseMove
         ' This runs on every mouse move over the box, so the tooltip is shown again each time.
         ToolTip1.Show("勾选后，点击命令按钮将命令添加到文本框中，而不是发送到聊天", CheckBox22)
 
     End Sub
 
-    Private Sub CheckBox21_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox21_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox21.CheckedChanged
 
     End Sub
 
-    Private Sub CheckBox21_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub CheckBox21_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CheckBox21.MouseMove
         ToolTip1.Show("勾选后，点击命令按钮将命令添加到文本框中，而不是发送到聊天", CheckBox21)
     End Sub
 

@@ -10,17 +10,18 @@ Partial Public Class ConTrForm
     Friend WithEvents Button40 As System.Windows.Forms.Button
     Friend WithEvents Button41 As System.Windows.Forms.Button
     Friend WithEvents Button42 As System.Windows.Forms.Button
+    Public DispFrmWh As dispFrm
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         ' The "com1" key must match the key used by load_pk_text for ComboBox1 in ConTrForm_Load.
         save_pk_text("com1", ComboBox1)
     End Sub
 
-    Private Sub SplitContainer2_Panel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub SplitContainer2_Panel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles SplitContainer2.Panel1.Paint
 
     End Sub
 
-    Private Sub ListBox3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ListBox3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox3.SelectedIndexChanged
         Try
             ' The value of SelectedIndex is -1 when nothing is selected. The resulting exception
             ' is swallowed and TextBox1 stays unchanged.
@@ -30,7 +31,7 @@ Partial Public Class ConTrForm
         End Try
     End Sub
 
-    Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Dim s As String = Trim(TextBox1.Text)
@@ -91,20 +92,20 @@ Partial Public Class ConTrForm
         End Try
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
 
 
     End Sub
 
-    Private Sub SplitContainer1_Panel2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub SplitContainer1_Panel2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles SplitContainer1.Panel2.Paint
 
     End Sub
 
-    Private Sub Panel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Panel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
 
     End Sub
 
-    Private Sub ConTrForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ConTrForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
             Dim i2 As Int16
@@ -224,7 +225,7 @@ Partial Public Class ConTrForm
 
     End Sub
 
-    Private Sub Button_ADD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button_ADD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_ADD.Click
         Try
             If ListBox1.Items.Count <= 0 Then
                 Exit Sub
@@ -275,7 +276,7 @@ Partial Public Class ConTrForm
         End Try
     End Sub
 
-    Private Sub Button22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
         Try
             If ListBox6.Items.Count <= 0 Then
                 Exit Sub
@@ -343,7 +344,7 @@ Partial Public Class ConTrForm
         Return ret
     End Function
 
-    Private Sub Button_REMOVE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button_REMOVE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_REMOVE.Click
         Try
             If ListBox2.Items.Count <= 0 Then
                 Exit Sub
@@ -368,7 +369,7 @@ Partial Public Class ConTrForm
         End Try
     End Sub
 
-    Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
         Try
             Dim s As String = ""
             If e.KeyCode = Keys.Enter Then
@@ -424,7 +425,7 @@ Partial Public Class ConTrForm
         End Try
     End Sub
 
-    Private Sub ListBox4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ListBox4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox4.SelectedIndexChanged
         Try
             TextBox2.Text = ListBox4.Items(ListBox4.SelectedIndex)
         Catch ex As Exception
