@@ -5,7 +5,7 @@ Public Class ConTrFormTests
         TestDb.Fresh()
         lanvidex.SystemSetupClass.Load_setup()
         Dim disp As New lanvidex.dispFrm
-        Dim win As New lanvidex.UserFrm : win.OL.name = "测试一"
+        Dim win As New lanvidex.UserFrm("测试一", disp)
         disp.UserList.Add(win)
         Dim f As New lanvidex.ConTrForm With {.DispFrmWh = disp}
         Assert.False(f.SetWork("测试二", "/休息$ 7", 0))
@@ -39,6 +39,10 @@ Public Class ConTrFormTests
         lanvidex.SystemSetupClass.Load_setup()
         Dim f As lanvidex.ConTrForm = Opened()
         Key(f.TextBox1, "张三", Keys.Enter)
+        f.Close()
+        lanvidex.SystemSetupClass.Load_setup()
+        f = Opened()
+        Assert.Equal("张三", Names(f.ListBox3))
         Key(f.TextBox1, "李四", Keys.Enter)
         f.Close()
         lanvidex.SystemSetupClass.Load_setup()

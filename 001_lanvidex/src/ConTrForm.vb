@@ -36,10 +36,6 @@ Partial Public Class ConTrForm
             If e.KeyCode = Keys.Enter Then
                 Dim s As String = Trim(TextBox1.Text)
                 If s <> "" Then
-                    If ListBox3.Items.Count <= 0 Then
-                        ListBox3.Items.Add(s)
-                        Exit Sub
-                    End If
                     Dim i As Integer
                     For i = 0 To ListBox3.Items.Count - 1
                         ' Names are compared exactly after trimming. A duplicate returns before
@@ -375,10 +371,6 @@ Partial Public Class ConTrForm
             If e.KeyCode = Keys.Enter Then
                 s = Trim(TextBox2.Text)
                 If s <> "" Then
-                    If ListBox4.Items.Count <= 0 Then
-                        ListBox4.Items.Add(s)
-                        Exit Sub
-                    End If
                     Dim i As Integer
                     For i = 0 To ListBox4.Items.Count - 1
                         If ListBox4.Items(i) = s Then

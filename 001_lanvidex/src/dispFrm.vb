@@ -70,6 +70,7 @@ Public Class dispFrm
 
     Private Sub ButtonControl_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonControl.Click
         Dim f As New ConTrForm
+        f.DispFrmWh = Me
         f.Show()
     End Sub
 
