@@ -162,14 +162,14 @@ Partial Public Class FormChat
         chat2.Show()
     End Sub
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         webbe.GoForward()
     End Sub
 
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         webbe.GoBack()
     End Sub
-    Private Sub ButtonGo_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtonGo_Click(sender As System.Object, e As System.EventArgs) Handles ButtonGo.Click
         ShowAddrToIE()
     End Sub
 
@@ -198,7 +198,7 @@ Partial Public Class FormChat
         End If
         webbe.Navigate(ss)
     End Sub
-    Private Sub ComboBoxAddr_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ComboBoxAddr_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles ComboBoxAddr.KeyDown
         If e.KeyCode = Keys.Enter Then
             ShowAddrToIE()
         End If
@@ -266,7 +266,7 @@ Partial Public Class FormChat
     End Sub
     Public Sub backdelay(ByVal tt As Long)
         If Not tt > 0 Then tt = 1
-        backdelay(tt * 1000)
+        System.Threading.Thread.Sleep(tt * 1000)
     End Sub
 
     ''' <summary>
@@ -347,9 +347,7 @@ Partial Public Class FormChat
             Case "解定"
                 CldsOk()
             Case "脚本结束"
-                SyncLock OL.workstr
-                    OL.workstr = ""
-                End SyncLock
+                OL.workstr = ""
 
 
                 SyncLock OL.script

@@ -423,13 +423,13 @@ Partial Public Class FormChat
     End Sub
 
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
         Me.UserScriptCtr1.Visible = True
 
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
 
         If Not Me.NpCcontrol1.Visible Then
             Me.NpCcontrol1.Visible = True
@@ -443,7 +443,7 @@ Partial Public Class FormChat
 
     End Sub
 
-    Private Sub Panel3_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Panel3_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel3.DoubleClick
         If Not Me.pkcontrol.Visible Then
             Me.pkcontrol.Visible = True
         Else

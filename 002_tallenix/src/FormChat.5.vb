@@ -11,7 +11,7 @@ Partial Public Class FormChat
     Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
 
 #Region "浏览器事件"
-    Private Sub webbe_DocumentComplete1(ByVal sender As Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_DocumentCompleteEvent)
+    Private Sub webbe_DocumentComplete1(ByVal sender As Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_DocumentCompleteEvent) Handles webbe.DocumentComplete
 
         Dim url As String, chathref As String
         Dim doc As IHTMLDocument2, cookie As String
@@ -201,15 +201,15 @@ Partial Public Class FormChat
         End While
     End Sub
 
-    Private Sub webbe_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub webbe_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles webbe.Enter
 
     End Sub
 
-    Private Sub webbe_MarginChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub webbe_MarginChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles webbe.MarginChanged
 
     End Sub
 
-    Private Sub webbe_NavigateComplete2(ByVal sender As System.Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_NavigateComplete2Event)
+    Private Sub webbe_NavigateComplete2(ByVal sender As System.Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_NavigateComplete2Event) Handles webbe.NavigateComplete2
         If ini_r_w("", "disable_showalert", "", "", 0) <> "" Then
             Dim js2 As String, pr As Object
             pr = webbe.Document.parentWindow
@@ -223,7 +223,7 @@ Partial Public Class FormChat
         End If
     End Sub
 
-    Private Sub webbe_NewWindow2(ByVal sender As System.Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_NewWindow2Event)
+    Private Sub webbe_NewWindow2(ByVal sender As System.Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_NewWindow2Event) Handles webbe.NewWindow2
         ' show new tab
         Dim win As FormChat
         win = New FormChat
@@ -240,7 +240,7 @@ Partial Public Class FormChat
         FormICO.addnewmenu(win)
     End Sub
 
-    Private Sub webbe_TitleChange(ByVal sender As System.Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_TitleChangeEvent)
+    Private Sub webbe_TitleChange(ByVal sender As System.Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_TitleChangeEvent) Handles webbe.TitleChange
         Dim tmpTitle As String = e.text
 
         If tmpTitle = "" Then tmpTitle = "无标题"
@@ -252,14 +252,14 @@ Partial Public Class FormChat
         FormICO.MenuItem_Settitle(Me, tmpTitle)
     End Sub
 
-    Private Sub webbe_WindowClosing(ByVal sender As System.Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_WindowClosingEvent)
+    Private Sub webbe_WindowClosing(ByVal sender As System.Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_WindowClosingEvent) Handles webbe.WindowClosing
         ' The chat and welcome windows ignore script requests to close.
         If WindowName <> "chat" And WindowName <> "welcome" Then
             Me.Close()
         End If
     End Sub
 #End Region
-    Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
         OL.autosay_Sw = CheckBox3.Checked
         If CheckBox3.Checked Then
             ' An empty interval defaults to 3. Unparsable input falls back to 5 seconds and 99
@@ -319,7 +319,7 @@ Partial Public Class FormChat
     End Function
 
     Public say_xxxx_data As say_xxxx_type
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         If ComboBox1.Text = "" Or ComboBox3.Text = "" Then
             addmsg("发言内容不能为空！")
         Else
@@ -327,7 +327,7 @@ Partial Public Class FormChat
         End If
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         Try
 
             Dim nc As String
@@ -337,7 +337,7 @@ Partial Public Class FormChat
         End Try
     End Sub
 
-    Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox3.SelectedIndexChanged
         Dim tt As String
         Try
             tt = Trim(ComboBox3.Items(ComboBox3.SelectedIndex))
@@ -352,7 +352,7 @@ Partial Public Class FormChat
         End Try
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer1.Tick
         ' The timer is stopped during the tick so the DoEvents wait below cannot re-enter it. It
         ' restarts only while autosay_Sw stays on.
         Timer1.Enabled = False
@@ -413,12 +413,12 @@ Partial Public Class FormChat
         End If
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button8_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button8.Click
         BackWork("/练功$ 拼命")
         pkcontrol.Button13.Focus()
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button9_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button9.Click
         BackWork("/练功$ 轻功")
         pkcontrol.Button13.Focus()
     End Sub

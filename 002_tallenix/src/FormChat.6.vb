@@ -12,7 +12,7 @@ Partial Public Class FormChat
 
     Private Declare Function GetForegroundWindow Lib "user32" () As IntPtr
 
-    Private Sub ButtonGetHtml_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonGetHtml_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonGetHtml.Click
         Try
             Dim hd As mshtml.IHTMLDocument2
             Dim fname As String
@@ -47,20 +47,20 @@ Partial Public Class FormChat
     End Sub
 
     '自动说话
-    Private Sub CheckBoxBGsend_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBoxBGsend_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxBGsend.CheckedChanged
         OL.send_to_bg = CheckBoxBGsend.Checked
         ' CheckBox3 mirrors the background-send state.
         CheckBox3.Checked = CheckBoxBGsend.Checked
     End Sub
 
-    Private Sub NpCcontrol1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NpCcontrol1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NpCcontrol1.Load
     End Sub
 
-    Private Sub TextBox1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TextBox1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox1.MouseClick
 
     End Sub
 
-    Private Sub TextBox1_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TextBox1_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox1.MouseDoubleClick
         Dim ffr As New FormInputBox
         ffr.Label1.Text = "在多少秒后启动："
         ffr.Button1.Text = "确定"
@@ -80,11 +80,11 @@ Partial Public Class FormChat
         OL.autosay_time = Autosay_time
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
 
     End Sub
 
-    Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
             Dim hd As mshtml.IHTMLDocument2
             Dim fname As String
@@ -129,16 +129,16 @@ Partial Public Class FormChat
 
     End Sub
 
-    Private Sub TextBox2_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TextBox2_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBox2.MouseDoubleClick
         ' A double-click fills in 99.
         TextBox2.Text = "99"
     End Sub
 
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
 
     End Sub
 
-    Private Sub CheckBox_Htm_Auto_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox_Htm_Auto_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_Htm_Auto.CheckedChanged
         If CheckBox_Htm_Auto.Checked = True Then
             ' 139 pixels opens the HTML panel, and 29 leaves only its top strip.
             Panel2.Height = 139
@@ -147,18 +147,18 @@ Partial Public Class FormChat
         End If
     End Sub
 
-    Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         Timer3.Enabled = False
         ' The timer is disabled first so it fires once, and then the script clears the page's
         ' parent.jhchat interval.
         Me.Invoke(New WritetoMsg0(AddressOf WritetoMsg1OK), New Object() {"<SCRIPT language=Javascript>clearInterval(parent.jhchat);</script>"})
     End Sub
 
-    Private Sub Panel3_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Panel3_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel3.Paint
 
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         If DongwuControl1.Visible = False Then
             DongwuControl1.Visible = True
         Else
