@@ -12,6 +12,7 @@ Module StartModule
     ''' </summary>
     Public Sub Start(ByVal name As String)
         SystemSetupClass.Load_setup()
+        ScriptFuncData.Load_func()
         userdata.Load_userdata(name)
         OL.name = name
         OL.pass = userdata.ReadData("jh_pass")
