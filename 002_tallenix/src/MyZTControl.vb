@@ -73,8 +73,17 @@ Public Class MyZTControl
     End Sub
     Private Sub MyZTControl_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         ''===========，启动==============
+        Dim t As New System.Threading.Thread(AddressOf ZtRun)
+        t.IsBackground = True
+        t.Start()
+    End Sub
 
-
+    ' Reads the status page every five seconds while the panel is shown, until runstate is cleared.
+    Private Sub ZtRun()
+        Do While runstate
+            If Me.Visible Then GetJHZThtml()
+            System.Threading.Thread.Sleep(5000)
+        Loop
     End Sub
 
     Public runstate As Boolean = True
@@ -95,7 +104,7 @@ Public Class MyZTControl
         i1 = InStr(html, "<script Language=Javascript>var jh_tl,jh_tlj,jh_nl,jh_nlj,jh_wg,jh_wgj,jh_fy,jh_fyj,jh_gj,jh_gjj;", CompareMethod.Text)
         If i1 > 0 Then
             i1 = i1 + Len("<script Language=Javascript>var jh_tl,jh_tlj,jh_nl,jh_nlj,jh_wg,jh_wgj,jh_fy,jh_fyj,jh_gj,jh_gjj;")
-            i2 = InStr(i1, html, "<\script>", CompareMethod.Text)
+            i2 = InStr(i1, html, "</script>", CompareMethod.Text)
             If i2 > 0 Then
                 Try
                     Dim html2 As String
@@ -112,8 +121,13 @@ Public Class MyZTControl
         End If
     End Sub
 
+    ' html holds the page's "jh_tl=…;jh_tlj=…;…" values, each shown as value/maximum.
     Public Sub SetZt2(ByVal html As String)
-
+        Label1.Text = "体力：" & GetVal(html, "jh_tl") & "/" & GetVal(html, "jh_tlj")
+        Label2.Text = "内力：" & GetVal(html, "jh_nl") & "/" & GetVal(html, "jh_nlj")
+        Label3.Text = "武功：" & GetVal(html, "jh_wg") & "/" & GetVal(html, "jh_wgj")
+        Label4.Text = "攻击：" & GetVal(html, "jh_gj") & "/" & GetVal(html, "jh_gjj")
+        Label5.Text = "防御：" & GetVal(html, "jh_fy") & "/" & GetVal(html, "jh_fyj")
     End Sub
 
     Public Function GetVal(ByVal html As String, ByVal key As String) As String
@@ -169,6 +183,10 @@ Public Class MyZTControl
 
     Private Sub Button6_Click(sender As Object, e As System.EventArgs)
 
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As System.EventArgs) Handles Button1.Click
+        Docmd(TextBox1.Text)
     End Sub
 End Class
 ''===========

@@ -23,6 +23,7 @@ Partial Class UserScriptCtr
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.ButtonSave = New System.Windows.Forms.Button()
         Me.CheckBox1 = New System.Windows.Forms.CheckBox()
         Me.ComboBoxTowho = New System.Windows.Forms.ComboBox()
         Me.Label1 = New System.Windows.Forms.Label()
@@ -73,6 +74,7 @@ Partial Class UserScriptCtr
         '
         'GroupBox1
         '
+        Me.GroupBox1.Controls.Add(Me.ButtonSave)
         Me.GroupBox1.Controls.Add(Me.CheckBox1)
         Me.GroupBox1.Controls.Add(Me.ComboBoxTowho)
         Me.GroupBox1.Controls.Add(Me.Label1)
@@ -123,6 +125,13 @@ Partial Class UserScriptCtr
         Me.GroupBox1.TabIndex = 0
         Me.GroupBox1.TabStop = False
         Me.GroupBox1.Text = "打架配置"
+        '
+        'ButtonSave
+        '
+        Me.ButtonSave.Location = New System.Drawing.Point(520, 20)
+        Me.ButtonSave.Name = "ButtonSave"
+        Me.ButtonSave.Size = New System.Drawing.Size(80, 28)
+        Me.ButtonSave.Text = "保存"
         '
         'CheckBox1
         '
@@ -634,5 +643,6 @@ Partial Class UserScriptCtr
     Friend WithEvents ComboBoxTowho As System.Windows.Forms.ComboBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents ButtonSave As System.Windows.Forms.Button
 
 End Class

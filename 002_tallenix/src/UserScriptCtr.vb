@@ -120,7 +120,7 @@ Public Class UserScriptCtr
         ini_r_w("", OL.name & "_" & text.Name, "", text.Checked.ToString, 1)
     End Sub
 
-    Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
         savetext(HostKey_ActValue1)
         savetext(HostKey_ActValue2)
         savetext(HostKey_ActValue3)

@@ -1,0 +1,122 @@
+Imports tallenix.PublicModule
+
+' The chat window's controls (issue 11). The chat window cannot be created in this tree yet (its
+' FormChat.resx comes with issue 10), so each control is driven through its own code.
+<Collection("db")>
+Public Class ControlsTests
+    <Fact>
+    Public Sub Hotkey_texts_are_saved_and_read_back()
+        TestDb.Fresh()
+        OL.name = "测试一"
+        Dim f As New Form
+        Dim u As New tallenix.UserScriptCtr
+        f.Controls.Add(u)
+        f.Show()
+        u.Addkey(u.HostKey_ActValue1, u.HostKey_Use1, u.HostKey_KeyCode1)
+        u.HostKey_ActValue1.Text = "/攻击$ 如果有来生"
+        u.HostKey_Use1.Checked = True
+        u.ButtonSave.PerformClick()
+        Assert.Equal("/攻击$ 如果有来生", u.readKeyText("Q"))
+        tallenix.SystemSetupClass.Load_setup()
+        Dim v As New tallenix.UserScriptCtr
+        v.readtext(v.HostKey_ActValue1)
+        v.readcheck(v.HostKey_Use1)
+        Assert.Equal("/攻击$ 如果有来生", v.HostKey_ActValue1.Text)
+        Assert.True(v.HostKey_Use1.Checked)
+        Assert.IsType(Of Drawing.Bitmap)(tallenix.My.Resources.Resources._00924)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub A_hotkey_fires_only_when_used_its_letter_stays_and_the_first_entry_wins()
+        Dim u As New tallenix.UserScriptCtr
+        u.HostKey_Use1.Checked = False
+        u.Addkey(u.HostKey_ActValue1, u.HostKey_Use1, u.HostKey_KeyCode1)
+        Assert.Equal("", u.readKeyText("Q"))
+        u.HostKey_Use1.Checked = True
+        u.HostKey_ActValue1.Text = "/配药$ 炸药"
+        u.HostKey_KeyCode1.Text = "Alt+W"
+        u.Setkey(u.HostKey_ActValue1, u.HostKey_Use1, u.HostKey_KeyCode1)
+        Assert.Equal("/配药$ 炸药", u.readKeyText("Q"))
+        Assert.Equal("", u.readKeyText("W"))
+        u.HostKey_ActValue1.Text = "/投掷$ 吸血神镖|100"
+        u.HostKey_KeyCode1.Text = "Alt+Q"
+        u.Addkey(u.HostKey_ActValue1, u.HostKey_Use1, u.HostKey_KeyCode1)
+        Assert.Equal("/配药$ 炸药", u.readKeyText("Q"))
+    End Sub
+
+    <Fact>
+    Public Sub F_key_commands_are_addressed_by_their_kind()
+        Dim d As New tallenix.UserDongwuLock
+        d.TextBox1.Text = "张三"
+        Assert.Equal("/说话$ 张三&/攻击$ 如果有来生", d.kjmlCmd("/攻击$ 如果有来生"))
+        Assert.Equal("/说话$ 张三&快跑", d.kjmlCmd(" 快跑 "))
+        Assert.Equal("/说话$ 大家&/使用$ 极品灵芝草|100", d.kjmlCmd("/使用$ 极品灵芝草|100"))
+        Assert.Equal("/更换房间$ 江湖大厅", d.kjmlCmd("/更换房间$ 江湖大厅"))
+    End Sub
+
+    <Fact>
+    Public Sub Room_settings_saved_in_FormHuifangSet_reach_the_tab_and_the_other_accounts()
+        TestDb.Fresh()
+        SqlFunc("insert into sjjh_jhuser(jh_name,jh_pass) values('测试二','1')")
+        OL.name = "测试一"
+        Dim d As New tallenix.UserDongwuLock
+        Dim f As New tallenix.FormHuifangSet With {.dongwulock = d}
+        f.Show()
+        f.TextBox1.Text = "江湖大厅"
+        f.TextBox2.Text = "泡点专区"
+        f.Button1.PerformClick()
+        Assert.Equal("江湖大厅", d.huifang)
+        Assert.Equal("泡点专区", d.huanfang)
+        Assert.Equal("ini", GetSqlValue("select cmd from teltable where jhname='测试二' and sw='down'"))
+        Assert.Equal("", GetSqlValue("select cmd from teltable where jhname='测试一'"))
+    End Sub
+
+    <Fact>
+    Public Sub The_NPC_panel_keeps_its_martial_art_and_switches_the_background_work()
+        TestDb.Fresh()
+        OL.name = "测试一"
+        Dim n As New tallenix.NPCcontrol
+        n.TextBoxWg.Text = "3"
+        tallenix.SystemSetupClass.Load_setup()
+        Assert.Equal("3", ini_r_w("", "测试一_npcmiss_wg"))
+        n.CheckBox1.Checked = True
+        Assert.True(OL.rndsj_bgrun)
+        n.CheckBox1.Checked = False
+        n.StartHnpc()
+        Assert.False(n.Timer1.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub Auto_refresh_runs_every_given_second_until_stopped()
+        Dim f As New Form
+        Dim a As New tallenix.UserAutoHtml
+        f.Controls.Add(a)
+        f.Show()
+        a.TextBox1.Text = "http://127.0.0.1/work/work.asp"
+        a.TextBox2.Text = "0"
+        a.Button1.PerformClick()
+        Assert.True(a._runing)
+        Assert.Equal(1000, a.Timer1.Interval)
+        a.Button1.PerformClick()
+        Assert.False(a._runing)
+        Assert.False(a.Timer1.Enabled)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Alert_messages_status_values_and_debug_lines_are_shown()
+        Dim m As New tallenix.ShowMessControl With {.Visible = False}
+        m.ShowMess("【消息】你好")
+        Assert.True(m.Visible)
+        Assert.Equal("【消息】你好", m.Label1.Text)
+        Dim z As New tallenix.MyZTControl
+        z.SetZt2("jh_tl=80;jh_tlj=100;jh_nl=5;jh_nlj=50;jh_wg=1;jh_wgj=9;jh_fy=2;jh_fyj=3;jh_gj=4;jh_gjj=6")
+        Assert.Equal("体力：80/100", z.Label1.Text)
+        Assert.Equal("防御：2/3", z.Label5.Text)
+        Dim d As New tallenix.FormDebug
+        d.addmsg("一" & vbCrLf)
+        d.addmsg("二" & vbCrLf)
+        Assert.Equal({"一", "二", ""}, d.RichTextBox1.Lines)
+    End Sub
+End Class
