@@ -78,10 +78,11 @@ Public Class MyZTControl
         t.Start()
     End Sub
 
-    ' Reads the status page every five seconds while the panel is shown, until runstate is cleared.
+    ' Reads the status page every five seconds while the panel is shown in the chat window (the
+    ' one that sets formchat), until runstate is cleared.
     Private Sub ZtRun()
         Do While runstate
-            If Me.Visible Then GetJHZThtml()
+            If Me.Visible And formchat IsNot Nothing Then GetJHZThtml()
             System.Threading.Thread.Sleep(5000)
         Loop
     End Sub
