@@ -15,6 +15,7 @@ Public Class ManagerTests
             Assert.StartsWith("GET /index.asp HTTP/1.1", site.Requests(0))
         Finally
             d.Close()
+            lanvidex.PBModule1.APPlication_ExitSW = False
             site.Close()
         End Try
     End Sub
