@@ -21,6 +21,8 @@ Public Class TestSite
         lanvidex.PBModule1.JH_Data.host = "sjjh.test" : lanvidex.PBModule1.JH_Data.ip = "127.0.0.1" : lanvidex.PBModule1.JH_Data.port = port
         tallenix.PublicModule.JH_Data.host = "sjjh.test" : tallenix.PublicModule.JH_Data.ip = "127.0.0.1" : tallenix.PublicModule.JH_Data.port = port
         lanvidex.PBModule1.SockCont.Lock = New Object : lanvidex.PBModule1.SockCont.SockcontMax = 10
+        ' A main window closed by an earlier test has told every request to stop.
+        lanvidex.PBModule1.APPlication_ExitSW = False
         tallenix.PublicModule.SockCont.Lock = New Object : tallenix.PublicModule.SockCont.SockcontMax = 10
         Dim th As New Threading.Thread(AddressOf Serve)
         th.IsBackground = True

@@ -528,7 +528,8 @@ Exit1:
     End Function
     Sub setztss()
     End Sub
+    ' The page's text without its tags.
     Public Function HTML_TO_String(ByVal html As String) As String
-        Return ""
+        Return ReplaceHtml(html, "<")
     End Function
 End Class

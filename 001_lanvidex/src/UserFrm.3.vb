@@ -270,6 +270,7 @@ Partial Public Class UserFrm
 
         If tempChat.CheckKeyWords(str_cc_data, Chat_KeyWords) Then
             LogIn5ajh = 1
+            OL.mydown = 3
             add_Text("登陆成功")
 
         Else
@@ -277,6 +278,7 @@ Partial Public Class UserFrm
                 str_cc_data = SockExe2(Youxi_Url, Youxi_methon, "", "", Chat_KeyWords, 30)
                 If tempChat.CheckKeyWords(str_cc_data, Chat_KeyWords) Then
                     LogIn5ajh = 1
+                    OL.mydown = 3
                     add_Text("登陆成功")
                     Exit Function
                 End If

@@ -193,7 +193,9 @@ Partial Public Class UserFrm
         End Try
     End Sub
 
+    ' name becomes the account's attack target.
     Public Sub start_kill(ByVal name As String)
+        ADD_ACT_name(name)
     End Sub
 
     ''' <summary>

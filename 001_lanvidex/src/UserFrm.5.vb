@@ -95,7 +95,7 @@ Partial Public Class UserFrm
     Private Sub RichTextBoxMD_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub CheckBox3_Click(sender As Object, e As EventArgs)
+    Private Sub CheckBox3_Click(sender As Object, e As EventArgs) Handles CheckBox3.Click
         SetChatBg()
     End Sub
     Sub SetChatBg()
@@ -104,7 +104,7 @@ Partial Public Class UserFrm
     End Sub
 
 
-    Private Sub RichTextBox1_SelectionChanged(sender As Object, e As EventArgs)
+    Private Sub RichTextBox1_SelectionChanged(sender As Object, e As EventArgs) Handles RichTextBox1.SelectionChanged
 
         Dim sss As String = RichTextBox1.SelectedText
     End Sub
@@ -168,7 +168,7 @@ Partial Public Class UserFrm
         Return rgb
     End Function
 
-    Private Sub 复制到剪贴板ToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub 复制到剪贴板ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles 复制到剪贴板ToolStripMenuItem1.Click
         My.Computer.Clipboard.Clear()
 
         RichTextBox1.SelectAll()
@@ -285,14 +285,14 @@ Partial Public Class UserFrm
         Invoke(New Says_SHowTOtxt_OK(AddressOf Says_SHowTOtxt_OK2), jj)
     End Sub
 
-    Private Sub ToolStripStatusLabel2_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripStatusLabel2_Click(sender As Object, e As EventArgs) Handles ToolStripStatusLabel2.Click
 
     End Sub
 
     ''' <summary>
     ''' Copies the clicked status label's text. If the clipboard fails, it is cleared instead.
     ''' </summary>
-    Private Sub StatusStrip1_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs)
+    Private Sub StatusStrip1_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles StatusStrip1.ItemClicked
         My.Computer.Clipboard.Clear()
         Try
             My.Computer.Clipboard.SetText(e.ClickedItem.Text)
@@ -387,19 +387,19 @@ Partial Public Class UserFrm
         UserSayControlss.SetName(towho)
     End Sub
 
-    Private Sub RichTextBox1_TextChanged(sender As Object, e As EventArgs)
+    Private Sub RichTextBox1_TextChanged(sender As Object, e As EventArgs) Handles RichTextBox1.TextChanged
 
     End Sub
 
-    Private Sub ToolStripStatusLabel1_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripStatusLabel1_Click(sender As Object, e As EventArgs) Handles ToolStripStatusLabel1.Click
 
     End Sub
 
-    Private Sub 清除内容ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 清除内容ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 清除内容ToolStripMenuItem.Click
         Msg_RichText.Text = ""
     End Sub
 
-    Private Sub 复制到剪贴板ToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+    Private Sub 复制到剪贴板ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles 复制到剪贴板ToolStripMenuItem2.Click
         Clipboard.SetText(Msg_RichText.Text)
     End Sub
 
@@ -407,7 +407,7 @@ Partial Public Class UserFrm
 
     End Sub
 
-    Private Sub Button8_Click(sender As Object, e As EventArgs)
+    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
         RichTextBox1.Text = ""
     End Sub
 
@@ -417,7 +417,7 @@ Partial Public Class UserFrm
         mm.BackWork(work)
     End Sub
 
-    Private Sub Button32_Click(sender As Object, e As EventArgs)
+    Private Sub Button32_Click(sender As Object, e As EventArgs) Handles Button32.Click
         If TestUser Then
             Exit Sub
         End If
@@ -512,22 +512,22 @@ Partial Public Class UserFrm
         End Try
     End Function
 
-    Private Sub Button9_Click(sender As Object, e As EventArgs)
+    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
 
         ini_r_w("", OL.name & "_bb_time", OPT_TYPE_NUM.user, Format(Now, "yyyy-MM-dd HH:mm:ss"), 1)
 
     End Sub
 
-    Private Sub Button9_Click_1(sender As Object, e As EventArgs)
+    Private Sub Button9_Click_1(sender As Object, e As EventArgs) Handles Button12.Click
         seeip()
     End Sub
 
-    Private Sub 清屏ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub 清屏ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 清屏ToolStripMenuItem.Click
         RichTextBox1.Text = ""
 
     End Sub
 
-    Private Sub ButtonZy_Click(sender As Object, e As EventArgs)
+    Private Sub ButtonZy_Click(sender As Object, e As EventArgs) Handles ButtonZy.Click
         Dim zylx As String = Trim(ComboBoZy.Text)
         If zylx <> "" Then Call BackWork("/更换职业$" & zylx)
     End Sub
@@ -536,15 +536,15 @@ Partial Public Class UserFrm
 
     End Sub
 
-    Private Sub CheckBox3_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox3_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox3.CheckedChanged
         OL.say_sendto_chat = CheckBox3.Checked
     End Sub
 
-    Private Sub Button5_Click(sender As Object, e As EventArgs)
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         RichTextBox3.Text = "/喂养$" & vbCrLf & "/习武$" & vbCrLf & "/锻炼$" & vbCrLf & "/学习$" & vbCrLf & "/下棋$"
     End Sub
 
-    Private Sub Button6_Click(sender As Object, e As EventArgs)
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Dim sss As MsgBoxResult = MsgBox("确定要重启吗？", MsgBoxStyle.YesNo)
         If sss = MsgBoxResult.No Then Exit Sub
         Try
@@ -563,11 +563,11 @@ Partial Public Class UserFrm
 
     End Sub
 
-    Private Sub CheckBox6_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox6_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox6.CheckedChanged
         OL.shuaxunbaoka = CheckBox6.Checked
     End Sub
 
-    Private Sub CheckBox7_CheckedChanged_1(sender As Object, e As EventArgs)
+    Private Sub CheckBox7_CheckedChanged_1(sender As Object, e As EventArgs) Handles CheckBox7.CheckedChanged
         OL.zhonghua = CheckBox7.Checked
         ' Saved per user under name_zhonghuasw as "true" or "false".
         Dim aa As String = "true"
@@ -582,13 +582,13 @@ Partial Public Class UserFrm
     End Sub
 
 
-    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox4_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox4.CheckedChanged
         OL.http_writeto_file = CheckBox4.Checked
     End Sub
 
 
 
-    Private Sub Button7_Click(sender As Object, e As EventArgs)
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
 
         Dim ss As String = Trim(TextBox1.Text)
         ' Cookie text must contain "=", or nothing is set.
@@ -600,7 +600,7 @@ Partial Public Class UserFrm
     End Sub
 
 
-    Private Sub Button8_Click_1(sender As Object, e As EventArgs)
+    Private Sub Button8_Click_1(sender As Object, e As EventArgs) Handles Button11.Click
         Dim mm As New check_hua_Class
         mm.win = Me
         mm.mmmm()
@@ -623,7 +623,7 @@ Partial Public Class UserFrm
     ''' If OL.mydown is not 3, the list is cleared with an empty array and the timer stops. Nothing
     ''' here turns it back on.
     ''' </summary>
-    Private Sub interval1_event(ByVal sender As Object)
+    Private Sub interval1_event(ByVal sender As Object) Handles interval1.event
 
         Dim tt(-1) As scheduleEvent.RemainingObj
 
@@ -637,13 +637,13 @@ Partial Public Class UserFrm
 
     End Sub
 
-    Private Sub Button9_Click_2(sender As Object, e As EventArgs)
+    Private Sub Button9_Click_2(sender As Object, e As EventArgs) Handles Button13.Click
         RichTextBox3.Text = ""
     End Sub
 
     Private Sub setListView1(ByVal lis As scheduleEvent.RemainingObj())
         ' Invoke runs the update on the UI thread and waits for it to finish.
-        Invoke(New setListView1Dele(AddressOf setListView1Do), lis)
+        Invoke(New setListView1Dele(AddressOf setListView1Do), New Object() {lis})
     End Sub
 
     ''' <summary>
@@ -687,7 +687,7 @@ Partial Public Class UserFrm
         Next
     End Sub
 
-    Private Sub Button10_Click(sender As Object, e As EventArgs)
+    Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         RichTextBox3.Text = Script.Get_all_ss()
     End Sub
 

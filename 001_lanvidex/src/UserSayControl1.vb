@@ -2,9 +2,20 @@
 Public Class UserSayControl1
     Inherits UserControl
 
-    Friend TextBoxSay As New TextBox
+    Friend WithEvents TextBoxSay As New TextBox
+    Friend LabelName As New Label
+
+    Public Sub New()
+        LabelName.AutoSize = True
+        LabelName.Dock = DockStyle.Left
+        LabelName.Text = "大家"
+        TextBoxSay.Dock = DockStyle.Fill
+        Controls.Add(TextBoxSay)
+        Controls.Add(LabelName)
+        Height = TextBoxSay.Height
+    End Sub
 
     Public Sub SetName(ByVal name As String)
-        Throw New NotImplementedException("issue 8")
+        LabelName.Text = name
     End Sub
 End Class

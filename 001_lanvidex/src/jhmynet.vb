@@ -479,7 +479,9 @@ Public Class JHAUTOPKClass
         Return ""
     End Function
     Public Sub Start()
-
+        PKThread = New Threading.Thread(AddressOf time_run)
+        PKThread.IsBackground = True
+        PKThread.Start()
     End Sub
     Public Sub time_run()
         ' run_state is checked once a second, so setting it to False ends the loop within about

@@ -25,6 +25,8 @@ Public Structure usertype
     Public say_sendto_chat As Boolean
     Public shuaxunbaoka As Boolean
     Public zhonghua As Boolean
+    Public jian_xiantian As Boolean
+    Public jian_hudei As Boolean
     Public Say_timeout_lock As Object
     Public SayLimit As SayType
 End Structure

@@ -4,16 +4,18 @@ Imports System.Net.Dns
 
 #Region "类定义"
 ''' <summary>
-''' WpJianClass accepts items offered in chat text on a background thread.
+''' WpJianClass accepts items offered in chat text on a background thread. It serves tallenix's
+''' chat window and lanvidex's account window (lanvidex links this file; its WpJianClass.2.vb gives
+''' the account window's own OL), so the window is taken late bound.
 ''' </summary>
-Public Class WpJianClass
-    Public formchat As FormChat
+Partial Public Class WpJianClass
+    Public formchat As Object
     Public myname As String = ""
     Public towho As String = ""
     Public says As String = ""
     '//每个线程中只运行一个
 
-    Sub rndsj_pro(ByVal myn As String, ByVal who As String, ByVal sy As String, ByVal win As FormChat)
+    Sub rndsj_pro(ByVal myn As String, ByVal who As String, ByVal sy As String, ByVal win As Object)
         formchat = win
         myname = myn
         towho = who
