@@ -20,19 +20,24 @@ Namespace Global.System.Data.OleDb
             Conn = New SqliteConnection("Data Source=" & file)
         End Sub
 
+        Private Shared Making As New Object
+
         Public Sub Open()
             Dim schema As String = ""
-            ' The schema is read before Open makes the file, so a missing xmvz.sql leaves no empty
-            ' database behind.
-            If Not IO.File.Exists(file) Then
-                schema = IO.File.ReadAllText(IO.Path.GetDirectoryName(file) & "/xmvz.sql", Text.Encoding.UTF8)
-            End If
-            Conn.Open()
-            If schema <> "" Then
-                Using cmd As New SqliteCommand(schema, Conn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            End If
+            ' One thread at a time, so a connection opened while the file is being made waits for
+            ' the schema. The schema is read before Open makes the file, so a missing xmvz.sql
+            ' leaves no empty database behind.
+            SyncLock Making
+                If Not IO.File.Exists(file) Then
+                    schema = IO.File.ReadAllText(IO.Path.GetDirectoryName(file) & "/xmvz.sql", Text.Encoding.UTF8)
+                End If
+                Conn.Open()
+                If schema <> "" Then
+                    Using cmd As New SqliteCommand(schema, Conn)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                End If
+            End SyncLock
         End Sub
 
         Public Sub Close()
