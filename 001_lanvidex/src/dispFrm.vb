@@ -65,7 +65,7 @@ Public Class dispFrm
         If IsNothing(win) Then Exit Sub
         win.ShowWindow = True
         JhServer.ShowName = win.OL.name
-        Process.Start(Application.StartupPath & "\tallenix.exe", """" & win.OL.name & """")
+        Process.Start(IO.Path.Combine(Application.StartupPath, "tallenix.exe"), """" & win.OL.name & """")
     End Sub
 
     Private Sub ButtonControl_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonControl.Click
