@@ -1,85 +1,6 @@
 <Collection("db")>
 Public Class FormChatTests
 
-    ' A page server on 127.0.0.1 for one test: it keeps each request (request line, headers and
-    ' body) and answers a path with its page in Pages, else with "</html>".
-    Private Class Site
-        Public ReadOnly Requests As New List(Of String)
-        Public ReadOnly Pages As New Dictionary(Of String, String)
-        Private listener As Net.Sockets.TcpListener
-
-        Public Sub New()
-            ' JH_Data.port is a Short, so the port is taken below 32768.
-            For p As Integer = 21000 To 21999
-                Try
-                    listener = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, p)
-                    listener.Start()
-                    tallenix.PublicModule.JH_Data.port = p
-                    Exit For
-                Catch ex As Net.Sockets.SocketException
-                End Try
-            Next
-            tallenix.PublicModule.JH_Data.ip = "127.0.0.1"
-            Dim th As New Threading.Thread(AddressOf Serve)
-            th.IsBackground = True
-            th.Start()
-        End Sub
-
-        Private Sub Serve()
-            Dim latin As Text.Encoding = Text.Encoding.GetEncoding(28591)
-            Do
-                Dim c As Net.Sockets.TcpClient
-                Try
-                    c = listener.AcceptTcpClient()
-                Catch ex As Exception
-                    Exit Do
-                End Try
-                Dim ns As Net.Sockets.NetworkStream = c.GetStream()
-                Dim req As String = "", buf(4095) As Byte
-                Do
-                    Dim n As Integer = ns.Read(buf, 0, buf.Length)
-                    If n <= 0 Then Exit Do
-                    req &= latin.GetString(buf, 0, n)
-                    Dim h As Integer = req.IndexOf(vbCrLf & vbCrLf)
-                    Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(req, "Content-Length: (\d+)")
-                    If h >= 0 AndAlso req.Length >= h + 4 + If(m.Success, CInt(m.Groups(1).Value), 0) Then Exit Do
-                Loop
-                Dim path As String = Split(Split(req, " ")(1), "?")(0)
-                Dim page As String = "</html>"
-                SyncLock Requests
-                    Requests.Add(req)
-                    If Pages.ContainsKey(path) Then page = Pages(path)
-                End SyncLock
-                Dim body() As Byte = Text.Encoding.GetEncoding("gb2312").GetBytes(page)
-                Dim head() As Byte = latin.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: " & body.Length & vbCrLf & vbCrLf)
-                ns.Write(head, 0, head.Length)
-                ns.Write(body, 0, body.Length)
-                c.Close()
-            Loop
-        End Sub
-
-        ' Method and path of each request, e.g. "POST /chat/talk1.asp", once count requests have
-        ' come (or 15 s have passed).
-        Public Function Lines(ByVal count As Integer) As List(Of String)
-            Dim t As Date = Now
-            Do While Requests.Count < count And Now < t.AddSeconds(15)
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            Loop
-            Dim l As New List(Of String)
-            SyncLock Requests
-                For Each r As String In Requests
-                    l.Add(Split(r, " ")(0) & " " & Split(Split(r, " ")(1), "?")(0))
-                Next
-            End SyncLock
-            Return l
-        End Function
-
-        Public Sub [Stop]()
-            listener.Stop()
-        End Sub
-    End Class
-
     ' The start for the sample account, its cookies set first; Talk may say at once.
     Private Function Chat(ByVal cookies As String) As tallenix.FormChat
         TestDb.Fresh()
@@ -94,7 +15,7 @@ Public Class FormChatTests
     <Fact>
     Public Sub A_typed_command_reaches_the_site_with_the_accounts_cookie()
         Dim win As tallenix.FormChat = Chat("uid=7; sid=abc")
-        Dim site As New Site
+        Dim site As New TestSite
         Try
             Dim h As IntPtr = win.Handle
             Dim work As New tallenix.BrakWorkClass
@@ -109,7 +30,7 @@ Public Class FormChatTests
             Assert.Contains("sy=hi&towho=bob&", site.Requests(0))
             Assert.Equal("/say$ bob&hi", win.LabelMsg.Text)
         Finally
-            site.Stop()
+            site.Close()
             win.Dispose()
         End Try
     End Sub
@@ -117,7 +38,7 @@ Public Class FormChatTests
     <Fact>
     Public Sub A_docmd_row_from_the_manager_is_run_by_the_chat_window()
         Dim win As tallenix.FormChat = Chat("uid=7")
-        Dim site As New Site
+        Dim site As New TestSite
         win.WindowName = "chat"
         tallenix.PublicModule.AddWindow(win)
         Try
@@ -129,7 +50,7 @@ Public Class FormChatTests
             Assert.EndsWith(vbCrLf & "sh=XX", site.Requests(0))
         Finally
             tallenix.PublicModule.reMoveWindow(win)
-            site.Stop()
+            site.Close()
             win.Dispose()
         End Try
     End Sub
@@ -137,7 +58,7 @@ Public Class FormChatTests
     <Fact>
     Public Sub CmdDo_sends_each_command_its_own_way()
         Dim win As tallenix.FormChat = Chat("")
-        Dim site As New Site
+        Dim site As New TestSite
         site.Pages("/chat/selectchatroom.asp") = "<option value='3' selected>江湖大厅</option><option value='5' selected>泡点专区12</option>"
         Try
             win.CmdDo("/休息$ 7")
@@ -154,7 +75,7 @@ Public Class FormChatTests
             Assert.StartsWith("GET /chat/changeroom.asp?roomsn=1&chatroomname=%C5%DD%B5%E3%D7%A8%C7%F8 ", site.Requests(6))
             Assert.Contains("sy=hello&towho=%B4%F3%BC%D2&", site.Requests(7))
         Finally
-            site.Stop()
+            site.Close()
             win.Dispose()
         End Try
     End Sub
@@ -162,7 +83,7 @@ Public Class FormChatTests
     <Fact>
     Public Sub Case_todo_says_only_when_a_known_nonzero_stat_passes_the_bound()
         Dim win As tallenix.FormChat = Chat("")
-        Dim site As New Site
+        Dim site As New TestSite
         Try
             win.JHZT.Tl = 50
             win.Case_todo("(体力>100){no}")
@@ -173,7 +94,7 @@ Public Class FormChatTests
             Assert.Equal(1, site.Lines(1).Count)
             Assert.Contains("sy=help&towho=%B4%F3%BC%D2&", site.Requests(0))
         Finally
-            site.Stop()
+            site.Close()
             win.Dispose()
         End Try
     End Sub
@@ -196,7 +117,7 @@ Public Class FormChatTests
     <Fact>
     Public Sub Addchatsay_reads_a_record_and_hands_on_item_offers()
         Dim win As tallenix.FormChat = Chat("")
-        Dim site As New Site
+        Dim site As New TestSite
         Try
             Assert.Equal("【私聊】[某人]对[测试一]说:你好[某人]", win.Addchatsay("1"",""2"",""正常"",""某人"",""对"",""测试一"",""你好##"",1"))
             Assert.Equal("[测试一]到了", win.Addchatsay("1"",""2"",""消息"",""某人"",""对"",""测试一"",""%%到了"",0"))
@@ -205,7 +126,7 @@ Public Class FormChatTests
             win.Addchatsay("1"",""2"",""消息"",""某人"",""对"",""测试一"",""<a href=javascript:parent.chatfunc(\'a\',\'测试一\',\'b\',\'宝剑\',\'1\',\'2\',\'3\')>拿</a>"",0")
             Assert.Equal({"POST /chat/action.asp"}, site.Lines(1))
         Finally
-            site.Stop()
+            site.Close()
             win.Dispose()
         End Try
     End Sub

@@ -2,11 +2,12 @@
 ' that closes the message boxes the code shows.
 Public Class TestSite
     Public Requests As New List(Of String)
+    Public ReadOnly Pages As New Dictionary(Of String, String)
     Private listener As Net.Sockets.TcpListener
     Private gb As Text.Encoding = Text.Encoding.GetEncoding("gb2312")
 
-    ''' <summary>Answers every request with body; the programs' host, ip, port and request pool point here.</summary>
-    Public Sub New(ByVal body As String)
+    ''' <summary>Answers a path with its page in Pages, else with body; the programs' host, ip, port and request pool point here.</summary>
+    Public Sub New(Optional ByVal body As String = "</html>")
         ' The programs keep the port in a Short, so it is taken below 32768.
         Dim port As Short = 20000
         Do
@@ -45,10 +46,13 @@ Public Class TestSite
                         Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(req, "Content-Length: (\d+)")
                         If he >= 0 AndAlso (Not m.Success OrElse got.Length >= he + 4 + CInt(m.Groups(1).Value)) Then Exit Do
                     Loop
+                    Dim page As String = body
                     SyncLock Requests
                         Requests.Add(req)
+                        Dim path As String = Split(Split(req, " ")(1), "?")(0)
+                        If Pages.ContainsKey(path) Then page = Pages(path)
                     End SyncLock
-                    Dim b() As Byte = gb.GetBytes(body)
+                    Dim b() As Byte = gb.GetBytes(page)
                     Dim head() As Byte = gb.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Date: " & Date.UtcNow.ToString("r") & vbCrLf & "Content-Type: text/html; charset=gb2312" & vbCrLf & "Content-Length: " & b.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
                     s.Write(head, 0, head.Length)
                     s.Write(b, 0, b.Length)
@@ -57,6 +61,18 @@ Public Class TestSite
         Catch ex As Exception
         End Try
     End Sub
+
+    ''' <summary>Method and path of each request, e.g. "POST /chat/talk1.asp", once count requests have come (or 15 s have passed).</summary>
+    Public Function Lines(ByVal count As Integer) As List(Of String)
+        WaitFor(Function() Requests.Count >= count)
+        Dim l As New List(Of String)
+        SyncLock Requests
+            For Each r As String In Requests
+                l.Add(Split(r, " ")(0) & " " & Split(Split(r, " ")(1), "?")(0))
+            Next
+        End SyncLock
+        Return l
+    End Function
 
     Public Sub Close()
         listener.Stop()
