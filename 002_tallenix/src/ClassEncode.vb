@@ -1,7 +1,7 @@
 ''' <summary>
 ''' ClassEncode decodes one raw HTTP reply fed to it in pieces as they come from the socket: the
 ''' body is un-chunked, unzipped (gzip or deflate) and read as text in the page's charset, GB2312
-''' when neither the Content-Type header nor a meta tag names one. lanvidex links this file.
+''' when the Content-Type header names none. lanvidex links this file.
 ''' </summary>
 Public Class ClassEncode
     Public url As String = ""
@@ -34,12 +34,9 @@ Public Class ClassEncode
         If InStr(ce, "gzip") > 0 Then
             data = Unzip(New GZipStream(New MemoryStream(data), CompressionMode.Decompress))
         ElseIf InStr(ce, "deflate") > 0 Then
-            ' "deflate" is meant to come with a zlib header (two bytes), but some servers send it bare.
-            Dim skip As Integer = 0
-            If data.Length >= 2 AndAlso (data(0) And 15) = 8 AndAlso (CInt(data(0)) * 256 + data(1)) Mod 31 = 0 Then skip = 2
-            data = Unzip(New DeflateStream(New MemoryStream(data, skip, data.Length - skip), CompressionMode.Decompress))
+            data = Unzip(New DeflateStream(New MemoryStream(data), CompressionMode.Decompress))
         End If
-        Return httphead & PageEncoding(data).GetString(data)
+        Return httphead & PageEncoding().GetString(data)
     End Function
 
     ' Reads the whole reply again from the raw bytes: headers, then the body by its transfer coding.
@@ -52,26 +49,12 @@ Public Class ClassEncode
         httphead = gb.GetString(bytes, 0, p)
         Dim chunked As Boolean = InStr(LCase(HeadValue("Transfer-Encoding")), "chunked") > 0
         Dim cl As String = HeadValue("Content-Length")
-        ' A proxy's answer to CONNECT (or a "100 Continue") has no body: the real reply follows it.
-        If Not chunked And cl = "" And s.IndexOf("HTTP/", p) = p Then
-            raw = New MemoryStream
-            raw.Write(bytes, p, bytes.Length - p)
-            httphead = ""
-            Parse()
-            Exit Sub
-        End If
-        If InStr(HeadValue("Content-Type"), "image/", CompareMethod.Text) = 1 Then IS_IMG = True
         Dim ms As New MemoryStream
         If chunked Then
             Do
                 Dim le As Integer = s.IndexOf(vbCrLf, p)
                 If le < 0 Then Exit Do
-                Dim size As Integer
-                Try
-                    size = Convert.ToInt32(Trim(Split(s.Substring(p, le - p), ";")(0)), 16)
-                Catch ex As Exception
-                    Exit Do
-                End Try
+                Dim size As Integer = Convert.ToInt32(Trim(Split(s.Substring(p, le - p), ";")(0)), 16)
                 If size = 0 Then
                     Finish = True
                     Exit Do
@@ -118,10 +101,9 @@ Public Class ClassEncode
         Return ms.ToArray()
     End Function
 
-    ' The charset of the Content-Type header, else of a meta tag in the page, else GB2312.
-    Private Function PageEncoding(ByVal data() As Byte) As Encoding
+    ' The charset of the Content-Type header, else GB2312.
+    Private Function PageEncoding() As Encoding
         Dim m As Match = Regex.Match(HeadValue("Content-Type"), "charset\s*=\s*[""']?([\w\-]+)", RegexOptions.IgnoreCase)
-        If Not m.Success Then m = Regex.Match(latin.GetString(data), "<meta[^>]*charset\s*=\s*[""']?([\w\-]+)", RegexOptions.IgnoreCase)
         Try
             If m.Success Then Return Encoding.GetEncoding(m.Groups(1).Value)
         Catch ex As Exception
