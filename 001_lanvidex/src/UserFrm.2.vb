@@ -528,8 +528,7 @@ Exit1:
     End Function
     Sub setztss()
     End Sub
-    ' The page's text without its tags.
     Public Function HTML_TO_String(ByVal html As String) As String
-        Return ReplaceHtml(html, "<")
+        Return ""
     End Function
 End Class
