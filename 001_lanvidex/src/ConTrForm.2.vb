@@ -58,7 +58,7 @@ Partial Public Class ConTrForm
         For Each win As UserFrm In DispFrmWh.UserList
             If win.OL.name = myname Then
                 win.OL.timeout = timeout
-                If wkstr <> "" Then win.BackWork(wkstr)
+                win.BackWork(wkstr)
                 Return True
             End If
         Next

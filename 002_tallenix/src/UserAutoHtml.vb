@@ -13,10 +13,7 @@ Public Class UserAutoHtml
         End If
         ' An empty address takes the page the browser shows now.
         If Trim(TextBox1.Text) = "" Then TextBox1.Text = winchat.webbe.LocationURL
-        ' Val reads the seconds, so an empty or unreadable interval, or one below 1, becomes 1.
-        Dim s As Long = Val(TextBox2.Text)
-        If s < 1 Then s = 1
-        Timer1.Interval = s * 1000
+        Timer1.Interval = Val(TextBox2.Text) * 1000
         Timer1.Enabled = True
         _runing = True
         Button1.Text = "停止"
