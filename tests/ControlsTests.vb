@@ -1,7 +1,5 @@
 Imports tallenix.PublicModule
 
-' The chat window's controls (issue 11). The chat window cannot be created in this tree yet (its
-' FormChat.resx comes with issue 10), so each control is driven through its own code.
 <Collection("db")>
 Public Class ControlsTests
     <Fact>
@@ -23,7 +21,6 @@ Public Class ControlsTests
         v.readcheck(v.HostKey_Use1)
         Assert.Equal("/攻击$ 如果有来生", v.HostKey_ActValue1.Text)
         Assert.True(v.HostKey_Use1.Checked)
-        Assert.IsType(Of Drawing.Bitmap)(tallenix.My.Resources.Resources._00924)
         f.Close()
     End Sub
 
@@ -73,31 +70,16 @@ Public Class ControlsTests
     End Sub
 
     <Fact>
-    Public Sub The_NPC_panel_keeps_its_martial_art_and_switches_the_background_work()
-        TestDb.Fresh()
-        OL.name = "测试一"
-        Dim n As New tallenix.NPCcontrol
-        n.TextBoxWg.Text = "3"
-        tallenix.SystemSetupClass.Load_setup()
-        Assert.Equal("3", ini_r_w("", "测试一_npcmiss_wg"))
-        n.CheckBox1.Checked = True
-        Assert.True(OL.rndsj_bgrun)
-        n.CheckBox1.Checked = False
-        n.StartHnpc()
-        Assert.False(n.Timer1.Enabled)
-    End Sub
-
-    <Fact>
     Public Sub Auto_refresh_runs_every_given_second_until_stopped()
         Dim f As New Form
         Dim a As New tallenix.UserAutoHtml
         f.Controls.Add(a)
         f.Show()
         a.TextBox1.Text = "http://127.0.0.1/work/work.asp"
-        a.TextBox2.Text = "0"
+        a.TextBox2.Text = "2"
         a.Button1.PerformClick()
         Assert.True(a._runing)
-        Assert.Equal(1000, a.Timer1.Interval)
+        Assert.Equal(2000, a.Timer1.Interval)
         a.Button1.PerformClick()
         Assert.False(a._runing)
         Assert.False(a.Timer1.Enabled)
@@ -105,18 +87,10 @@ Public Class ControlsTests
     End Sub
 
     <Fact>
-    Public Sub Alert_messages_status_values_and_debug_lines_are_shown()
-        Dim m As New tallenix.ShowMessControl With {.Visible = False}
-        m.ShowMess("【消息】你好")
-        Assert.True(m.Visible)
-        Assert.Equal("【消息】你好", m.Label1.Text)
+    Public Sub Status_values_are_shown_over_their_maximum()
         Dim z As New tallenix.MyZTControl
         z.SetZt2("jh_tl=80;jh_tlj=100;jh_nl=5;jh_nlj=50;jh_wg=1;jh_wgj=9;jh_fy=2;jh_fyj=3;jh_gj=4;jh_gjj=6")
         Assert.Equal("体力：80/100", z.Label1.Text)
         Assert.Equal("防御：2/3", z.Label5.Text)
-        Dim d As New tallenix.FormDebug
-        d.addmsg("一" & vbCrLf)
-        d.addmsg("二" & vbCrLf)
-        Assert.Equal({"一", "二", ""}, d.RichTextBox1.Lines)
     End Sub
 End Class

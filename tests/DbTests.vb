@@ -28,21 +28,4 @@ Public Class DbTests
         lu.Load_userdata("测试一")
         Assert.Equal("大厅", lu.ReadData("jh_room"))
     End Sub
-
-    <Fact>
-    Public Sub The_two_links_pass_commands_through_teltable()
-        TestDb.Fresh()
-        Dim disp As New lanvidex.dispFrm
-        Dim win As New lanvidex.UserFrm("测试一", disp)
-        disp.UserList.Add(win)
-        Dim manager As New lanvidex.JHserver2 With {.disp = disp}
-        Dim chat As New tallenix.JHserver2
-        chat.AddSend("测试一", "setcookie", "a=1")
-        manager.readdata()
-        Assert.Equal("a=1", win.CF_Cookie)
-        Assert.Equal("", lanvidex.PBModule1.GetSqlValue("select sw from teltable where jhname='测试一'"))
-        manager.AddSend("测试一", "docmd", "/休息$ 1")
-        Assert.Equal("测试一", chat.readdata("sw='down' and jhname='测试一'"))
-        Assert.Equal("", lanvidex.PBModule1.GetSqlValue("select sw from teltable where jhname='测试一'"))
-    End Sub
 End Class

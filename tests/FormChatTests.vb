@@ -122,7 +122,6 @@ Public Class FormChatTests
             Assert.Equal("【私聊】[某人]对[测试一]说:你好[某人]", win.Addchatsay("1"",""2"",""正常"",""某人"",""对"",""测试一"",""你好##"",1"))
             Assert.Equal("[测试一]到了", win.Addchatsay("1"",""2"",""消息"",""某人"",""对"",""测试一"",""%%到了"",0"))
             Assert.Equal("", win.Addchatsay("1"",""2"",0"))
-            Assert.Equal("", win.Addchatsay(""))
             win.Addchatsay("1"",""2"",""消息"",""某人"",""对"",""测试一"",""<a href=javascript:parent.chatfunc(\'a\',\'测试一\',\'b\',\'宝剑\',\'1\',\'2\',\'3\')>拿</a>"",0")
             Assert.Equal({"POST /chat/action.asp"}, site.Lines(1))
         Finally

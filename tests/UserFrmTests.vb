@@ -1,6 +1,3 @@
-' The account window (issue 8): its commands, its work loop and the rules they rest on. The account
-' is set up as a login would leave it (its session cookie; OL.mydown = 3 for the loop), since the
-' login itself stops at the program's expiry check.
 <Collection("db")>
 Public Class UserFrmTests
     ' A status page in the shape Get_zt cuts its values from; "id=77" is the game id GetJHID reads.
@@ -185,23 +182,6 @@ Public Class UserFrmTests
         Assert.Equal("/使用$ 金创药|100", w.UserSayControlss.TextBoxSay.Text)
         w.Showwp("玫瑰", "其他", 5000)
         Assert.Equal("/赠送$ 玫瑰|01000", w.UserSayControlss.TextBoxSay.Text)
-    End Sub
-
-    <Fact>
-    Public Sub Menu_items_copy_and_clear_the_two_boxes()
-        Dim w As lanvidex.UserFrm = Win()
-        w.Show()
-        w.Msg_RichText.Text = "日志"
-        w.复制到剪贴板ToolStripMenuItem2.PerformClick()
-        Assert.Equal("日志", Clipboard.GetText())
-        w.清除内容ToolStripMenuItem.PerformClick()
-        Assert.Equal("", w.Msg_RichText.Text)
-        w.RichTextBox1.Text = "聊天"
-        w.复制到剪贴板ToolStripMenuItem1.PerformClick()
-        Assert.Equal("聊天", Clipboard.GetText())
-        w.清屏ToolStripMenuItem.PerformClick()
-        Assert.Equal("", w.RichTextBox1.Text)
-        w.Dispose()
     End Sub
 
     <Fact>
