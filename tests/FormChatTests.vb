@@ -159,4 +159,27 @@ Public Class FormChatTests
             win.Dispose()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Rooms_saved_in_another_chat_window_are_used_here()
+        Dim win As tallenix.FormChat = Chat("")
+        Dim other As New tallenix.FormChat
+        Dim f As New tallenix.FormHuifangSet With {.dongwulock = other.DongwuControl1.UserDongwuLock1}
+        tallenix.PublicModule.AddWindow(win)
+        Try
+            tallenix.PublicModule.OL.name = "测试二"
+            f.Show()
+            f.TextBox1.Text = "泡点专区"
+            f.TextBox2.Text = "江湖大厅"
+            f.Button1.PerformClick()
+            tallenix.PublicModule.OL.name = "测试一"
+            Dim link As New tallenix.JHserver2
+            link.readdata("sw='down' and jhname='测试一'")
+            Assert.Equal({"泡点专区", "江湖大厅"}, {win.DongwuControl1.UserDongwuLock1.huifang, win.DongwuControl1.UserDongwuLock1.huanfang})
+        Finally
+            tallenix.PublicModule.reMoveWindow(win)
+            other.Dispose()
+            win.Dispose()
+        End Try
+    End Sub
 End Class

@@ -42,11 +42,6 @@ Public Class ManagerTests
         link.DoCmd("测试一", "SetCookie", "a=1")
         link.DoCmd("别人", "setcookie", "b=2")
         Assert.Equal("a=1", win.CF_Cookie)
-        link.DoCmd("测试一", "chatshowwork", "")
-        Assert.True(win.OL.chatshow_work)
-        win.ShowWindow = True
-        link.DoCmd("测试一", "chatexit", "")
-        Assert.False(win.ShowWindow Or win.OL.chatshow_work)
         link.DoCmd("测试一", "getname", "")
         Assert.Equal("down", lanvidex.PBModule1.GetSqlValue("select sw from teltable where jhname='测试一' and cmd='name'"))
     End Sub
@@ -71,6 +66,51 @@ Public Class ManagerTests
         Finally
             srv.status = lanvidex.JhThreadStatus.JH_Stop
             srv.ServerStop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Status_button_shows_the_accounts_status_in_its_window()
+        TestDb.Fresh()
+        Dim site As New TestSite("<HTML><TABLE><TR><TD>门派</TD><TD align=middle bgColor=#644e49><FONT color=#ffcc00>武当</FONT></TD></TR></TABLE></HTML>")
+        Dim d As New lanvidex.dispFrm
+        d.Show()
+        Try
+            d.ButtonZt.PerformClick()
+            Dim w As lanvidex.UserFrm = d.UserList(0)
+            Assert.True(WaitFor(Function() InStr(w.RichTextBox1.Text, "门派：武当") > 0))
+            Assert.StartsWith("[测试一]的状态如下：", w.RichTextBox1.Text)
+            Assert.StartsWith("GET /chat/zhuangt.asp HTTP/1.1", site.Requests(0))
+        Finally
+            d.UserList(0).Dispose()
+            d.Close()
+            lanvidex.PBModule1.APPlication_ExitSW = False
+            site.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Says_go_to_a_chat_window_started_by_hand_until_it_exits()
+        TestDb.Fresh()
+        lanvidex.SystemSetupClass.Load_setup()
+        Dim site As New TestSite("<html></html>")
+        Dim disp As New lanvidex.dispFrm With {.Jhserver2 = New lanvidex.JHserver2}
+        Dim win As New lanvidex.UserFrm("测试一", disp)
+        disp.UserList.Add(win)
+        disp.Jhserver2.disp = disp
+        Dim chat As New tallenix.JHserver2
+        Try
+            win.CheckBox3.Checked = True
+            chat.AddSend("测试一", "chatshowwork", "")
+            disp.Jhserver2.readdata()
+            win.CmdDo("/say$ 大家&你好")
+            Assert.Equal("/说话$ 大家&你好", lanvidex.PBModule1.GetSqlValue("select dat from teltable where jhname='测试一' and cmd='docmd' and sw='down'"))
+            chat.AddSend("测试一", "chatexit", "")
+            disp.Jhserver2.readdata()
+            win.CmdDo("/say$ 大家&再见")
+            Assert.Equal({"POST /chat/talk1.asp"}, site.Lines(1))
+        Finally
+            site.Close()
         End Try
     End Sub
 End Class

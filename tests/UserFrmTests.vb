@@ -280,4 +280,23 @@ Public Class UserFrmTests
             site.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Say_box_sends_its_text_on_Enter_and_empties()
+        Dim site As New TestSite("<html></html>")
+        Dim w As lanvidex.UserFrm = Win()
+        Dim box As TextBox = w.UserSayControlss.TextBoxSay
+        Dim enter As Action = Sub() GetType(TextBox).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+        Try
+            enter()
+            box.Text = "/say$ 大家&你好"
+            enter()
+            Assert.Equal("", box.Text)
+            Assert.Equal({"POST /chat/talk1.asp"}, site.Lines(1))
+            Assert.Contains("sy=%C4%E3%BA%C3&towho=%B4%F3%BC%D2&", site.Requests(0))
+        Finally
+            w.Dispose()
+            site.Close()
+        End Try
+    End Sub
 End Class

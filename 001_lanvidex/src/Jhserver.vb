@@ -92,11 +92,10 @@ Public Class JHserver2
                         ' hlaflogin takes no action here; it only leaves the loop.
                         GoTo ret1
                     Case "chatshowwork"
-                        UserFrmWh.OL.chatshow_work = True
+                        UserFrmWh.ShowWindow = True
                         Exit For
                     Case "chatexit"
                         UserFrmWh.ShowWindow = False
-                        UserFrmWh.OL.chatshow_work = False
                         Exit For
                     Case "login"
                         UserFrmWh.LogIn5ajh(UserFrmWh.OL.pass, UserFrmWh.OL.name)

@@ -217,7 +217,8 @@ Partial Public Class UserFrm
     End Sub
 
     ''' <summary>
-    ''' Only "zt" starts real work; any other non-empty value starts a thread that does nothing.
+    ''' "zt" shows the status, "say" runs the say box's text as a typed command and clears the box;
+    ''' any other non-empty value starts a thread that does nothing.
     ''' </summary>
     Public Sub B_Worker()
         Dim dowork As String = OL.bdwork
@@ -228,6 +229,10 @@ Partial Public Class UserFrm
 
             Case "zt"
                 usethread = New Thread(New ThreadStart(AddressOf Showzt))
+            Case "say"
+                Dim sy As String = UserSayControlss.TextBoxSay.Text
+                UserSayControlss.TextBoxSay.Text = ""
+                usethread = New Thread(Sub() CmdDo(sy))
             Case Else
                 usethread = New Thread(New ThreadStart(AddressOf NullSub))
         End Select

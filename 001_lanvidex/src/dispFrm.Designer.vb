@@ -19,6 +19,7 @@ Partial Class dispFrm
         Me.ButtonLogin = New System.Windows.Forms.Button()
         Me.ButtonChat = New System.Windows.Forms.Button()
         Me.ButtonControl = New System.Windows.Forms.Button()
+        Me.ButtonZt = New System.Windows.Forms.Button()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
@@ -53,6 +54,9 @@ Partial Class dispFrm
         Me.ButtonControl.Location = New System.Drawing.Point(360, 320)
         Me.ButtonControl.Size = New System.Drawing.Size(100, 28)
         Me.ButtonControl.Text = "控制中心"
+        Me.ButtonZt.Location = New System.Drawing.Point(360, 354)
+        Me.ButtonZt.Size = New System.Drawing.Size(100, 28)
+        Me.ButtonZt.Text = "状态"
         '
         'Label3
         '
@@ -68,6 +72,7 @@ Partial Class dispFrm
         Me.Controls.Add(Me.ButtonLogin)
         Me.Controls.Add(Me.ButtonChat)
         Me.Controls.Add(Me.ButtonControl)
+        Me.Controls.Add(Me.ButtonZt)
         Me.Controls.Add(Me.Label3)
         Me.Name = "dispFrm"
         Me.Text = "我爱江湖"
@@ -83,5 +88,6 @@ Partial Class dispFrm
     Friend WithEvents ButtonLogin As System.Windows.Forms.Button
     Friend WithEvents ButtonChat As System.Windows.Forms.Button
     Friend WithEvents ButtonControl As System.Windows.Forms.Button
+    Friend WithEvents ButtonZt As System.Windows.Forms.Button
     Friend WithEvents Label3 As System.Windows.Forms.Label
 End Class

@@ -59,6 +59,15 @@ Public Class dispFrm
         th.Start()
     End Sub
 
+    ' The account's status is shown in its window.
+    Private Sub ButtonZt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonZt.Click
+        Dim win As UserFrm = SelectedUser()
+        If IsNothing(win) Then Exit Sub
+        win.Show()
+        win.OL.bdwork = "zt"
+        win.B_Worker()
+    End Sub
+
     ' The chat window is the tallenix program, started for this account.
     Private Sub ButtonChat_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonChat.Click
         Dim win As UserFrm = SelectedUser()

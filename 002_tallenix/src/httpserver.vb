@@ -81,6 +81,11 @@ Public Class JHserver2
                             FC.CmdDo(dat)
                         End If
                     Next
+                ' Another chat window saved the rooms: each window reads them again.
+                Case "ini"
+                    For Each FC As FormChat In windowlist
+                        FC.DongwuControl1.UserDongwuLock1.huifangInit()
+                    Next
             End Select
         End If
     End Sub
