@@ -219,7 +219,6 @@ Partial Class FormChat
         '
         'Button4
         '
-        Me.Button4.Enabled = False
         Me.Button4.FlatStyle = System.Windows.Forms.FlatStyle.Popup
         Me.Button4.Location = New System.Drawing.Point(701, 6)
         Me.Button4.Margin = New System.Windows.Forms.Padding(4)
@@ -299,8 +298,8 @@ Partial Class FormChat
         Me.PanelWeb.Controls.Add(Me.UserScriptCtr1)
         Me.PanelWeb.Controls.Add(Me.ShowMessControl1)
         Me.PanelWeb.Controls.Add(Me.NpCcontrol1)
-        Me.PanelWeb.Controls.Add(Me.webbe)
         Me.PanelWeb.Controls.Add(Me.MyZTControl1)
+        Me.PanelWeb.Controls.Add(Me.webbe)
         Me.PanelWeb.Location = New System.Drawing.Point(4, 4)
         Me.PanelWeb.Margin = New System.Windows.Forms.Padding(4)
         Me.PanelWeb.Name = "PanelWeb"

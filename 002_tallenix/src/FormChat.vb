@@ -80,7 +80,7 @@ Partial Public Class FormChat
             e.Cancel = True
             Exit Sub
         End If
-        FormICO.MenuItem_remove(Me)
+        If Not e.Cancel Then FormICO.MenuItem_remove(Me)
     End Sub
 
 
@@ -110,6 +110,7 @@ Partial Public Class FormChat
 
             MyZTControl1.formchat = Me
             MyZTControl1.Visible = False
+            Panel3.Visible = True
             '初始化Combo1聊天方式
             Dim str As String = ini_r_w("", "jhchat_act_name_list", "", "", 0)    '交互内容
             Dim arr() As String = Split(str, ",")
