@@ -159,4 +159,143 @@ Public Class FormChatTests
             win.Dispose()
         End Try
     End Sub
+
+    ' The chat window as FormIco_Load opens it: named "chat", in the menu of its FormIco, shown.
+    Private Function ChatWindow() As tallenix.FormChat
+        Dim win As tallenix.FormChat = Chat("")
+        win.WindowName = "chat"
+        win.FormICO = New tallenix.FormIco
+        win.FormICO.addnewmenu(win)
+        win.Show()
+        Return win
+    End Function
+
+    <Fact>
+    Public Sub A_command_typed_in_the_bars_box_goes_to_the_chosen_target()
+        Dim win As tallenix.FormChat = ChatWindow()
+        Dim site As New TestSite
+        Try
+            win.MyZTControl1.ZtShow()
+            win.MyZTControl1.TextBox1.Text = "/说话$ %%&你好"
+            win.MyZTControl1.Button1.PerformClick()
+            Assert.Equal("不能对大家操作", win.ShowMessControl1.Label1.Text)
+            win.ComboBox1.Text = "bob"
+            win.MyZTControl1.Button1.PerformClick()
+            Assert.Equal({"POST /chat/talk1.asp"}, site.Lines(1))
+            Assert.Contains("sy=%C4%E3%BA%C3&towho=bob&", site.Requests(0))
+        Finally
+            win.MyZTControl1.runstate = False
+            site.Close()
+            win.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Saying_from_the_bar_needs_words_and_goes_through_the_background_when_ticked()
+        Dim win As tallenix.FormChat = ChatWindow()
+        Dim site As New TestSite
+        Try
+            win.Button7.PerformClick()
+            Assert.Equal("发言内容不能为空！", win.LabelMsg.Text)
+            win.ComboBox1.Text = "bob"
+            win.ComboBox3.Text = "hi"
+            win.CheckBoxBGsend.Checked = True
+            win.Button7.PerformClick()
+            Assert.Equal({"POST /chat/talk1.asp"}, site.Lines(1))
+            win.CheckBoxBGsend.Checked = False
+            Assert.Contains("sy=hi&towho=bob&", site.Requests(0))
+        Finally
+            site.Close()
+            win.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub The_bars_pinming_and_qinggong_buttons_send_their_training()
+        Dim win As tallenix.FormChat = ChatWindow()
+        Dim site As New TestSite
+        Try
+            win.Button8.PerformClick()
+            site.Lines(1)
+            win.Button9.PerformClick()
+            Assert.Equal({"POST /chat/lg.asp", "POST /chat/lg.asp"}, site.Lines(2))
+            Assert.EndsWith("bhfs=%C6%B4%C3%FC&Submit=%CC%E1%BD%BB", site.Requests(0))
+            Assert.EndsWith("bhfs=%C7%E1%B9%A6&Submit=%CC%E1%BD%BB", site.Requests(1))
+        Finally
+            site.Close()
+            win.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Double_clicking_the_bar_opens_the_fight_bar_whose_buttons_send()
+        Dim win As tallenix.FormChat = ChatWindow()
+        Dim site As New TestSite
+        Try
+            Assert.True(win.Panel3.Visible)
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(win.Panel3, {EventArgs.Empty})
+            Assert.True(win.pkcontrol.Visible)
+            win.pkcontrol.Button12.PerformClick()
+            Assert.Equal({"POST /chat/talk1.asp"}, site.Lines(1))
+            Assert.Contains("sy=%2F%CA%B9%D3%C3%24+%BC%AB%C6%B7%C1%E9%D6%A5%B2%DD%7C100&", site.Requests(0))
+        Finally
+            site.Close()
+            win.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub The_animal_tab_and_the_NPC_panel_open_from_the_bar()
+        Dim win As tallenix.FormChat = ChatWindow()
+        Try
+            win.Button5.PerformClick()
+            Assert.True(win.DongwuControl1.Visible)
+            win.Button6.PerformClick()
+            Assert.True(win.NpCcontrol1.Visible)
+        Finally
+            win.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Hotkey_opens_the_editor_whose_texts_survive_a_restart()
+        Dim win As tallenix.FormChat = ChatWindow()
+        win.Button4.PerformClick()
+        Assert.True(win.UserScriptCtr1.Visible)
+        win.UserScriptCtr1.HostKey_ActValue1.Text = "/攻击$ 如果有来生"
+        win.UserScriptCtr1.ButtonSave.PerformClick()
+        win.Dispose()
+        tallenix.SystemSetupClass.Load_setup()
+        Dim again As New tallenix.FormChat With {.WindowName = "chat"}
+        again.Show()
+        Assert.Equal("/攻击$ 如果有来生", again.UserScriptCtr1.HostKey_ActValue1.Text)
+        again.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub The_status_panel_shows_above_the_browser()
+        Dim win As tallenix.FormChat = ChatWindow()
+        Dim site As New TestSite
+        Try
+            win.MyZTControl1.ZtShow()
+            Dim p As Drawing.Point = win.MyZTControl1.Location + New Drawing.Size(300, 180)
+            Assert.Same(win.MyZTControl1, win.PanelWeb.GetChildAtPoint(p, GetChildAtPointSkip.Invisible))
+        Finally
+            win.MyZTControl1.runstate = False
+            site.Close()
+            win.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub A_declined_close_keeps_the_window_in_the_menu()
+        Dim win As tallenix.FormChat = ChatWindow()
+        Try
+            Assert.Equal("确定在关闭聊天窗口吗?", MsgBoxOf(AddressOf win.Close))
+            Assert.True(win.Visible)
+            Assert.Equal(1, win.FormICO.MenuWindows.DropDownItems.Count)
+        Finally
+            win.Dispose()
+        End Try
+    End Sub
 End Class
