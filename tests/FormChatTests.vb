@@ -159,4 +159,83 @@ Public Class FormChatTests
             win.Dispose()
         End Try
     End Sub
+
+    ' The chat window as the main form shows it, the focus in it; its hotkeys are read at load.
+    Private Function Shown() As tallenix.FormChat
+        Dim win As tallenix.FormChat = Chat("")
+        win.WindowName = "chat"
+        tallenix.PublicModule.ini_r_w("", "测试一_HostKey_ActValue1", "", "/say$ bob&hello", 1)
+        tallenix.PublicModule.ini_r_w("", "测试一_HostKey_Use1", "", "True", 1)
+        tallenix.PublicModule.ini_r_w("", "测试一_HostKey_ActValue3", "", "/nodollar", 1)
+        tallenix.PublicModule.ini_r_w("", "测试一_HostKey_Use3", "", "True", 1)
+        win.Show()
+        win.webbe.Focus()
+        Return win
+    End Function
+
+    ' A key as the keyboard hook reports it to the chat window.
+    Private Sub Key(ByVal win As tallenix.FormChat, ByVal k As Keys, Optional ByVal msg As Integer = &H100)
+        win.UserScriptCtr1.MyKeyBoardHook.PreFilterMessage(Message.Create(win.Handle, msg, New IntPtr(k), IntPtr.Zero))
+    End Sub
+
+    <Fact>
+    Public Sub Left_Alt_and_a_ticked_hotkeys_key_send_its_command()
+        Dim win As tallenix.FormChat = Shown()
+        Dim site As New TestSite
+        Try
+            Key(win, Keys.Menu, &H104)
+            Key(win, Keys.A, &H104)
+            Key(win, Keys.S, &H104)
+            Key(win, Keys.Q, &H104)
+            Assert.Equal({"POST /chat/talk1.asp"}, site.Lines(1))
+            Assert.Contains("sy=hello&towho=bob&", site.Requests(0))
+            Assert.False(WaitFor(Function() site.Requests.Count > 1, 1))
+        Finally
+            win.UserScriptCtr1.StopHootkey()
+            site.Close()
+            win.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub F_keys_send_the_animal_tabs_box_and_an_empty_box_nothing()
+        Dim win As tallenix.FormChat = Shown()
+        Dim site As New TestSite
+        Try
+            win.DongwuControl1.TextBox1.Text = "/say$ bob&f1"
+            Key(win, Keys.F2)
+            Key(win, Keys.F1)
+            Assert.Equal({"POST /chat/talk1.asp"}, site.Lines(1))
+            Assert.Contains("sy=f1&towho=bob&", site.Requests(0))
+            Assert.False(WaitFor(Function() site.Requests.Count > 1, 1))
+        Finally
+            win.UserScriptCtr1.StopHootkey()
+            site.Close()
+            win.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub A_key_pressed_while_the_main_form_has_the_focus_sends_nothing()
+        TestDb.Fresh()
+        tallenix.StartModule.Start("测试一")
+        ' The chat page it opens starts no poll of its own that would outlive the test.
+        tallenix.PublicModule.ini_r_w("", "sjjh_nogetttnew", "", "false", 1)
+        Dim site As New TestSite
+        Dim ico As New tallenix.FormIco
+        ico.Show()
+        Dim win As tallenix.FormChat = ico.MenuWindows.DropDownItems(0).Tag
+        Try
+            win.DongwuControl1.TextBox1.Text = "/say$ bob&f1"
+            Key(win, Keys.F1)
+            Assert.False(WaitFor(Function() site.Requests.Exists(Function(r) r.Contains("talk1.asp")), 2))
+        Finally
+            ico.jhserver.Runing = False
+            tallenix.PublicModule.reMoveWindow(win)
+            win.UserScriptCtr1.StopHootkey()
+            site.Close()
+            win.Dispose()
+            ico.Dispose()
+        End Try
+    End Sub
 End Class

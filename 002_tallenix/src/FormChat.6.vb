@@ -10,8 +10,6 @@ Partial Public Class FormChat
     Dim QCT_Leve() As Long
     Dim QCT_Html As String
 
-    Private Declare Function GetForegroundWindow Lib "user32" () As IntPtr
-
     Private Sub ButtonGetHtml_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonGetHtml.Click
         Try
             Dim hd As mshtml.IHTMLDocument2

@@ -34,16 +34,11 @@ Namespace Global.uWindows
                 If key = System.Windows.Forms.Keys.Menu Then key = System.Windows.Forms.Keys.LMenu
                 key = key Or System.Windows.Forms.Control.ModifierKeys
                 Dim e As New System.Windows.Forms.KeyEventArgs(key)
-                ' A handler that reaches a Windows-only call (user32, wininet) fails here; the key
-                ' still goes on to its window rather than ending the program.
-                Try
-                    If m.Msg = WM_KEYDOWN Or m.Msg = WM_SYSKEYDOWN Then
-                        RaiseEvent KeyDown(Me, e)
-                    Else
-                        RaiseEvent KeyUp(Me, e)
-                    End If
-                Catch ex As Exception When TypeOf ex Is EntryPointNotFoundException Or TypeOf ex Is DllNotFoundException
-                End Try
+                If m.Msg = WM_KEYDOWN Or m.Msg = WM_SYSKEYDOWN Then
+                    RaiseEvent KeyDown(Me, e)
+                Else
+                    RaiseEvent KeyUp(Me, e)
+                End If
             End If
             Return False
         End Function
