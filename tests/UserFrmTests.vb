@@ -280,4 +280,54 @@ Public Class UserFrmTests
             site.Close()
         End Try
     End Sub
+
+    ' A farm page as the site lists it: 25 slots "id,name,growth,actid", the first ripe and two
+    ' asking for an action, then the seeds in store.
+    Private Shared Function Farm() As String
+        Dim s As String = "<script>var hua='0,玫瑰,100,0|1,牡丹,60,2|2,兰花,30,5|"
+        For i As Integer = 3 To 24
+            s &= i & ",,0,0|"
+        Next
+        Return s & "';</script>种子：20粒<input type=hidden name=flowerid value=-1>"
+    End Function
+
+    <Fact>
+    Public Sub Garden_command_reads_the_garden_and_gives_each_slot_its_action()
+        Dim r = Requests(Farm(), Sub(w) w.CmdDo("/种花$"))
+        Assert.Equal(3, r.Count)
+        Assert.StartsWith("POST /garden/hua.asp HTTP/1.1", r(0))
+        Assert.EndsWith("actid=-1&flowerid=-1", r(0))
+        Assert.EndsWith("actid=2&flowerid=1", r(1))
+        Assert.EndsWith("actid=5&flowerid=2", r(2))
+    End Sub
+
+    <Fact>
+    Public Sub Pig_command_gives_the_first_slot_asking_its_action()
+        Dim r = Requests(Farm(), Sub(w) w.CmdDo("/养猪$"))
+        Assert.Equal(2, r.Count)
+        Assert.StartsWith("POST /pig/hua.asp HTTP/1.1", r(1))
+        Assert.EndsWith("actid=2&flowerid=1", r(1))
+    End Sub
+
+    <Fact>
+    Public Sub Herb_command_reads_the_herb_garden_and_passes_the_short_last_slot()
+        Dim shown As String = Nothing
+        Dim r = Requests(Farm(), Sub(w) shown = MsgBoxOf(Sub() w.CmdDo("/种药$")))
+        Assert.Equal("", shown)
+        Assert.Equal(3, r.Count)
+        Assert.StartsWith("POST /yao/hua.asp HTTP/1.1", r(0))
+        Assert.EndsWith("actid=2&flowerid=1", r(1))
+        Assert.EndsWith("actid=5&flowerid=2", r(2))
+    End Sub
+
+    <Fact>
+    Public Sub Timed_garden_round_harvests_buys_seeds_when_short_and_sows()
+        Dim r = Requests(Farm(), Sub(w) w.ZhongHua())
+        Assert.Equal(4, r.Count)
+        Assert.EndsWith("actid=10&flowerid=-1", r(1))
+        Assert.StartsWith(Say, r(2))
+        Assert.Contains("sy=%2F%C2%F2%BB%A8%D6%D6%D7%D3%24&", r(2))
+        Assert.StartsWith("POST /garden/hua.asp HTTP/1.1", r(3))
+        Assert.EndsWith("actid=12&flowerid=-1", r(3))
+    End Sub
 End Class

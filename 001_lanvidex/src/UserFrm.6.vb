@@ -212,7 +212,7 @@ Partial Public Class UserFrm
         Dim slots() As String = mychat.GetHua(html)
         For i As Long = 0 To UBound(slots)
             Dim f() As String = Split(slots(i), ",")
-            If UBound(f) = 3 AndAlso Val(f(3)) > 0 And Val(f(3)) < 6 Then
+            If UBound(f) = 3 AndAlso Val(f(3)) > 0 AndAlso Val(f(3)) < 6 Then
                 SockExe2(url, GetINI("jh_yaomethon", ""), Replace(Replace(data, "%actid%", Val(f(3))), "%flowerid%", i), "Referer: http://%host%" & page, "", 10)
                 delay(1000)
             End If

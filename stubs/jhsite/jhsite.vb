@@ -1,6 +1,6 @@
 ' Stands in for the game's web site: a plain HTTP server on 127.0.0.1 that answers the pages the
 ' two programs read, in the shape they cut values from. No game rules are played out; the only
-' state is the chat lines it was sent, kept in memory.
+' state is the chat lines it was sent and the names of the players who came, kept in memory.
 ' Start: LANG=zh_CN.GBK mono bin/jhsite.exe [port]   (port defaults to 8088, the sjjh_port setting)
 Module jhsite
 
@@ -13,6 +13,8 @@ Module jhsite
     ' How many kept lines each cookie has already been given by xajhttnew.asp.
     Private seen As New Dictionary(Of String, Integer)
     Private rooms() As String = {"江湖大厅", "泡点专区"}
+    ' The players online: the names in the cookies that came, in the order they first came.
+    Private online As New List(Of String)
     Private rnd As New Random
 
     Sub Main(ByVal args() As String)
@@ -85,6 +87,9 @@ Module jhsite
                 path = Left(target, InStr(target, "?") - 1)
                 query = Mid(target, InStr(target, "?") + 1)
             End If
+            SyncLock lk
+                If Who(cookie) <> "游客" And Not online.Contains(Who(cookie)) Then online.Add(Who(cookie))
+            End SyncLock
             Log(Format(Now, "HH:mm:ss") & " " & method & " " & target & " | Cookie: " & cookie & " | Body: " & body)
             If InStr(query & body, "%") > 0 Then Log("    decoded: " & UrlDecode(query & " " & body))
 
@@ -134,6 +139,20 @@ Module jhsite
                     "<frame name=talk src=talk1.asp></frameset></html>"
             Case "/chat/zhuangt.asp"
                 Return Zhuangt()
+            Case "/chat/zt.asp"
+                ' The values of zhuangt.asp, in the script block the status panel cuts them from.
+                Return "<html><body><script Language=Javascript>var jh_tl,jh_tlj,jh_nl,jh_nlj,jh_wg,jh_wgj,jh_fy,jh_fyj,jh_gj,jh_gjj;" & _
+                    "jh_tl=500;jh_tlj=600;jh_nl=800;jh_nlj=1000;jh_wg=120;jh_wgj=200;jh_fy=40;jh_fyj=100;jh_gj=30;jh_gjj=100;</script></body></html>"
+            Case "/chat/online.asp"
+                Dim s As New StringBuilder("<html><body>" & vbCrLf)
+                SyncLock lk
+                    For Each n As String In online
+                        s.Append("<a href=javascript:{parent.sw('(" & JsEsc(n) & ")')}>" & n & "</a><br>" & vbCrLf)
+                    Next
+                End SyncLock
+                Return s.ToString() & "</body></html>"
+            Case "/garden/hua.asp", "/pig/hua.asp", "/yao/hua.asp"
+                Return Farm(path, f)
             Case "/chat/talk1.asp"
                 Return ChatPost(f, cookie)
             Case "/chat/xajhttnew.asp"
@@ -171,6 +190,22 @@ Module jhsite
         s.Append("<TR><TD colspan=2><font color=#ffffff><FONT color=#ffcc00>状态攻击：30/100</FONT></font></TD></TR>" & vbCrLf)
         s.Append("<TR><TD colspan=2><font color=#ffffff><FONT color=#ffcc00>状态防御：40/100</FONT></font></TD></TR>" & vbCrLf)
         Return s.ToString() & "</TABLE>版权所有：江湖</BODY></HTML>"
+    End Function
+
+    ' The garden, pig and herb pages: 25 slots in the script variable hua, each "id,name,growth,actid"
+    ' with "|" after it (the first ripe, two asking for an action), then the seeds in store. An
+    ' action posted (actid other than -1) is logged and answered with the page.
+    Function Farm(ByVal path As String, ByVal f As Dictionary(Of String, String)) As String
+        Dim act As String = Fld(f, "actid")
+        If act <> "" And act <> "-1" Then Log("    " & path & ": action " & act & " on slot " & Fld(f, "flowerid") & " accepted")
+        Dim names() As String = Split(IIf(path = "/pig/hua.asp", "黑猪,白猪,花猪", IIf(path = "/yao/hua.asp", "人参,灵芝,雪莲", "玫瑰,牡丹,兰花")), ",")
+        Dim growth() As Integer = {100, 60, 30}, acts() As Integer = {0, 2, 5}
+        Dim s As New StringBuilder("<html><body><script>var hua='")
+        For i As Integer = 0 To 24
+            If i < 3 Then s.Append(i & "," & names(i) & "," & growth(i) & "," & acts(i) & "|") Else s.Append(i & ",,0,0|")
+        Next
+        Return s.ToString() & "';</script>" & vbCrLf & "种子：20粒" & vbCrLf & _
+            "<form method=post><input type=hidden name=actid value=-1><input type=hidden name=flowerid value=-1></form></body></html>"
     End Function
 
     ' Keeps the posted line and answers it as one parent.sh record.
@@ -226,8 +261,8 @@ Module jhsite
 
     Function Fld(ByVal f As Dictionary(Of String, String), ByVal k As String) As String
         Dim v As String = ""
-        f.TryGetValue(k, v)
-        Return v
+        If f.TryGetValue(k, v) Then Return v
+        Return ""
     End Function
 
     Function ParseForm(ByVal s As String) As Dictionary(Of String, String)
