@@ -205,4 +205,4 @@ INSERT INTO sjjh_system (sname, svalue, stype, readme) VALUES
   ('dongwu_control_hotkey_textbox22', '', 0, 'animal hotkey 22'),
   ('dongwu_control_hotkey_textbox23', '', 0, 'animal hotkey 23'),
   ('dongwu_control_hotkey_textbox24', '', 0, 'animal hotkey 24'),
-  ('dongwu_control_hotkey_textbox25', '', 0, 'animal hotkey 25');
+  ('dongwu_control_hotkey_textbox25', '/chat/zhuangt.asp?name=', 0, 'animal: HP page, the name appended');
