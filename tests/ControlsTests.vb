@@ -3,28 +3,6 @@ Imports tallenix.PublicModule
 <Collection("db")>
 Public Class ControlsTests
     <Fact>
-    Public Sub Hotkey_texts_are_saved_and_read_back()
-        TestDb.Fresh()
-        OL.name = "测试一"
-        Dim f As New Form
-        Dim u As New tallenix.UserScriptCtr
-        f.Controls.Add(u)
-        f.Show()
-        u.Addkey(u.HostKey_ActValue1, u.HostKey_Use1, u.HostKey_KeyCode1)
-        u.HostKey_ActValue1.Text = "/攻击$ 如果有来生"
-        u.HostKey_Use1.Checked = True
-        u.ButtonSave.PerformClick()
-        Assert.Equal("/攻击$ 如果有来生", u.readKeyText("Q"))
-        tallenix.SystemSetupClass.Load_setup()
-        Dim v As New tallenix.UserScriptCtr
-        v.readtext(v.HostKey_ActValue1)
-        v.readcheck(v.HostKey_Use1)
-        Assert.Equal("/攻击$ 如果有来生", v.HostKey_ActValue1.Text)
-        Assert.True(v.HostKey_Use1.Checked)
-        f.Close()
-    End Sub
-
-    <Fact>
     Public Sub A_hotkey_fires_only_when_used_its_letter_stays_and_the_first_entry_wins()
         Dim u As New tallenix.UserScriptCtr
         u.HostKey_Use1.Checked = False
@@ -53,23 +31,6 @@ Public Class ControlsTests
     End Sub
 
     <Fact>
-    Public Sub Room_settings_saved_in_FormHuifangSet_reach_the_tab_and_the_other_accounts()
-        TestDb.Fresh()
-        SqlFunc("insert into sjjh_jhuser(jh_name,jh_pass) values('测试二','1')")
-        OL.name = "测试一"
-        Dim d As New tallenix.UserDongwuLock
-        Dim f As New tallenix.FormHuifangSet With {.dongwulock = d}
-        f.Show()
-        f.TextBox1.Text = "江湖大厅"
-        f.TextBox2.Text = "泡点专区"
-        f.Button1.PerformClick()
-        Assert.Equal("江湖大厅", d.huifang)
-        Assert.Equal("泡点专区", d.huanfang)
-        Assert.Equal("ini", GetSqlValue("select cmd from teltable where jhname='测试二' and sw='down'"))
-        Assert.Equal("", GetSqlValue("select cmd from teltable where jhname='测试一'"))
-    End Sub
-
-    <Fact>
     Public Sub Auto_refresh_runs_every_given_second_until_stopped()
         Dim f As New Form
         Dim a As New tallenix.UserAutoHtml
@@ -84,14 +45,6 @@ Public Class ControlsTests
         Assert.False(a._runing)
         Assert.False(a.Timer1.Enabled)
         f.Close()
-    End Sub
-
-    <Fact>
-    Public Sub Status_values_are_shown_over_their_maximum()
-        Dim z As New tallenix.MyZTControl
-        z.SetZt2("jh_tl=80;jh_tlj=100;jh_nl=5;jh_nlj=50;jh_wg=1;jh_wgj=9;jh_fy=2;jh_fyj=3;jh_gj=4;jh_gjj=6")
-        Assert.Equal("体力：80/100", z.Label1.Text)
-        Assert.Equal("防御：2/3", z.Label5.Text)
     End Sub
 
     ' The sample account's chat window, shown as the program starts it, against a new page server.

@@ -162,6 +162,7 @@ Public Class FormChatTests
     <Fact>
     Public Sub Rooms_saved_in_another_chat_window_are_used_here()
         Dim win As tallenix.FormChat = Chat("")
+        tallenix.PublicModule.SqlFunc("insert into sjjh_jhuser(jh_name,jh_pass) values('测试二','1')")
         Dim other As New tallenix.FormChat
         Dim f As New tallenix.FormHuifangSet With {.dongwulock = other.DongwuControl1.UserDongwuLock1}
         tallenix.PublicModule.AddWindow(win)
@@ -175,6 +176,8 @@ Public Class FormChatTests
             Dim link As New tallenix.JHserver2
             link.readdata("sw='down' and jhname='测试一'")
             Assert.Equal({"泡点专区", "江湖大厅"}, {win.DongwuControl1.UserDongwuLock1.huifang, win.DongwuControl1.UserDongwuLock1.huanfang})
+            Assert.Equal("泡点专区", other.DongwuControl1.UserDongwuLock1.huifang)
+            Assert.Equal("", tallenix.PublicModule.GetSqlValue("select cmd from teltable where jhname='测试二'"))
         Finally
             tallenix.PublicModule.reMoveWindow(win)
             other.Dispose()
@@ -285,12 +288,33 @@ Public Class FormChatTests
         win.Button4.PerformClick()
         Assert.True(win.UserScriptCtr1.Visible)
         win.UserScriptCtr1.HostKey_ActValue1.Text = "/攻击$ 如果有来生"
+        win.UserScriptCtr1.HostKey_Use1.Checked = True
         win.UserScriptCtr1.ButtonSave.PerformClick()
         win.Dispose()
         tallenix.SystemSetupClass.Load_setup()
         Dim again As New tallenix.FormChat With {.WindowName = "chat"}
         again.Show()
         Assert.Equal("/攻击$ 如果有来生", again.UserScriptCtr1.HostKey_ActValue1.Text)
+        Assert.True(again.UserScriptCtr1.HostKey_Use1.Checked)
+        again.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub Names_entered_in_the_bars_target_box_and_one_deleted_leave_the_other_after_a_restart()
+        Dim win As tallenix.FormChat = ChatWindow()
+        Dim keyDown As Reflection.MethodInfo = GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each typed As Object() In {New Object() {"张三", Keys.Enter}, New Object() {"李四", Keys.Enter}, New Object() {"张三", Keys.Delete}}
+            win.ComboBox1.Text = typed(0)
+            keyDown.Invoke(win.ComboBox1, {New KeyEventArgs(typed(1))})
+        Next
+        Assert.Equal({"李四"}, win.UserScriptCtr1.ComboBoxTowho.Items.Cast(Of String)())
+        win.Dispose()
+        Assert.Equal("李四,", tallenix.PublicModule.GetSqlValue("select svalue from sjjh_system where sname='jhchat_act_name_list'"))
+        tallenix.SystemSetupClass.Load_setup()
+        Dim again As New tallenix.FormChat With {.WindowName = "chat"}
+        again.Show()
+        Assert.Equal({"大家", "李四"}, again.ComboBox1.Items.Cast(Of String)())
+        Assert.Equal({"李四"}, again.UserScriptCtr1.ComboBoxTowho.Items.Cast(Of String)())
         again.Dispose()
     End Sub
 

@@ -96,6 +96,7 @@ Public Class JHserver2
                         Exit For
                     Case "chatexit"
                         UserFrmWh.ShowWindow = False
+                        UserFrmWh.OL.chatshow_work = False
                         Exit For
                     Case "login"
                         UserFrmWh.LogIn5ajh(UserFrmWh.OL.pass, UserFrmWh.OL.name)

@@ -333,10 +333,7 @@ Partial Public Class FormChat
                         If ComboBox1.Items(i) = str2 Then
                             ComboBox1.Items.RemoveAt(i)
                             Try
-                                ' This removes the same index from ComboBoxTowho, which assumes
-                                ' both lists hold the same items in the same order. A mismatch is
-                                ' ignored here.
-                                Me.UserScriptCtr1.ComboBoxTowho.Items.RemoveAt(i)
+                                Me.UserScriptCtr1.ComboBoxTowho.Items.Remove(str2)
                             Catch ex As Exception
 
                             End Try
@@ -345,7 +342,9 @@ Partial Public Class FormChat
                     Next
                     str_Towho = ""
                     For i = 0 To ComboBox1.Items.Count - 1
-                        str_Towho = str_Towho & ComboBox1.Items(i) & ","
+                        If ComboBox1.Items(i) <> "大家" Then
+                            str_Towho = str_Towho & ComboBox1.Items(i) & ","
+                        End If
                     Next
                     ini_r_w("", "jhchat_act_name_list", , str_Towho, 1)
                 Catch ex As Exception
