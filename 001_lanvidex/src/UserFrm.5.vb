@@ -309,7 +309,8 @@ Partial Public Class UserFrm
 
     ''' <summary>
     ''' Input under 2 characters gives "". With no space, or a space in first place, everything
-    ''' after the first character is returned.
+    ''' after the first character is returned; otherwise the text between the first character and
+    ''' the space, so "/ab cd" gives "ab".
     ''' </summary>
     Private Function Ctrl_Get_Cmd(ByVal sy As String) As String
         Ctrl_Get_Cmd = ""
@@ -319,7 +320,7 @@ Partial Public Class UserFrm
         If i <= 1 Then
             Ctrl_Get_Cmd = Mid(sy, 2, Len(sy) - 1)
         Else
-            Ctrl_Get_Cmd = Trim(Mid(sy, 2, i))
+            Ctrl_Get_Cmd = Trim(Mid(sy, 2, i - 2))
         End If
     End Function
 
