@@ -15,7 +15,7 @@ Partial Public Class UserFrm
         Dim cont As String = ""
         Dim reqf As String
         Dim reString As String
-        reqf = "name=" & URLEncode(Trim(OL.name)) & "&" & "pass=" & Trim(OL.pass) & "&" & "submit=" & URLEncode("解除定身")
+        reqf = "name=" & URLEncode(Trim(OL.name)) & "&" & "pass=" & URLEncode(Trim(OL.pass)) & "&" & "submit=" & URLEncode("解除定身")
         reString = SockExe2("/YAMEN/cldsok.asp", "POST", reqf, "http://%host%/yamen/clds.htm", "<script Language=Javascript>alert('提示##</script>##", 5)
         If InStr(reString, "<script Language=Javascript>alert('", CompareMethod.Text) > 0 Then
             Show_alertMess(reString)
@@ -48,18 +48,25 @@ Partial Public Class UserFrm
         " order by ff_id", Scn)
         ' Parameterized, so names with quotes cannot break the SQL; Nothing is sent as "".
         Sda.Parameters.AddWithValue("?", If(sname, ""))
-        Dim sdr As OleDbDataReader = Sda.ExecuteReader()
+        Dim sdr As OleDbDataReader = Nothing
         Dim issucc As Boolean = False
-        If sdr.HasRows Then
-            ' Steps run in ff_id order; ff_succ and ff_fail are read but not passed on.
-            While sdr.Read
-                SockExe2(sdr(0), sdr(1), sdr(2), sdr(3), sdr(4), sdr(5))
-            End While
-        End If
-        sdr.Close()
-        sdr = Nothing
-        Scn.Close()
-        Scn.Dispose()
+        Try
+            sdr = Sda.ExecuteReader()
+            If sdr.HasRows Then
+                ' Steps run in ff_id order; ff_succ and ff_fail are read but not passed on. True
+                ' once the named function's steps have all been sent.
+                While sdr.Read
+                    SockExe2(sdr(0), sdr(1), sdr(2), sdr(3), sdr(4), sdr(5))
+                End While
+                issucc = True
+            End If
+        Finally
+            If sdr IsNot Nothing Then sdr.Close()
+            sdr = Nothing
+            Scn.Close()
+            Scn.Dispose()
+        End Try
+        Return issucc
     End Function
     '*****保存真气****  
     Sub JobSave(ByVal job As String)
@@ -156,8 +163,7 @@ Partial Public Class UserFrm
             If V3 < 0 And SayTmp <> "职业" And SayTmp <> "宝物" Then
                 V3 = 0
             End If
-            ' A missing "{" or "}" makes Mid throw. The outer Catch then swallows it, so no error
-            ' text is shown.
+            ' A missing "}" makes Mid throw. The outer Catch then reports it as a wrong command.
             c1 = InStr(Sy, "{")
             c2 = InStr(Sy, "}")
             ALL = Mid(Sy, c1 + 1, c2 - c1 - 1)
@@ -208,7 +214,7 @@ Partial Public Class UserFrm
             End If
             Exit Sub
         Catch xw As Exception
-
+            GoTo Exit1
         End Try
         Exit Sub
 
