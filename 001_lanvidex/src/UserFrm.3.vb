@@ -2,6 +2,7 @@ Partial Public Class UserFrm
     Inherits System.Windows.Forms.Form
 
     Public Me_is_load As Boolean
+    Private TextMsg_lock As New Object
     Friend WithEvents Msg_RichText As System.Windows.Forms.RichTextBox
 
 
@@ -322,7 +323,7 @@ Partial Public Class UserFrm
         If Me_is_load Then
             Me.Invoke(New WriteToTextMsg(AddressOf WriteToTextMsg2), str)
         Else
-            SyncLock OL.TextMsg
+            SyncLock TextMsg_lock
                 If Len(OL.TextMsg) > 30000 Then OL.TextMsg = ""
                 OL.TextMsg = OL.TextMsg + str
             End SyncLock

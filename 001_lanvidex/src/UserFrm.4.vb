@@ -158,13 +158,13 @@ Partial Public Class UserFrm
             ' Link markup around either name is reduced to "[name]" before the "##" and "%%"
             ' placeholders are filled in.
             fntcolor = "<a href=javascript:parent.sw(\'[" & sayer(3) & "]\'); target=talk>" & sayer(3) & "</a>"
-            fntedit = Replace(fntedit, fntcolor, "[" & sayer(3) & "]")
+            fntedit = Replace(fntedit, fntcolor, "[" & sayer(3) & "]", 1, -1, CompareMethod.Text)
             fntcolor = "<a href=javascript:parent.sw(\'[" & sayer(3) & "]\');>" & sayer(3) & "</a>"
-            fntedit = Replace(fntedit, fntcolor, "[" & sayer(3) & "]")
+            fntedit = Replace(fntedit, fntcolor, "[" & sayer(3) & "]", 1, -1, CompareMethod.Text)
             fntcolor = "<a href=javascript:parent.sw(\'[" & sayer(5) & "]\'); target=talk>" & sayer(5) & "</a>"
-            fntedit = Replace(fntedit, fntcolor, "[" & sayer(5) & "]")
+            fntedit = Replace(fntedit, fntcolor, "[" & sayer(5) & "]", 1, -1, CompareMethod.Text)
             fntcolor = "<a href=javascript:parent.sw(\'[" & sayer(5) & "]\');>" & sayer(5) & "</a>"
-            fntedit = Replace(fntedit, fntcolor, "[" & sayer(5) & "]")
+            fntedit = Replace(fntedit, fntcolor, "[" & sayer(5) & "]", 1, -1, CompareMethod.Text)
             fntedit = Replace(fntedit, "##", "[" & sayer(3) & "]")
             fntedit = Replace(fntedit, "%%", "[" & sayer(5) & "]")
 
@@ -200,13 +200,14 @@ Partial Public Class UserFrm
 
     ''' <summary>
     ''' Returns the text between "&lt;font class=t&gt;(" and the next ")". For example, "&lt;font
-    ''' class=t&gt;(abc)" gives "abc". It returns "" when no ")" follows.
+    ''' class=t&gt;(abc)" gives "abc". It returns "" when the marker is absent or no ")" follows.
     ''' </summary>
     Public Function Gettime_html(ByVal htm As String) As String
         Dim wtmp As String, spos As Long, epos As Long
         Gettime_html = ""
         wtmp = ""
         spos = InStr(htm, "<font class=t>(", CompareMethod.Text)
+        If spos <= 0 Then Exit Function
         spos = spos + Len("<font class=t>(")
         ' A marker at the very end leaves nothing to read.
         If spos < Len(htm) Then

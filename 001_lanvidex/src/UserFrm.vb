@@ -424,9 +424,7 @@ Partial Public Class UserFrm
             If pend > 0 Then
                 Try
                     pstart = pstart + Len("alert('")
-                    ' The length stops three characters before "');", so those three characters
-                    ' are cut from the message.
-                    sstr = "【消息】" & Mid(msg, pstart, pend - pstart - 3)
+                    sstr = "【消息】" & Mid(msg, pstart, pend - pstart)
                     If OL.Says_show Then
                         ' Invoke moves the text onto the UI thread. It is skipped if the form
                         ' handle does not exist yet, and any error is ignored.
