@@ -57,6 +57,37 @@ Public Class RequestTests
             win.SockExe2("/chat/gz.asp", "GET", "", "", "", 5)
             Assert.Contains("Cookie: ;jhname=b", site.Requests(1))
             Assert.Contains("Host: sjjh.test", site.Requests(1))
+            win.CF_Cookie = "jhname=c" & vbCrLf
+            win.SockExe2("/chat/gz.asp", "POST", "x=1", "", "", 5)
+            Assert.EndsWith("jhname=c" & vbCrLf & vbCrLf & "x=1", site.Requests(2))
+            ' A far end on a port above 32767, as the site and as a proxy that opens the tunnel first.
+            Dim px As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            px.Start()
+            Dim port As Integer = CType(px.LocalEndpoint, Net.IPEndPoint).Port, page As String = "HTTP/1.1 200 OK" & vbCrLf & "Content-Length: 7" & vbCrLf & vbCrLf & "</html>"
+            Assert.True(port > 32767)
+            Dim answer = Sub(replies() As String)
+                             Dim t As New Threading.Thread(Sub()
+                                                               Try
+                                                                   Using c As Net.Sockets.TcpClient = px.AcceptTcpClient()
+                                                                       Dim b(8191) As Byte
+                                                                       For Each reply As String In replies
+                                                                           c.GetStream().Read(b, 0, b.Length)
+                                                                           c.GetStream().Write(gb.GetBytes(reply), 0, gb.GetByteCount(reply))
+                                                                       Next
+                                                                   End Using
+                                                               Catch ex As Exception
+                                                               End Try
+                                                           End Sub)
+                             t.IsBackground = True
+                             t.Start()
+                         End Sub
+            answer({page})
+            Assert.Equal(page, (New lanvidex.SockExeClass With {.ip = "127.0.0.1", .port = port}).SockExe("/chat/gz.asp", "GET", "", "", "", 5))
+            Dim w As New lanvidex.Winsock With {.proxyEnable = True, .proxyHost = "127.0.0.1", .proxyPort = port, .Url = "/chat/gz.asp"}
+            answer({"HTTP/1.0 200 Connection established" & vbCrLf & vbCrLf, page})
+            w.SockExe()
+            Assert.Equal(page, w.strRetPage)
+            px.Stop()
         Finally
             site.Close()
         End Try

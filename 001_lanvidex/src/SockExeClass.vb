@@ -25,9 +25,8 @@ Public Class SockExeClass
         sss.method = method
         sss.InputData = InputData
         sss.Url = Url : sss.KeyWord = keywords : sss.timeout = timeout
-        ' port is narrowed with CShort, so a value above 32767 raises an OverflowException. Each
-        ' call uses a new Winsock with empty cookies.
-        sss.jhip = ip : sss.jhport = CShort(port) : sss.Host = host : sss.wait = False
+        ' Each call uses a new Winsock with empty cookies.
+        sss.jhip = ip : sss.jhport = CInt(port) : sss.Host = host : sss.wait = False
         sss.SockExe() : SockExe = sss.strRetPage : sss = Nothing
     End Function
 

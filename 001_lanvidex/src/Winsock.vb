@@ -20,13 +20,13 @@ Public Class Winsock
     Friend errtext As String = ""
     Friend timeout As Short = 5
     Friend wait As Boolean = True
-    Friend jhport As Short = 80
+    Friend jhport As Integer = 80
     Friend jhip As String = PBModule1.JH_Data.ip
     Friend Host As String = PBModule1.JH_Data.host
     Friend http_h As String = ""
 
     Friend proxyHost As String = "" '代理ip
-    Friend proxyPort As Short = 9999 '代理端口
+    Friend proxyPort As Integer = 9999 '代理端口
     Friend proxyEnable As Boolean = False '使用代理
     Friend userfrmwh As UserFrm
 #End Region
@@ -204,8 +204,10 @@ xz:
             Add_Text(cookies)
 
             ' The prefix guarantees at least 7 characters, so the start position passed to Mid
-            ' stays positive. The two CRLFs close the Cookie line and then the header block.
-            If Mid(cookies, Len(cookies) - 2, 2) <> vbCrLf Then cookies = cookies + vbCrLf + vbCrLf
+            ' stays positive. A CRLF closes the Cookie line unless it already ends with one; the
+            ' last CRLF closes the header block.
+            If Mid(cookies, Len(cookies) - 1, 2) <> vbCrLf Then cookies = cookies + vbCrLf
+            cookies = cookies + vbCrLf
         End If
 
         '*************************** 设置主机
@@ -307,10 +309,11 @@ xz:
             Dim stream As NetworkStream = client.GetStream()
             Dim srd As Integer = 1
             Dim Ret(20000) As Byte '接受缓冲
-            ' Through a proxy, a CONNECT tunnel is opened first. Its reply is read once and
-            ' accepted on an HTTP 200 status line or "Connection established".
+            ' Through a proxy, a CONNECT tunnel is opened first. Its reply is read once into its
+            ' own decoder and accepted on an HTTP 200 status line or "Connection established".
             If proxyEnable Then
                 Dim encoding2 As Encoding = System.Text.Encoding.ASCII
+                Dim pxjh As New ClassEncode
                 Dim str1 As String = "CONNECT " + Host + ":" + CStr(jhport) + " HTTP/1.1" + vbCrLf + vbCrLf
                 Dim ccc() As Byte = encoding2.GetBytes(str1)
                 Try
@@ -328,9 +331,9 @@ xz:
                     srd = 0
                 End Try
                 If srd > 0 Then
-                    cxjh.Add(Ret, srd)
+                    pxjh.Add(Ret, srd)
                 End If
-                strRetPage = CStr(cxjh.GetbufString()) '自动解码
+                strRetPage = CStr(pxjh.GetbufString()) '自动解码
                 If InStr(strRetPage, "HTTP/1.1 200", CompareMethod.Text) <= 0 And InStr(strRetPage, "HTTP/1.0 200", CompareMethod.Text) <= 0 And InStr(strRetPage, "Connection established", CompareMethod.Text) <= 0 Then
                     Addmsg("代理连接失败")
                     client = Nothing
