@@ -29,6 +29,7 @@ Public Class Winsock
     Friend proxyPort As Integer = 9999 '代理端口
     Friend proxyEnable As Boolean = False '使用代理
     Friend userfrmwh As UserFrm
+    Private client As TcpClient ' the request's connection; SockExe closes it when it aborts SockExe2
 #End Region
 
 #Region "发送头"
@@ -89,6 +90,7 @@ Public Class Winsock
         ' Waits while the number of running requests is at the shared limit. It polls every 50 ms,
         ' so 400 polls give up after about 20 s. Every way out of this loop has to undo the Wiat
         ' increment above.
+wt:
         While SockCont.sockCont >= SockCont.SockcontMax
             If Not wait Then Exit While
             ' Chat page requests never queue: when the pool is full they are dropped at once and
@@ -124,6 +126,9 @@ Public Class Winsock
             End If
         End While
         SyncLock SockCont.Lock
+            ' Checked again under the lock: of the threads that saw the same free slot, only the
+            ' first takes it and the others wait again.
+            If wait And SockCont.sockCont >= SockCont.SockcontMax Then GoTo wt
             SockCont.Wiat -= 1
             ' The waiting count goes down and the running count goes up under one lock, so the two
             ' counters never disagree between threads.
@@ -139,13 +144,14 @@ Public Class Winsock
         Dim tt As Long
         tt = 0
         ' Polls the flag set by SockExe2 every 100 ms. After 600 polls (about 60 s) the worker is
-        ' aborted.
+        ' aborted and its connection closed.
         While Not _finished
             System.Threading.Thread.Sleep(100)  '结束 超时1分钟
             tt += 1
             If tt >= 600 Then
                 Try
                     t1.Abort() '强制结束子线程
+                    client.Close()
                 Catch ex As Exception
 
                 End Try
@@ -267,7 +273,7 @@ xz:
         '封装命令字符串
         thedata = encoding.GetBytes(ggg)
         Dim st As Date = Now
-        Dim client As New TcpClient '创建TcpClient实例
+        client = New TcpClient '创建TcpClient实例
         client.LingerState = New LingerOption(True, 3) '立即关闭
         client.ReceiveTimeout = 20000
         client.SendTimeout = 20000
@@ -289,6 +295,9 @@ xz:
 
                 End Try
                 client = New TcpClient
+                client.LingerState = New LingerOption(True, 3)
+                client.ReceiveTimeout = 20000
+                client.SendTimeout = 20000
                 errtext = "连接错误"
             End Try
             If client.Connected Then Exit For
@@ -321,6 +330,7 @@ xz:
                 Catch ex As Exception
                     errtext = ex.Source() + "Message : " + ex.Message
                     Addmsg("发送错误")
+                    client.Close()
                     client = Nothing
                     _finished = True
                     GoTo xxxxccc
@@ -336,6 +346,7 @@ xz:
                 strRetPage = CStr(pxjh.GetbufString()) '自动解码
                 If InStr(strRetPage, "HTTP/1.1 200", CompareMethod.Text) <= 0 And InStr(strRetPage, "HTTP/1.0 200", CompareMethod.Text) <= 0 And InStr(strRetPage, "Connection established", CompareMethod.Text) <= 0 Then
                     Addmsg("代理连接失败")
+                    client.Close()
                     client = Nothing
                     _finished = True
                     GoTo xxxxccc
@@ -347,6 +358,7 @@ xz:
             Catch ex As Exception
                 errtext = ex.Source() + "Message : " + ex.Message
                 Addmsg("发送错误")
+                client.Close()
                 client = Nothing
                 _finished = True
                 GoTo xxxxccc
