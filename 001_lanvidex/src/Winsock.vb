@@ -20,15 +20,16 @@ Public Class Winsock
     Friend errtext As String = ""
     Friend timeout As Short = 5
     Friend wait As Boolean = True
-    Friend jhport As Short = 80
+    Friend jhport As Integer = 80
     Friend jhip As String = PBModule1.JH_Data.ip
     Friend Host As String = PBModule1.JH_Data.host
     Friend http_h As String = ""
 
     Friend proxyHost As String = "" '代理ip
-    Friend proxyPort As Short = 9999 '代理端口
+    Friend proxyPort As Integer = 9999 '代理端口
     Friend proxyEnable As Boolean = False '使用代理
     Friend userfrmwh As UserFrm
+    Private client As TcpClient ' the request's connection; SockExe closes it when it aborts SockExe2
 #End Region
 
 #Region "发送头"
@@ -89,6 +90,7 @@ Public Class Winsock
         ' Waits while the number of running requests is at the shared limit. It polls every 50 ms,
         ' so 400 polls give up after about 20 s. Every way out of this loop has to undo the Wiat
         ' increment above.
+wt:
         While SockCont.sockCont >= SockCont.SockcontMax
             If Not wait Then Exit While
             ' Chat page requests never queue: when the pool is full they are dropped at once and
@@ -124,6 +126,9 @@ Public Class Winsock
             End If
         End While
         SyncLock SockCont.Lock
+            ' Checked again under the lock: of the threads that saw the same free slot, only the
+            ' first takes it and the others wait again.
+            If wait And SockCont.sockCont >= SockCont.SockcontMax Then GoTo wt
             SockCont.Wiat -= 1
             ' The waiting count goes down and the running count goes up under one lock, so the two
             ' counters never disagree between threads.
@@ -139,13 +144,14 @@ Public Class Winsock
         Dim tt As Long
         tt = 0
         ' Polls the flag set by SockExe2 every 100 ms. After 600 polls (about 60 s) the worker is
-        ' aborted.
+        ' aborted and its connection closed.
         While Not _finished
             System.Threading.Thread.Sleep(100)  '结束 超时1分钟
             tt += 1
             If tt >= 600 Then
                 Try
                     t1.Abort() '强制结束子线程
+                    client.Close()
                 Catch ex As Exception
 
                 End Try
@@ -204,8 +210,10 @@ xz:
             Add_Text(cookies)
 
             ' The prefix guarantees at least 7 characters, so the start position passed to Mid
-            ' stays positive. The two CRLFs close the Cookie line and then the header block.
-            If Mid(cookies, Len(cookies) - 2, 2) <> vbCrLf Then cookies = cookies + vbCrLf + vbCrLf
+            ' stays positive. A CRLF closes the Cookie line unless it already ends with one; the
+            ' last CRLF closes the header block.
+            If Mid(cookies, Len(cookies) - 1, 2) <> vbCrLf Then cookies = cookies + vbCrLf
+            cookies = cookies + vbCrLf
         End If
 
         '*************************** 设置主机
@@ -265,7 +273,7 @@ xz:
         '封装命令字符串
         thedata = encoding.GetBytes(ggg)
         Dim st As Date = Now
-        Dim client As New TcpClient '创建TcpClient实例
+        client = New TcpClient '创建TcpClient实例
         client.LingerState = New LingerOption(True, 3) '立即关闭
         client.ReceiveTimeout = 20000
         client.SendTimeout = 20000
@@ -287,6 +295,9 @@ xz:
 
                 End Try
                 client = New TcpClient
+                client.LingerState = New LingerOption(True, 3)
+                client.ReceiveTimeout = 20000
+                client.SendTimeout = 20000
                 errtext = "连接错误"
             End Try
             If client.Connected Then Exit For
@@ -307,10 +318,11 @@ xz:
             Dim stream As NetworkStream = client.GetStream()
             Dim srd As Integer = 1
             Dim Ret(20000) As Byte '接受缓冲
-            ' Through a proxy, a CONNECT tunnel is opened first. Its reply is read once and
-            ' accepted on an HTTP 200 status line or "Connection established".
+            ' Through a proxy, a CONNECT tunnel is opened first. Its reply is read once into its
+            ' own decoder and accepted on an HTTP 200 status line or "Connection established".
             If proxyEnable Then
                 Dim encoding2 As Encoding = System.Text.Encoding.ASCII
+                Dim pxjh As New ClassEncode
                 Dim str1 As String = "CONNECT " + Host + ":" + CStr(jhport) + " HTTP/1.1" + vbCrLf + vbCrLf
                 Dim ccc() As Byte = encoding2.GetBytes(str1)
                 Try
@@ -318,6 +330,7 @@ xz:
                 Catch ex As Exception
                     errtext = ex.Source() + "Message : " + ex.Message
                     Addmsg("发送错误")
+                    client.Close()
                     client = Nothing
                     _finished = True
                     GoTo xxxxccc
@@ -328,11 +341,12 @@ xz:
                     srd = 0
                 End Try
                 If srd > 0 Then
-                    cxjh.Add(Ret, srd)
+                    pxjh.Add(Ret, srd)
                 End If
-                strRetPage = CStr(cxjh.GetbufString()) '自动解码
+                strRetPage = CStr(pxjh.GetbufString()) '自动解码
                 If InStr(strRetPage, "HTTP/1.1 200", CompareMethod.Text) <= 0 And InStr(strRetPage, "HTTP/1.0 200", CompareMethod.Text) <= 0 And InStr(strRetPage, "Connection established", CompareMethod.Text) <= 0 Then
                     Addmsg("代理连接失败")
+                    client.Close()
                     client = Nothing
                     _finished = True
                     GoTo xxxxccc
@@ -344,6 +358,7 @@ xz:
             Catch ex As Exception
                 errtext = ex.Source() + "Message : " + ex.Message
                 Addmsg("发送错误")
+                client.Close()
                 client = Nothing
                 _finished = True
                 GoTo xxxxccc
