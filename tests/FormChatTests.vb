@@ -224,11 +224,13 @@ Public Class FormChatTests
             Assert.Equal("发言内容不能为空！", win.LabelMsg.Text)
             win.ComboBox1.Text = "bob"
             win.ComboBox3.Text = "hi"
+            tallenix.PublicModule.ini_r_w("", "att_str1", "", "微笑", 1)
+            tallenix.PublicModule.ini_r_w("", "att_str2", "", "微笑", 1)
             win.CheckBoxBGsend.Checked = True
             win.Button7.PerformClick()
             Assert.Equal({"POST /chat/talk1.asp"}, site.Lines(1))
             win.CheckBoxBGsend.Checked = False
-            Assert.Contains("sy=hi&towho=bob&", site.Requests(0))
+            Assert.Contains("sy=hi&towho=bob&addsays=%CE%A2%D0%A6&", site.Requests(0))
         Finally
             site.Close()
             win.Dispose()

@@ -554,7 +554,6 @@ Partial Public Class FormChat
         End If
 
 
-        mess = URLEncode(mess)
         my = URLEncode(my)
         SayTmp = Trim(SayTmp)
         ' Only a single leading "/" marks a command. Text starting with "//" is spoken as is.
@@ -610,7 +609,7 @@ Partial Public Class FormChat
 
         ' Anything not handled above, including 发招, is sent as chat. This includes unrecognised
         ' "/x$" commands.
-        Talk(SayTmp, "对", toWho, OL.SayLimit.saycolor, OL.SayLimit.wordcolor, 0)
+        Talk(SayTmp, mess, toWho, OL.SayLimit.saycolor, OL.SayLimit.wordcolor, 0)
         Return sock
     End Function
     Function ReplaceAlertMess(ByVal msg As String) As String
