@@ -154,6 +154,8 @@ Public Class FormChatTests
         Try
             Dim s As String = win.DataForMat("Name=%NAME%&n=%rnd3%&m=%rnd%&c=%chr2%&bare&p=%pass%")
             Assert.Matches("^name=%B2%E2%CA%D4%D2%BB&n=\d{3}&m=\d&c=[a-z]{2}&p=123456$", s)
+            tallenix.PublicModule.userdata.WriteData("jh_pass", "12=34")
+            Assert.Equal("p=12%3D34", win.DataForMat("p=%pass%"))
         Finally
             win.Dispose()
         End Try

@@ -275,7 +275,7 @@ Partial Public Class FormChat
         ArrTemp = Split(str, "&")
         str = ""
         For i As Long = 0 To UBound(ArrTemp)
-            ArrTemp2 = Split(ArrTemp(i), "=")
+            ArrTemp2 = Split(ArrTemp(i), "=", 2)
             If UBound(ArrTemp2) > 0 Then
                 If str = "" Then
                     str = ArrTemp2(0) & "=" & URLEncode(ArrTemp2(1))
