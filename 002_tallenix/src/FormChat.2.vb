@@ -4,6 +4,8 @@ Partial Public Class FormChat
     Public ShowMenuTool As Boolean
 
     Private mydown As Long
+    ' The lock for clearing OL.script: the string is replaced inside it, so it cannot be the lock.
+    Private Shared scriptLock As New Object
     Public OldWinState As System.Windows.Forms.FormWindowState
 
     Friend WithEvents PanelWeb As System.Windows.Forms.Panel
@@ -303,7 +305,7 @@ Partial Public Class FormChat
 
             Dim vdata As String = ft.data
             If vdata = "无" Then vdata = ""
-            vdata = DataForMat(ft.data)
+            vdata = DataForMat(vdata)
             Dim url As String = ft.Url
             ' For GET the formatted data is appended as a query string and the body is sent empty.
             If UCase(ft.Methon) = "GET" And vdata <> "" Then
@@ -350,7 +352,7 @@ Partial Public Class FormChat
                 OL.workstr = ""
 
 
-                SyncLock OL.script
+                SyncLock scriptLock
                     OL.script = ""
                 End SyncLock
             Case "寻宝"

@@ -200,7 +200,10 @@ Partial Public Class FormChat
             End If
             mydoc_tmp2 = mframe3(1).Document
             HTM_HANG += 1
-            While Not InStr(mydoc_tmp2.body.outerHTML, "【浏览器刷新】</FONT>", CompareMethod.Text) > 0
+            ' Waits up to about 5 seconds (250 × 20 ms) for the frame's marker, then writes anyway.
+            Dim w As Long = 0
+            While Not InStr(mydoc_tmp2.body.outerHTML, "【浏览器刷新】</FONT>", CompareMethod.Text) > 0 And w < 250
+                w += 1
                 System.Threading.Thread.Sleep(20)
                 Application.DoEvents()
             End While

@@ -27,8 +27,8 @@ Partial Public Class FormChat
             ' Non-numeric text throws here, and the Catch shows the error.
             i_case = TextBox1.Text
             outhtml = ""
-            ' An index above the frame count saves the top document instead of a frame.
-            If i_case > wf.length Then
+            ' An index at or above the frame count saves the top document instead of a frame.
+            If i_case >= wf.length Then
                 outhtml = hd.all(0).outerHTML
             Else
                 Dim hd2 As mshtml.IHTMLDocument2
@@ -97,9 +97,9 @@ Partial Public Class FormChat
 
             i_case = TextBox3.Text
 
-            ' Asking for more frames than the page has stops with a message. Indexes above 11
+            ' An index at or above the frame count stops with a message. Indexes above 11
             ' dump the top document, and lower ones dump that frame.
-            If wf.length < i_case Then
+            If wf.length <= i_case Then
                 MsgBox("没发那么多个框")
                 Exit Sub
             End If

@@ -160,7 +160,7 @@ Partial Public Class FormChat
             OL.script_Text = ""
             OL.bdwork = ""
             OL.bworkstr = ""
-            OL.showimg = False
+            OL.showimg = CheckBox1.Checked
             OL.chungua = False
             OL.rndsj = False
             OL.gethua = False

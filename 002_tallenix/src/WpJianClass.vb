@@ -13,6 +13,7 @@ Partial Public Class WpJianClass
     Public myname As String = ""
     Public towho As String = ""
     Public says As String = ""
+    Private Shared wupinLock As New Object
     '//每个线程中只运行一个
 
     Sub rndsj_pro(ByVal myn As String, ByVal who As String, ByVal sy As String, ByVal win As Object)
@@ -34,16 +35,19 @@ Partial Public Class WpJianClass
         Dim fun1 As String = ""
         i = 0
         ' Waits up to about 20 seconds (200 × 100 ms) for another run to clear _sys_wupinrun, then
-        ' proceeds anyway.
-        While _sys_wupinrun '//排队
-            i = i + 1
-            If i > 200 Then
-                Exit While
-            End If
-            System.Threading.Thread.Sleep(100)
-        End While
-        ''//开始处理
-        _sys_wupinrun = True '//锁定处理线程
+        ' proceeds anyway. The lock lets one run at a time wait and take the flag, so two runs
+        ' cannot both see it clear.
+        SyncLock wupinLock
+            While _sys_wupinrun '//排队
+                i = i + 1
+                If i > 200 Then
+                    Exit While
+                End If
+                System.Threading.Thread.Sleep(100)
+            End While
+            ''//开始处理
+            _sys_wupinrun = True '//锁定处理线程
+        End SyncLock
         i = InStr(says, "parent.chatfunc(", CompareMethod.Text) '//是否有回复
         While i > 0
             ''//分析是否一值物品

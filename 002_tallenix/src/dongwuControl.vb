@@ -240,6 +240,8 @@ Public Class dongwuControl
             i2 = InStr(i2, str1, "parent.sw('(", CompareMethod.Binary)
             If i2 > 0 Then
                 i = InStr(i2, str1, ")')", CompareMethod.Binary)
+                ' A cut-off reply with no closing marker ends the list at the names already read.
+                If i <= 0 Then Exit Do
                 c = Mid(str1, i2 + "parent.sw('(".Length, i - (i2 + "parent.sw('(".Length))
 
                 ReDim Preserve names(names.Length)
