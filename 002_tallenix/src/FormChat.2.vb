@@ -539,6 +539,8 @@ Partial Public Class FormChat
         Dim my As String = ""
         my = Trim(OL.name)
         Dim getcmLen As Int32
+        ' Each background line runs on a new thread, whose Rnd starts the same sequence unless seeded.
+        Randomize()
         Dim retxx As Int16 = Int(Rnd() * 10)
         Dim mess As String
         If retxx >= 5 Then
