@@ -4,6 +4,8 @@ Partial Public Class FormChat
     Public ShowMenuTool As Boolean
 
     Private mydown As Long
+    ' The lock for clearing OL.script: the string is replaced inside it, so it cannot be the lock.
+    Private Shared scriptLock As New Object
     Public OldWinState As System.Windows.Forms.FormWindowState
 
     Friend WithEvents PanelWeb As System.Windows.Forms.Panel
@@ -303,7 +305,7 @@ Partial Public Class FormChat
 
             Dim vdata As String = ft.data
             If vdata = "无" Then vdata = ""
-            vdata = DataForMat(ft.data)
+            vdata = DataForMat(vdata)
             Dim url As String = ft.Url
             ' For GET the formatted data is appended as a query string and the body is sent empty.
             If UCase(ft.Methon) = "GET" And vdata <> "" Then
@@ -350,7 +352,7 @@ Partial Public Class FormChat
                 OL.workstr = ""
 
 
-                SyncLock OL.script
+                SyncLock scriptLock
                     OL.script = ""
                 End SyncLock
             Case "寻宝"
@@ -537,6 +539,8 @@ Partial Public Class FormChat
         Dim my As String = ""
         my = Trim(OL.name)
         Dim getcmLen As Int32
+        ' Each background line runs on a new thread, whose Rnd starts the same sequence unless seeded.
+        Randomize()
         Dim retxx As Int16 = Int(Rnd() * 10)
         Dim mess As String
         If retxx >= 5 Then
@@ -554,7 +558,6 @@ Partial Public Class FormChat
         End If
 
 
-        mess = URLEncode(mess)
         my = URLEncode(my)
         SayTmp = Trim(SayTmp)
         ' Only a single leading "/" marks a command. Text starting with "//" is spoken as is.
@@ -610,7 +613,7 @@ Partial Public Class FormChat
 
         ' Anything not handled above, including 发招, is sent as chat. This includes unrecognised
         ' "/x$" commands.
-        Talk(SayTmp, "对", toWho, OL.SayLimit.saycolor, OL.SayLimit.wordcolor, 0)
+        Talk(SayTmp, mess, toWho, OL.SayLimit.saycolor, OL.SayLimit.wordcolor, 0)
         Return sock
     End Function
     Function ReplaceAlertMess(ByVal msg As String) As String
