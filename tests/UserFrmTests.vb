@@ -217,6 +217,8 @@ Public Class UserFrmTests
         Dim w As lanvidex.UserFrm = Win()
         Assert.Matches("^n=%B2%E2%CA%D4%D2%BB&p=123456&r=[0-9]{3}&c=[a-z]{2}$", w.DataForMat("n=%name%&p=%pass%&r=%rnd3%&c=%chr2%&x"))
         Assert.Equal("a=%E4%B8%AD&charset=utf-8", w.DataForMat("a=中&charset=utf-8"))
+        w.UserData.WriteData("jh_pass", "12=34")
+        Assert.Equal("p=12%3D34", w.DataForMat("p=%pass%"))
     End Sub
 
     <Fact>

@@ -48,7 +48,7 @@ Partial Public Class UserFrm
                     If data = "无" Then
                         data = ""
                     End If
-                    data = DataForMat(ScriptFunc.data)
+                    data = DataForMat(data)
                     Dim Url As String = ScriptFunc.Url
                     If ScriptFunc.Methon <> "发言" Then
                         ' For GET the formatted data moves into the query string, so the body is
@@ -399,9 +399,9 @@ Partial Public Class UserFrm
         temp = Split(str, "&")
         str = ""
         For i As Long = 0 To UBound(temp)
-            ' Only the value is URL-encoded, and only the text up to a second "=". A part with no
-            ' "=" is dropped, so "a=1&b" becomes "a=1".
-            Dim aa = Split(temp(i), "=")
+            ' Only the value is URL-encoded; the first "=" ends the name, so the value keeps its own
+            ' "=". A part with no "=" is dropped, so "a=1&b" becomes "a=1".
+            Dim aa = Split(temp(i), "=", 2)
             If UBound(aa) > 0 Then
                 If str = "" Then
                     str = aa(0) & "=" & URLEncode(aa(1))

@@ -13,7 +13,7 @@ Partial Class FormChat
     Public Sub CldsOk()
         Dim reqf As String
         Dim reString As String
-        reqf = "name=" & URLEncode(Trim(OL.name)) & "&" & "pass=" & Trim(userdata.ReadData("jh_pass")) & "&" & "submit=" & URLEncode("解除定身")
+        reqf = "name=" & URLEncode(Trim(OL.name)) & "&" & "pass=" & URLEncode(Trim(userdata.ReadData("jh_pass"))) & "&" & "submit=" & URLEncode("解除定身")
         reString = SockExe2("/YAMEN/cldsok.asp", "POST", reqf, "http://%host%/yamen/clds.htm", "<script Language=Javascript>alert('提示##</script>##", 5)
         If InStr(reString, "<script Language=Javascript>alert('", CompareMethod.Text) > 0 Then
             Show_alertMess(reString)
