@@ -55,6 +55,7 @@ Public Class Winsock
             SockCont.Lock = New Object
         End Try
 
+recheck:
         While SockCont.sockCont > 10
             ' With wait False, the request goes ahead at once even above the limit.
             If Not wait Then Exit While
@@ -70,6 +71,8 @@ Public Class Winsock
             Addmsg("等待连接")
         End While
         SyncLock (SockCont.Lock)
+            ' Checked again under the lock, so threads leaving the wait together cannot all pass.
+            If SockCont.sockCont > 10 And wait Then GoTo recheck
             SockCont.Wiat = SockCont.Wiat - 1
             SockCont.sockCont = SockCont.sockCont + 1
         End SyncLock
@@ -93,7 +96,7 @@ Public Class Winsock
             Dim ssU As String = ini_r_w("", "sys_regjm", "", "", 0) & ";"
             cookies = Replace(cookies, "Cookie: ", "Cookie: " & ssU, , , CompareMethod.Text)
             cookies = Replace(cookies, ";;", ";", , , CompareMethod.Text)
-            If Not Mid(cookies, Len(cookies) - 2, 2) = vbCrLf Then cookies = cookies & vbCrLf & vbCrLf
+            If Not Mid(cookies, Len(cookies) - 1, 2) = vbCrLf Then cookies = cookies & vbCrLf & vbCrLf
         End If
         Dim Host2 As String = "Host: " & Me.Host & vbCrLf
         method = UCase(method)
@@ -140,7 +143,7 @@ Public Class Winsock
         Try
             sock.Connect(jhip, jhport)
         Catch
-            sock = New System.Net.Sockets.TcpClient()
+            sock.Close()
             Addmsg("连接错误")
             Me.strRetPage = "Unable to connect to host" & vbCrLf
             Exit Sub
@@ -158,6 +161,7 @@ Public Class Winsock
             Catch ex As Exception
                 Me.errtext = ex.Source & "Message : " & ex.Message
                 Addmsg("发送错误")
+                sock.Close()
                 sock = Nothing
                 Exit Sub
             End Try
@@ -217,7 +221,7 @@ Public Class Winsock
         Else
             Me.strRetPage = "Unable to connect to host" & vbCrLf
         End If
-        If sock.Connected Then sock.Close()
+        sock.Close()
         C_encode = Nothing
         Addmsg("完成")
         sock = Nothing
