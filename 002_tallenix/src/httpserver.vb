@@ -47,19 +47,24 @@ Public Class JHserver2
                 If (dt1.Rows.Count > 0) Then
 
                     For Each row As DataRow In dt1.Rows
-                        name = row("jhname")
-                        Dim cmd As String = row("cmd")
-                        Dim dat As String = row("dat")
-                        Console.Write("cmd=" + cmd + ";dat=" + dat + vbCrLf)
-                        DoCmd(name, cmd, dat)
-                        ' Clearing sw stops the row from being read again. If DoCmd throws first,
-                        ' the row keeps sw='down' and is retried on the next poll.
-                        SqlFunc("update teltable set sw='' where id=" + row("id").ToString())
+                        Try
+                            name = row("jhname")
+                            Dim cmd As String = row("cmd")
+                            Dim dat As String = row("dat")
+                            Console.Write("cmd=" + cmd + ";dat=" + dat + vbCrLf)
+                            DoCmd(name, cmd, dat)
+                            ' Clearing sw stops the row from being read again. If DoCmd throws first,
+                            ' the row keeps sw='down' and is retried on the next poll; its error is
+                            ' written out and the rows after it are still handled.
+                            SqlFunc("update teltable set sw='' where id=" + row("id").ToString())
+                        Catch ex As Exception
+                            Console.Write(ex.Message)
+                        End Try
                     Next
                 End If
             End Using
         Catch ex As Exception
-
+            Console.Write(ex.Message)
         End Try
         ' Gives the jhname of the last row handled, or "" when no row matched.
         Return name
@@ -133,6 +138,8 @@ Public Class JHserver2
             db.Dispose()
         Catch e As Exception
             Console.Write(e.Message)
+            db.Dispose()
+            Return False
         End Try
 
         Return True
