@@ -31,8 +31,8 @@ Public Class UserClass
         Load_userdata = False
         If Datalist.Count > 0 Then Datalist.Clear()
         Dim sql As String = "select * from sjjh_jhuser where jh_name=?"
+        Dim conn As New System.Data.OleDb.OleDbConnection(connstr)
         Try
-            Dim conn As New System.Data.OleDb.OleDbConnection(connstr)
             conn.Open()
             Dim da As New System.Data.OleDb.OleDbDataAdapter(sql, conn)
             da.SelectCommand.Parameters.AddWithValue("@jh_name", jh_name)
@@ -133,6 +133,8 @@ Public Class UserClass
             Load_userdata = suc
         Catch ex As Exception
             Console.Write(ex.Message)
+            conn.Dispose()
+            Datalist.Clear()
         End Try
     End Function
     ''' <summary>
@@ -182,8 +184,8 @@ Public Class UserClass
                     End If
             End Select
 
+            Dim conn As New System.Data.OleDb.OleDbConnection(connstr)
             Try
-                Dim conn As New System.Data.OleDb.OleDbConnection(connstr)
                 conn.Open()
                 Dim cmd As New OleDbCommand(sql, conn)
                 If useParam Then cmd.Parameters.AddWithValue("@value", value)
@@ -193,6 +195,7 @@ Public Class UserClass
                 conn.Dispose()
                 cmd.Dispose()
             Catch ex As Exception
+                conn.Dispose()
             End Try
         End If
     End Sub
