@@ -259,11 +259,12 @@ Module PublicModule
             Dim ok As Short = 0
 
             Try
-                ' Open and execute errors are swallowed, so callers get no sign that the statement
-                ' failed.
+                ' Open and execute errors are passed on to the caller once the connection is
+                ' closed.
                 tCommand.ExecuteNonQuery()
             Catch ex As Exception
                 ok = -1
+                Throw
             End Try
 
 
@@ -271,6 +272,8 @@ Module PublicModule
             tconn.Dispose()
 
         Catch ex As Exception
+            tconn.Dispose()
+            Throw
         End Try
     End Sub
     Public Function GetSqlValue(ByVal sql As String) As String
@@ -299,6 +302,7 @@ Module PublicModule
             tconn.Dispose()
 
         Catch ex As Exception
+            tconn.Dispose()
         End Try
         Return str
     End Function
@@ -313,7 +317,12 @@ Module PublicModule
         End Try
         Dim tCommand As New OleDbCommand("select * from sjjh_system", tconn) '定义sql命令实例
         Dim tread As OleDbDataReader
-        tread = tCommand.ExecuteReader()
+        Try
+            tread = tCommand.ExecuteReader()
+        Catch ex As Exception
+            tconn.Dispose()
+            Throw
+        End Try
         Try
             If tread.HasRows Then
                 While tread.Read()
@@ -377,8 +386,8 @@ breakpoint12:
             ' swallowed, so the cache can hold a value the table does not. The cache keeps str
             ' untrimmed while the table stores it trimmed.
             GetSystemsetup.svalue = str
+            Dim tconn As New OleDbConnection(connstr)
             Try
-                Dim tconn As New OleDbConnection(connstr)
                 tconn.Open()
                 ' OLE DB binds ? placeholders by position, not by name, so parameters must be
                 ' added in the order the placeholders appear in each statement.
@@ -409,7 +418,7 @@ breakpoint12:
                 tread = Nothing
                 tconn.Dispose()
             Catch ex As Exception
-
+                tconn.Dispose()
             End Try
         End If
         Return sl
