@@ -29,8 +29,8 @@ Public Class FormChatTests
             Assert.Contains("Cookie: ;uid=7; sid=abc", site.Requests(0))
             Assert.Contains("sy=hi&towho=bob&", site.Requests(0))
             Assert.Equal("/say$ bob&hi", win.LabelMsg.Text)
-            ' Cookies kept as a whole header that already ends the block get no more blank lines.
-            tallenix.PublicModule.OL.cookies = "Cookie: uid=7; sid=abc" & vbCrLf & vbCrLf
+            ' Cookies kept as a whole header line get one blank line after it, then the body.
+            tallenix.PublicModule.OL.cookies = "Cookie: uid=7; sid=abc" & vbCrLf
             tallenix.PublicModule.OL.say_timeout = 30
             win.CmdDo("/say$ bob&hi")
             site.Lines(2)

@@ -31,7 +31,7 @@ Module PublicModule
     Public Structure JH_Data_Type
         Public host As String 'IP 地址 域名
         Public ip As String 'IP 地址
-        Public port As Short '端口信息
+        Public port As Integer '端口信息
         Public autologin As Boolean '是否自动登录
         Public autofuhuo As Boolean '是否自动复活
         Public chroomtime As Long '发言太快的时间

@@ -19,7 +19,7 @@ Public Class Winsock
     Friend errtext As String = ""
     Friend timeout As Short = 5
     Friend wait As Boolean = True
-    Friend jhport As Short = 80
+    Friend jhport As Integer = 80
     Friend jhip As String = JH_Data.ip
     Friend Host As String = JH_Data.host
     Friend http_h As String = ""
@@ -96,7 +96,10 @@ recheck:
             Dim ssU As String = ini_r_w("", "sys_regjm", "", "", 0) & ";"
             cookies = Replace(cookies, "Cookie: ", "Cookie: " & ssU, , , CompareMethod.Text)
             cookies = Replace(cookies, ";;", ";", , , CompareMethod.Text)
-            If Not Mid(cookies, Len(cookies) - 1, 2) = vbCrLf Then cookies = cookies & vbCrLf & vbCrLf
+            ' A CRLF closes the Cookie line unless it already ends with one; the last CRLF closes
+            ' the header block.
+            If Not Mid(cookies, Len(cookies) - 1, 2) = vbCrLf Then cookies = cookies & vbCrLf
+            cookies = cookies & vbCrLf
         End If
         Dim Host2 As String = "Host: " & Me.Host & vbCrLf
         method = UCase(method)
