@@ -62,9 +62,9 @@ Public Class ManagerTests
             Assert.True(WaitFor(Function() win.jhclient IsNot Nothing))
             Assert.Same(win, srv.JhClients(0).UserFrmWh)
             srv.ServerStop()
+            Assert.Equal(lanvidex.JhThreadStatus.JH_Stop, srv.status)
             Assert.True(WaitFor(Function() c.Client.Poll(0, Net.Sockets.SelectMode.SelectRead) AndAlso c.Available = 0))
         Finally
-            srv.status = lanvidex.JhThreadStatus.JH_Stop
             srv.ServerStop()
         End Try
     End Sub

@@ -157,6 +157,8 @@ ret1:
             conn.Dispose()
         Catch ex As Exception
             Console.Write(ex.Message)
+        Finally
+            conn.Close()
         End Try
         Return True
     End Function
@@ -218,6 +220,7 @@ Public Class JHserverClass
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub ServerStop()
+        status = JhThreadStatus.JH_Stop
         StopClient()
         Try
             Server.Stop()
@@ -227,10 +230,14 @@ Public Class JHserverClass
 #End Region
 #Region "客户管理"
     Public Sub Add(ByRef jh As JhClient)
-        JhClients.Add(jh)
+        SyncLock Clients_lock
+            JhClients.Add(jh)
+        End SyncLock
     End Sub
     Public Sub Remove(ByRef jh As JhClient)
-        JhClients.Remove(jh)
+        SyncLock Clients_lock
+            JhClients.Remove(jh)
+        End SyncLock
     End Sub
     ''' <summary>
     ''' 停止客户
@@ -251,9 +258,11 @@ Public Class JHserverClass
     Public Sub StopClient()
         ' Each client gets jhexit but stays in JhClients; unlike the single-client overload, an
         ' exception here is not caught.
-        For Each jh As JhClient In JhClients
-            jh.jhexit()
-        Next
+        SyncLock Clients_lock
+            For Each jh As JhClient In JhClients
+                jh.jhexit()
+            Next
+        End SyncLock
     End Sub
 #End Region
 #Region " 监听下线客户 "
@@ -270,8 +279,8 @@ Public Class JHserverClass
                 If Server.Pending Then
                     Dim tcpclient As TcpClient = Server.AcceptTcpClient
                     ' A connection is bound only while ShowName is set, to the window whose
-                    ' OL.name equals the copy taken below; with ShowName empty the socket is
-                    ' closed at once.
+                    ' OL.name equals the copy taken below; with ShowName empty, or no such
+                    ' window, the socket is closed at once.
                     If ShowName <> "" Then
                         Dim shname As String = ShowName
                         SyncLock ShowName
@@ -281,11 +290,15 @@ Public Class JHserverClass
                                 Dim newclient As New JhClient
                                 newclient.Add(tcpclient)
                                 newclient.UserFrmWh = UserFrmWh
-                                JhClients.Add(newclient)
+                                SyncLock Clients_lock
+                                    JhClients.Add(newclient)
+                                End SyncLock
                                 UserFrmWh.jhclient = newclient
+                                tcpclient = Nothing
                                 Exit For
                             End If
                         Next
+                        If Not IsNothing(tcpclient) Then tcpclient.Close()
                     Else
                         tcpclient.Close()
                         tcpclient = Nothing
