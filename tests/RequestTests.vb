@@ -61,4 +61,26 @@ Public Class RequestTests
             site.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub HttpRequest_answers_each_of_several_requests()
+        Dim site As New TestSite("<html>ok</html>")
+        Dim got As New List(Of String)
+        Dim th As New Threading.Thread(Sub()
+                                           Try
+                                               For i As Integer = 1 To 3
+                                                   got.Add(lanvidex.PBModule1.httpRequest("http://127.0.0.1:" & lanvidex.PBModule1.JH_Data.port & "/a.asp"))
+                                               Next
+                                           Catch ex As Exception
+                                           End Try
+                                       End Sub)
+        th.IsBackground = True
+        th.Start()
+        Try
+            Assert.True(WaitFor(Function() got.Count = 3, 10))
+            Assert.Equal("<html>ok</html>", got(2))
+        Finally
+            site.Close()
+        End Try
+    End Sub
 End Class

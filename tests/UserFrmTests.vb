@@ -216,7 +216,7 @@ Public Class UserFrmTests
     Public Sub DataForMat_fills_the_account_random_parts_and_encodes_values()
         Dim w As lanvidex.UserFrm = Win()
         Assert.Matches("^n=%B2%E2%CA%D4%D2%BB&p=123456&r=[0-9]{3}&c=[a-z]{2}$", w.DataForMat("n=%name%&p=%pass%&r=%rnd3%&c=%chr2%&x"))
-        Assert.Equal("a=%E4%B8%AD&charset=utf-8", w.DataForMat("a=中&charset=utf-8"))
+        Assert.Equal("a=%E4%B8%AD%C3%A9&charset=utf-8", w.DataForMat("a=中é&charset=utf-8"))
     End Sub
 
     <Fact>

@@ -147,8 +147,8 @@ Module PBModule1
                 ' punctuation, is left unescaped.
                 If (nCode And 65408) = 0 Then
                     szRet &= szChar
-                ElseIf (nCode And 61440) = 0 Then
-                    szTemp = "%" & Hex(nCode \ 64 Or 192) & Hex(nCode And 63 Or 128)
+                ElseIf (nCode And 63488) = 0 Then
+                    szTemp = "%" & Hex(nCode \ 64 Or 192) & "%" & Hex(nCode And 63 Or 128)
                     szRet &= szTemp
                 Else
                     ' Three-byte UTF-8: U+4E2D gives 4 Or 224 = E4, &H38 Or 128 = B8, &H2D Or 128
@@ -275,6 +275,8 @@ Module PBModule1
             conn.Close()
             conn.Dispose()
         Catch ex As Exception
+        Finally
+            conn.Close()
         End Try
         Return ret
     End Function
@@ -329,12 +331,15 @@ Module PBModule1
                         cmd.Parameters.AddWithValue("@svalue", Trim(str))
                         cmd.Parameters.AddWithValue("@sname", key)
                     End If
-                    cmd.ExecuteNonQuery()
                     dr.Close()
+                    cmd.ExecuteNonQuery()
                     conn.Close()
                     dr = Nothing
                     conn.Dispose()
                 Catch ex As Exception
+                Finally
+                    If Not IsNothing(dr) Then dr.Close()
+                    If Not IsNothing(conn) Then conn.Close()
                 End Try
             End If
         Catch ex As Exception
@@ -654,7 +659,12 @@ Module PBModule1
         Dim request As HttpWebRequest = WebRequest.Create(url)
         Dim response As HttpWebResponse = request.GetResponse()
         Dim sr As StreamReader = New StreamReader(response.GetResponseStream())
-        Return sr.ReadToEnd()
+        Try
+            Return sr.ReadToEnd()
+        Finally
+            sr.Close()
+            response.Close()
+        End Try
     End Function
     Public Sub CreateDirtory(ByVal path As String)
         If (File.Exists(path) = False) Then
