@@ -38,8 +38,8 @@ Public Class UserClass
             Datalist.Clear()
         End If
         Dim str As String = "select * from sjjh_jhuser where jh_name=?"
+        Dim sqlconn As New Data.OleDb.OleDbConnection(connstr)
         Try
-            Dim sqlconn As New Data.OleDb.OleDbConnection(connstr)
             sqlconn.Open()
             Dim sc As New Data.OleDb.OleDbCommand(str, sqlconn)
             ' OleDb binds "?" placeholders by position and ignores the parameter name, so the
@@ -144,7 +144,9 @@ Public Class UserClass
             sc.Dispose()
             bv = r
         Catch ex As System.Exception
-
+            Datalist.Clear()
+        Finally
+            sqlconn.Close()
         End Try
         Return bv
     End Function
@@ -186,8 +188,8 @@ Public Class UserClass
             Case Else
                 str = "update sjjh_jhuser set " & key & "=? where jh_name=?"
         End Select
+        Dim myconn As New Data.OleDb.OleDbConnection(connstr)
         Try
-            Dim myconn As New Data.OleDb.OleDbConnection(connstr)
             myconn.Open()
             Dim mysc As New Data.OleDb.OleDbCommand(str, myconn)
             ' Value must be added before jh_name because the statement's first "?" is the new
@@ -199,6 +201,8 @@ Public Class UserClass
             myconn.Dispose()
             mysc.Dispose()
         Catch ex As Exception
+        Finally
+            myconn.Close()
         End Try
     End Sub
 
