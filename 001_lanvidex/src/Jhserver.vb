@@ -36,8 +36,8 @@ Public Class JHserver2
     Public Runing As Boolean = True
     Public ShowName As String = ""
     ''' <summary>
-    ''' Always returns the default False; any error ends the pass silently and the next poll tries
-    ''' again.
+    ''' Always returns the default False; an error in one row is written out and the next poll
+    ''' tries that row again.
     ''' </summary>
     Public Function readdata() As Boolean
         '-------------------
@@ -54,14 +54,18 @@ Public Class JHserver2
                 conn.Close()
                 If dttop.Rows.Count > 0 Then
                     For Each ff As DataRow In dttop.Rows
-                        Dim jhname As String = ff("jhname").ToString
-                        Dim cmd As String = ff("cmd").ToString
-                        Dim dat As String = ff("dat").ToString
-                        DoCmd(jhname, cmd, dat)
-                        ' The flag is cleared only after DoCmd returns; if DoCmd throws, the catch
-                        ' ends the whole pass and this row stays 'up' to run again on the next
-                        ' poll.
-                        SqlFunc("update teltable set sw='' where id=" & ff("id").ToString)
+                        Try
+                            Dim jhname As String = ff("jhname").ToString
+                            Dim cmd As String = ff("cmd").ToString
+                            Dim dat As String = ff("dat").ToString
+                            DoCmd(jhname, cmd, dat)
+                            ' The flag is cleared only after DoCmd returns; if DoCmd throws, its
+                            ' error is written out, this row stays 'up' to run again on the next
+                            ' poll, and the rows after it are still handled.
+                            SqlFunc("update teltable set sw='' where id=" & ff("id").ToString)
+                        Catch ex As Exception
+                            Console.Write(ex.Message)
+                        End Try
                     Next
                 End If
             End Using
@@ -117,7 +121,7 @@ ret1:
     ''' <summary>
     ''' Picks the target: every row already holding towho is updated, else the first free row ('' or
     ''' '无') is claimed, else a row is inserted. sw='down' marks a reply, as opposed to the 'up'
-    ''' commands read by readdata. Always returns True; errors only reach the console.
+    ''' commands read by readdata. Returns False when the write fails; errors reach the console.
     ''' </summary>
     Public Function AddSend(ByVal towho As String, ByVal cmd As String, Optional ByVal dat As String = "") As Boolean
         Dim conn As OleDbConnection = New OleDbConnection(connstr)
@@ -157,6 +161,7 @@ ret1:
             conn.Dispose()
         Catch ex As Exception
             Console.Write(ex.Message)
+            Return False
         Finally
             conn.Close()
         End Try
