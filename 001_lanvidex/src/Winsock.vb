@@ -428,7 +428,7 @@ jssj:
         System.Threading.Thread.Sleep(50) '等待更久
 
         Try
-            If client.Connected Then client.Close()
+            client.Close()
         Catch ex As Exception '常很慢
 
         End Try

@@ -412,8 +412,8 @@ breakpoint12:
                     tCommand.Parameters.AddWithValue("@svalue", Trim(str))
                     tCommand.Parameters.AddWithValue("@sname", key)
                 End If
-                tCommand.ExecuteNonQuery()
                 tread.Close()
+                tCommand.ExecuteNonQuery()
                 tconn.Close()
                 tread = Nothing
                 tconn.Dispose()
