@@ -1,4 +1,4 @@
-'lanvidex's side of the shared WpJianClass (002_tallenix/src/WpJianClass.vb): each account window
+'lanvidex's side of the shared WpJianClass (tallenix/WpJianClass.vb): each account window
 'holds its own OL, and the windows take turns through one flag of their own.
 Partial Public Class WpJianClass
     Private Shared _sys_wupinrun As Boolean
