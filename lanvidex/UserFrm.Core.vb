@@ -60,13 +60,13 @@ Partial Public Class UserFrm
     End Function
 
     Public Function SockExe2(ByVal Url As String, ByVal method As String, ByVal InputData As String, ByVal ReFerer As String, ByVal keywords As String, ByVal timeout As Short) As String
-        Dim sss As New Winsock
-        sss.cookies = IIf(CF_Cookie <> "", CF_Cookie, UserData.ReadData("cookies"))
-        sss.ReFerer = ReFerer : sss.method = method : sss.InputData = InputData
-        sss.Url = Url : sss.KeyWord = keywords : sss.timeout = timeout
-        sss.jhip = JH_Data.ip : sss.jhport = JH_Data.port : sss.Host = JH_Data.host : sss.userfrmwh = Me
-        sss.SockExe()
-        Return sss.strRetPage
+        Dim sock As New Winsock
+        sock.cookies = IIf(CF_Cookie <> "", CF_Cookie, UserData.ReadData("cookies"))
+        sock.ReFerer = ReFerer : sock.method = method : sock.InputData = InputData
+        sock.Url = Url : sock.KeyWord = keywords : sock.timeout = timeout
+        sock.jhip = JH_Data.ip : sock.jhport = JH_Data.port : sock.Host = JH_Data.host : sock.userfrmwh = Me
+        sock.SockExe()
+        Return sock.strRetPage
     End Function
 
     ''' <summary>
@@ -94,15 +94,15 @@ Partial Public Class UserFrm
         JhZt.srs = Val(Get_Str_html(html, ">杀人<", "<TD align=middle bgColor=#644e49><FONT color=#ffcc00>", "</FONT></TD>", 300))
         JhZt.baowu = Get_Str_html(html, ">宝物<", "<TD align=middle bgColor=#644e49><font color=#ffcc00>", "</font></TD>", 200)
         ' Attack and defence come as "current/max", e.g. "30/100".
-        Dim t2() As String = Split(GetSUBBstring(html, "<FONT color=#ffcc00>状态攻击：", "</FONT></font>"), "/")
-        If UBound(t2) = 1 Then
-            JhZt.gj = Val(t2(0))
-            JhZt.gj_max = Val(t2(1))
+        Dim pair() As String = Split(GetSUBBstring(html, "<FONT color=#ffcc00>状态攻击：", "</FONT></font>"), "/")
+        If UBound(pair) = 1 Then
+            JhZt.gj = Val(pair(0))
+            JhZt.gj_max = Val(pair(1))
         End If
-        t2 = Split(GetSUBBstring(html, "<FONT color=#ffcc00>状态防御：", "</FONT></font>"), "/")
-        If UBound(t2) = 1 Then
-            JhZt.fy = Val(t2(0))
-            JhZt.fy_max = Val(t2(1))
+        pair = Split(GetSUBBstring(html, "<FONT color=#ffcc00>状态防御：", "</FONT></font>"), "/")
+        If UBound(pair) = 1 Then
+            JhZt.fy = Val(pair(0))
+            JhZt.fy_max = Val(pair(1))
         End If
     End Function
 
@@ -111,11 +111,11 @@ Partial Public Class UserFrm
     ''' </summary>
     Public Function GetSUBBstring(ByVal html As String, ByVal sStart As String, ByVal sEnd As String) As String
         GetSUBBstring = ""
-        Dim num1 As Long = InStr(html, sStart, CompareMethod.Text)
-        If num1 <= 0 Then Exit Function
-        num1 = num1 + Len(sStart)
-        Dim num2 As Long = InStr(num1, html, sEnd, CompareMethod.Text)
-        If num2 > 0 Then GetSUBBstring = Mid(html, num1, num2 - num1)
+        Dim startPos As Long = InStr(html, sStart, CompareMethod.Text)
+        If startPos <= 0 Then Exit Function
+        startPos = startPos + Len(sStart)
+        Dim endPos As Long = InStr(startPos, html, sEnd, CompareMethod.Text)
+        If endPos > 0 Then GetSUBBstring = Mid(html, startPos, endPos - startPos)
     End Function
 
     ''' <summary>
@@ -131,14 +131,14 @@ Partial Public Class UserFrm
             Show_alertMess(html)
             Exit Sub
         End If
-        Dim tcount As Long = InStr(html, "parent.sh(", CompareMethod.Text)
-        Dim eMonth As Long
-        While tcount > 0
-            tcount += Len("parent.sh(")
-            eMonth = InStr(CInt(tcount), html, ");</script>", CompareMethod.Text)
-            If eMonth <= 0 Then Exit While
-            ChatShow_Says(Mid(html, CInt(tcount + 1), CInt(eMonth - tcount - 1)), "")
-            tcount = InStr(CInt(eMonth), html, "parent.sh(", CompareMethod.Text)
+        Dim pStart As Long = InStr(html, "parent.sh(", CompareMethod.Text)
+        Dim pEnd As Long
+        While pStart > 0
+            pStart += Len("parent.sh(")
+            pEnd = InStr(CInt(pStart), html, ");</script>", CompareMethod.Text)
+            If pEnd <= 0 Then Exit While
+            ChatShow_Says(Mid(html, CInt(pStart + 1), CInt(pEnd - pStart - 1)), "")
+            pStart = InStr(CInt(pEnd), html, "parent.sh(", CompareMethod.Text)
         End While
     End Sub
 
