@@ -119,23 +119,21 @@ Partial Public Class UserFrm
     ' 体力/内力/武功/银两/金币/道德/职业/魅力/存款/金币/杀人 
     ' 大于/小于==/<>/</</>  
     Sub Case_todo(ByVal Sy As String)
-        Dim SayTmp As String
+        Dim statName As String
         Dim c1, c2, c3 As Long
         Dim job_Tmp As String
-        Dim V3 As Long
-        Dim V4 As Double
-        Dim st1 As Long
-        Dim V1, V2, ALL As String
+        Dim limit As Long
+        Dim stat As Double
+        Dim op, msg As String
         Try
             c1 = 0
             c2 = 0
             c3 = 0
-            V3 = 0
-            V4 = 0
-            SayTmp = ""
-            V1 = ""
-            V2 = ""
-            ALL = ""
+            limit = 0
+            stat = 0
+            statName = ""
+            op = ""
+            msg = ""
             c1 = InStr(Sy, "(")
             If c1 <= 0 Then
                 GoTo Exit1
@@ -150,66 +148,66 @@ Partial Public Class UserFrm
             If c3 <= 0 Or c3 > c2 Then
                 GoTo Exit1
             End If
-            V1 = Mid(Sy, c3, 1)
-            SayTmp = Mid(Sy, c1 + 1, c3 - c1 - 1)
+            op = Mid(Sy, c3, 1)
+            statName = Mid(Sy, c1 + 1, c3 - c1 - 1)
             job_Tmp = Trim(Mid(Sy, c3 + 1, c2 - c3 - 1))
             Try
-                V3 = Val(Mid(Sy, c3 + 1, c2 - c3 - 1))
+                limit = Val(Mid(Sy, c3 + 1, c2 - c3 - 1))
             Catch ex As Exception
-                V3 = 0
+                limit = 0
             End Try
             ' Negative thresholds are clamped to 0, except where the text after the operator is a
             ' name, not a number.
-            If V3 < 0 And SayTmp <> "职业" And SayTmp <> "宝物" Then
-                V3 = 0
+            If limit < 0 And statName <> "职业" And statName <> "宝物" Then
+                limit = 0
             End If
             ' A missing "}" makes Mid throw. The outer Catch then reports it as a wrong command.
             c1 = InStr(Sy, "{")
             c2 = InStr(Sy, "}")
-            ALL = Mid(Sy, c1 + 1, c2 - c1 - 1)
-            If ALL = "" Then
+            msg = Mid(Sy, c1 + 1, c2 - c1 - 1)
+            If msg = "" Then
                 GoTo Exit1
             End If
 
-            Select Case SayTmp
+            Select Case statName
                 Case "体力"
-                    V4 = JhZt.Tl
+                    stat = JhZt.Tl
                 Case "内力"
-                    V4 = JhZt.Nl
+                    stat = JhZt.Nl
                 Case "武功"
-                    V4 = JhZt.wg
+                    stat = JhZt.wg
                 Case "银两"
-                    V4 = JhZt.yl
+                    stat = JhZt.yl
                 Case "金币"
-                    V4 = JhZt.jb
+                    stat = JhZt.jb
                 Case "道德"
-                    V4 = JhZt.dd
+                    stat = JhZt.dd
                 Case "职业"
                     ' For the profession the message goes through Say, not Talk, and fires
                     ' whenever the current profession differs from the named one.
                     If JhZt.Job <> job_Tmp Then
-                        Say(ALL, "大家", 0)
+                        Say(msg, "大家", 0)
                     End If
                     Exit Sub
                 Case "魅力"
-                    V4 = JhZt.ml
+                    stat = JhZt.ml
                 Case "存款"
-                    V4 = JhZt.ck
+                    stat = JhZt.ck
                 Case "杀人"
-                    V4 = JhZt.srs
+                    stat = JhZt.srs
                 Case Else
                     GoTo Exit1
             End Select
 
             ' Any operator other than ">" is treated as "<". Equal values and a stat of 0 never
             ' fire.
-            If V1 = ">" Then
-                If V4 > V3 And V4 <> 0 Then
-                    Talk(ALL, "", "大家", "", "", 0)
+            If op = ">" Then
+                If stat > limit And stat <> 0 Then
+                    Talk(msg, "", "大家", "", "", 0)
                 End If
             Else
-                If V4 < V3 And V4 <> 0 Then
-                    Talk(ALL, "", "大家", "", "", 0)
+                If stat < limit And stat <> 0 Then
+                    Talk(msg, "", "大家", "", "", 0)
                 End If
             End If
             Exit Sub
@@ -226,11 +224,10 @@ Exit1:
     Function Say(ByVal SayTmp As String, ByVal toWho As String, ByVal si As Integer) As String
         Try
             Say = ""
-            Dim Josn_will As String = ""
+            Dim Josn_cmd As String = ""
             Dim Josn_Name As String = ""
-            Dim Josn_temp As String = ""
             Dim Josn_str As String = ""
-            Dim Josn_saycolor As String = ""
+            Dim Josn_arg As String = ""
             Dim toWho_bak, toWho_User As String
             toWho_User = ""
             toWho_bak = Trim(OL.name)
@@ -250,16 +247,16 @@ Exit1:
                 If n <= 2 Then
                     Exit Function
                 End If
-                Josn_will = Trim(Mid(SayTmp, 2, n - 2))
+                Josn_cmd = Trim(Mid(SayTmp, 2, n - 2))
                 If n < Len(SayTmp) Then
-                    Josn_saycolor = Trim(Mid(SayTmp, n + 1, Len(SayTmp) - n))
+                    Josn_arg = Trim(Mid(SayTmp, n + 1, Len(SayTmp) - n))
                 End If
                 ' Unmatched command names fall through to Talk with the raw command name as
                 ' addsays.
-                toWho_User = Josn_will
-                Select Case Josn_will
+                toWho_User = Josn_cmd
+                Select Case Josn_cmd
                     Case "练功保护", "练功" '密码保护时间
-                        LG_baohu_func(Josn_saycolor)
+                        LG_baohu_func(Josn_arg)
                         Exit Function
                     Case "加入门派"
                         ' "/加入门派$" is 6 characters, so the argument starts at character 7. The
@@ -343,8 +340,6 @@ Exit1:
     '***换职业****  
     Sub CHwork(ByVal Newwork As String)
         Dim ck_tmp As String = ""
-        Dim tk4 As Long = 0
-        Dim tk5 As Long = 0
         Newwork = Trim(Newwork)
         ' Withdraws 50000 first when silver is below that, going through Talk and its 3 s spacing.
         If JhZt.yl < 50000 Then
