@@ -415,42 +415,26 @@ Partial Public Class UserFrm
     ''' </summary>
     Public Sub ZhongHua()
         Dim myjiance_features As check_hua_Class
-        Dim touxiang_status As String
-        Dim smiles_status As String
-        Dim forum_status As String
-        Dim dati_status As String
-        Dim GetStatus As String
-        Dim LPStart As Long
-        Dim DuanMsgPoint As Long
-        Dim EmailPoint As Long
         Dim R_html As String
-        Dim AddFriends As String
+        Dim keyPrefix As String
         Dim refstr As String
-        Dim safe_question As String
-        Dim safe_answer As String
-        Dim reflrl_keywords As String
-        Dim mystr As String
+        Dim refKeywords As String
+        Dim refMethon As String
 
-        DuanMsgPoint = 0
-        LPStart = 0
-        EmailPoint = 0
         refstr = ""
-        safe_question = ""
-        safe_answer = ""
+        refKeywords = ""
         R_html = ""
-        reflrl_keywords = ""
-        AddFriends = "jh_hua"
-        refstr = GetINI(AddFriends & "refererurl", "")
+        refMethon = ""
+        keyPrefix = "jh_hua"
+        refstr = GetINI(keyPrefix & "refererurl", "")
         refstr = Trim(LCase(refstr))
         refstr = Replace(refstr, "%name%", URLEncode(OL.name))
-        ' reflrl_keywords holds the request method read from "referermethon", and safe_question
-        ' holds the keywords.
-        reflrl_keywords = GetINI(AddFriends & "referermethon", "")
-        safe_question = GetINI(AddFriends & "refererkeywords", "")
+        refMethon = GetINI(keyPrefix & "referermethon", "")
+        refKeywords = GetINI(keyPrefix & "refererkeywords", "")
 
         addmsg(1, "正在种花...")
         delay(3500)
-        R_html = SockExe2(refstr, reflrl_keywords, "actid=-1&flowerid=-1", "Referer: http://%host%/garden/hua.asp", "", 5)
+        R_html = SockExe2(refstr, refMethon, "actid=-1&flowerid=-1", "Referer: http://%host%/garden/hua.asp", "", 5)
 
         myjiance_features = New check_hua_Class
         myjiance_features.win = Me
@@ -465,7 +449,7 @@ Partial Public Class UserFrm
             addmsg(1, "正在收花...")
             If mynum >= 100 Then
                 delay(3500)
-                SockExe2(refstr, reflrl_keywords, "actid=10&flowerid=-1", "Referer: http://%host%/garden/hua.asp", "", 5)
+                SockExe2(refstr, refMethon, "actid=10&flowerid=-1", "Referer: http://%host%/garden/hua.asp", "", 5)
             End If
 
             Dim zongzi_sum As Long
@@ -478,7 +462,7 @@ Partial Public Class UserFrm
 
             addmsg(1, "正在播种...")
             delay(3500)
-            SockExe2(refstr, reflrl_keywords, "actid=12&flowerid=-1", "Referer: http://%host%/garden/hua.asp", "", 5)
+            SockExe2(refstr, refMethon, "actid=12&flowerid=-1", "Referer: http://%host%/garden/hua.asp", "", 5)
             delay(3500)
         End If
 
@@ -535,12 +519,6 @@ Partial Public Class UserFrm
         hua_get_data = ""
         Dim cur_str As String
         cur_str = ""
-        Dim DuanMsgPoint As Long
-        DuanMsgPoint = 0
-        Dim LPStart As Long
-        LPStart = 0
-        Dim EmailPoint As Long
-        EmailPoint = 0
 
         Dim temp_str1 As String
         temp_str1 = "jh_zhu"
@@ -550,8 +528,6 @@ Partial Public Class UserFrm
         hua_ref_methon = GetINI(temp_str1 + "referermethon", "")
         hua_ref_keywords = GetINI(temp_str1 + "refererkeywords", "")
 
-        Dim cmd_str As String
-        cmd_str = "actid=-1&flowerid=-1"
         hua_ref_r_html = SockExe2(hua_ref_Page, hua_ref_methon, "actid=-1&flowerid=-1", "Referer: http://%host%/pig/hua.asp", "", 5)
 
         mychat = New ChatClass
@@ -640,12 +616,6 @@ Partial Public Class UserFrm
         hua_get_data = ""
         Dim cur_str As String
         cur_str = ""
-        Dim DuanMsgPoint As Long
-        DuanMsgPoint = 0
-        Dim LPStart As Long
-        LPStart = 0
-        Dim EmailPoint As Long
-        EmailPoint = 0
 
         Dim temp_str1 As String
         temp_str1 = "jh_zhu"
@@ -655,8 +625,6 @@ Partial Public Class UserFrm
         hua_ref_methon = GetINI(temp_str1 + "referermethon", "")
         hua_ref_keywords = GetINI(temp_str1 + "refererkeywords", "")
 
-        Dim cmd_str As String
-        cmd_str = "actid=-1&flowerid=-1"
         hua_ref_r_html = SockExe2(hua_ref_Page, hua_ref_methon, "actid=-1&flowerid=-1", "Referer: http://%host%/pig/hua.asp", "", 5)
 
         mychat = New ChatClass
@@ -707,12 +675,6 @@ Partial Public Class UserFrm
         hua_get_data = ""
         Dim cur_str As String
         cur_str = ""
-        Dim DuanMsgPoint As Long
-        DuanMsgPoint = 0
-        Dim LPStart As Long
-        LPStart = 0
-        Dim EmailPoint As Long
-        EmailPoint = 0
 
         Dim temp_str1 As String
         temp_str1 = "jh_hua"
@@ -794,44 +756,27 @@ Partial Public Class UserFrm
     ''' </summary>
     Public Sub YuangZhu()
         Dim myjiance_features As check_hua_Class
-        Dim touxiang_status As String
-        Dim smiles_status As String
-        Dim forum_status As String
-        Dim dati_status As String
-        Dim GetStatus As String
-        Dim LPStart As Long
-        Dim DuanMsgPoint As Long
-        Dim EmailPoint As Long
         Dim R_html As String
-        Dim AddFriends As String
+        Dim keyPrefix As String
         Dim refstr As String
-        Dim safe_question As String
-        Dim safe_answer As String
-        Dim reflrl_keywords As String
-        Dim mystr As String
+        Dim refKeywords As String
+        Dim refMethon As String
 
-        DuanMsgPoint = 0
-        LPStart = 0
-        EmailPoint = 0
         refstr = ""
-        safe_question = ""
-        safe_answer = ""
-        reflrl_keywords = ""
+        refKeywords = ""
+        refMethon = ""
         R_html = ""
-        AddFriends = "jh_zhu"
-        refstr = GetINI(AddFriends & "refererurl", "")
+        keyPrefix = "jh_zhu"
+        refstr = GetINI(keyPrefix & "refererurl", "")
         refstr = Trim(LCase(refstr))
         refstr = Replace(refstr, "%name%", URLEncode(OL.name))
-        reflrl_keywords = GetINI(AddFriends & "referermethon", "")
-        safe_question = GetINI(AddFriends & "refererkeywords", "")
-
-        Dim cmd_str As String
-        cmd_str = "actid=-1&flowerid=-1"
+        refMethon = GetINI(keyPrefix & "referermethon", "")
+        refKeywords = GetINI(keyPrefix & "refererkeywords", "")
 
         addmsg(1, "正在喂猪...")
         delay(3300)
 
-        R_html = SockExe2(refstr, reflrl_keywords, DataForMat("actid=-1&flowerid=-1"), "Referer: http://%host%/pig/hua.asp", "", 5)
+        R_html = SockExe2(refstr, refMethon, DataForMat("actid=-1&flowerid=-1"), "Referer: http://%host%/pig/hua.asp", "", 5)
 
         myjiance_features = New check_hua_Class
         myjiance_features.win = Me
@@ -845,7 +790,7 @@ Partial Public Class UserFrm
         If mynum >= 100 Or mynum = 0 Then
             If mynum >= 100 Then
                 delay(3200)
-                SockExe2(refstr, reflrl_keywords, DataForMat("actid=10&flowerid=-1"), "Referer: http://%host%/pig/hua.asp", "", 5)
+                SockExe2(refstr, refMethon, DataForMat("actid=10&flowerid=-1"), "Referer: http://%host%/pig/hua.asp", "", 5)
             End If
             Dim zongzi_sum As Long
             zongzi_sum = myjiance_features.get_zongzi(R_html)
@@ -855,7 +800,7 @@ Partial Public Class UserFrm
             End If
 
             delay(3300)
-            SockExe2(refstr, reflrl_keywords, DataForMat("actid=12&flowerid=-1"), "Referer: http://%host%/pig/hua.asp", "", 5)
+            SockExe2(refstr, refMethon, DataForMat("actid=12&flowerid=-1"), "Referer: http://%host%/pig/hua.asp", "", 5)
 
             delay(2000)
             dangwuping()
