@@ -16,11 +16,9 @@ Partial Public Class UserFrm
     Public Sub ChatShow_Says(ByVal says As String, ByVal timestr As String)
         Try
             Dim sayer() As String
-            Dim spos As Long, epos As Long
-            Dim fntcolor As String, csnum As Short, fntedit As String, timestramd As String, 私聊cc As String
+            Dim link As String, csnum As Short, fntedit As String, 私聊cc As String
             Dim shows As String
             shows = ""
-            timestramd = ""
             If says = "" Then Exit Sub
             If Mid(says, Len(says), 1) = "1" Then shows = "【私聊】"
             ' The last three characters are a suffix and are not part of the record. A final "1"
@@ -145,26 +143,23 @@ Partial Public Class UserFrm
             ' Closing font tags are removed before ReplaceHtml strips the opening tags.
             fntedit = Replace(fntedit, "</font>", "")
             '过滤html创造可读内容
-            spos = 0
-            epos = 0
-            fntcolor = ""
+            link = ""
             fntedit = ReplaceHtml(fntedit, "<font")
             fntedit = ReplaceHtml(fntedit, "<img")
             fntedit = Replace(fntedit, "<b>", "", 1, -1, CompareMethod.Text)
             fntedit = Replace(fntedit, "</b>", "", 1, -1, CompareMethod.Text)
             fntedit = Replace(fntedit, "<br>", vbCrLf, 1, -1, CompareMethod.Text)
-            timestramd = fntedit
 
             ' Link markup around either name is reduced to "[name]" before the "##" and "%%"
             ' placeholders are filled in.
-            fntcolor = "<a href=javascript:parent.sw(\'[" & sayer(3) & "]\'); target=talk>" & sayer(3) & "</a>"
-            fntedit = Replace(fntedit, fntcolor, "[" & sayer(3) & "]", 1, -1, CompareMethod.Text)
-            fntcolor = "<a href=javascript:parent.sw(\'[" & sayer(3) & "]\');>" & sayer(3) & "</a>"
-            fntedit = Replace(fntedit, fntcolor, "[" & sayer(3) & "]", 1, -1, CompareMethod.Text)
-            fntcolor = "<a href=javascript:parent.sw(\'[" & sayer(5) & "]\'); target=talk>" & sayer(5) & "</a>"
-            fntedit = Replace(fntedit, fntcolor, "[" & sayer(5) & "]", 1, -1, CompareMethod.Text)
-            fntcolor = "<a href=javascript:parent.sw(\'[" & sayer(5) & "]\');>" & sayer(5) & "</a>"
-            fntedit = Replace(fntedit, fntcolor, "[" & sayer(5) & "]", 1, -1, CompareMethod.Text)
+            link = "<a href=javascript:parent.sw(\'[" & sayer(3) & "]\'); target=talk>" & sayer(3) & "</a>"
+            fntedit = Replace(fntedit, link, "[" & sayer(3) & "]", 1, -1, CompareMethod.Text)
+            link = "<a href=javascript:parent.sw(\'[" & sayer(3) & "]\');>" & sayer(3) & "</a>"
+            fntedit = Replace(fntedit, link, "[" & sayer(3) & "]", 1, -1, CompareMethod.Text)
+            link = "<a href=javascript:parent.sw(\'[" & sayer(5) & "]\'); target=talk>" & sayer(5) & "</a>"
+            fntedit = Replace(fntedit, link, "[" & sayer(5) & "]", 1, -1, CompareMethod.Text)
+            link = "<a href=javascript:parent.sw(\'[" & sayer(5) & "]\');>" & sayer(5) & "</a>"
+            fntedit = Replace(fntedit, link, "[" & sayer(5) & "]", 1, -1, CompareMethod.Text)
             fntedit = Replace(fntedit, "##", "[" & sayer(3) & "]")
             fntedit = Replace(fntedit, "%%", "[" & sayer(5) & "]")
 
