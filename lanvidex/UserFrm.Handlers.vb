@@ -114,8 +114,7 @@ Partial Public Class UserFrm
     ''' Gives "RRGGBB" with no "#". For example, (255,165,0) gives "FFA500".
     ''' </summary>
     Public Function ChargeColor(ByVal cc As Color) As String
-        Dim ss As String = Gethex(cc.R) & Gethex(cc.G) & Gethex(cc.B)
-        Return ss
+        Return Gethex(cc.R) & Gethex(cc.G) & Gethex(cc.B)
     End Function
 
     Public Function Gethex(ByVal ss As Byte) As String
@@ -339,44 +338,44 @@ Partial Public Class UserFrm
         'value=7>31!day</option>
         '<option value='7' selected>31!day</option>
         Dim i, t, dzz As Long
-        Dim dd As String = ""
-        Dim zz As String
+        Dim names As String = ""
+        Dim roomName As String
         Dim ccc As String = ""
-        zz = ""
+        roomName = ""
         i = InStr(ss, "' selected>", vbBinaryCompare)
         Do While i > 0
             i = i + Len("' selected>")
             t = InStr(i, ss, "</option>", vbTextCompare)
             If t <= 0 Then Exit Do
-            zz = Mid(ss, i, t - i)
-            If zz = "" Then Exit Do
-            For dzz = 1 To Len(zz)
-                ccc = Mid(zz, dzz, 1)
+            roomName = Mid(ss, i, t - i)
+            If roomName = "" Then Exit Do
+            For dzz = 1 To Len(roomName)
+                ccc = Mid(roomName, dzz, 1)
                 Select Case Asc(ccc)
                     ' Asc uses the ANSI code page, so double-byte characters give negative codes.
                     ' The name is cut at the first digit or at that code.
                     Case 48 To 57, -24130 '0-9 或者##
-                        zz = Mid(zz, 1, dzz - 1)
+                        roomName = Mid(roomName, 1, dzz - 1)
                         Exit For
                 End Select
             Next
-            If dd <> "" Then dd = dd & "&&"
-            dd = dd & zz
+            If names <> "" Then names = names & "&&"
+            names = names & roomName
             i = InStr(t, ss, "' selected>", vbTextCompare)
         Loop
-        Dim xx As String = ""
-        If dd <> "" Then
-            xx = dd
+        Dim roomList As String = ""
+        If names <> "" Then
+            roomList = names
         Else
-            xx = ini_r_w("", "sjjh_room", OPT_TYPE_NUM.system, "", 0)
+            roomList = ini_r_w("", "sjjh_room", OPT_TYPE_NUM.system, "", 0)
         End If
 
-        Dim dz() As String = Split(xx, "&&")
+        Dim rooms() As String = Split(roomList, "&&")
         ' Only a list of two or more names is searched. A single name returns 0, which is also its
         ' own index.
-        If UBound(dz) > 0 Then
-            For t = 0 To UBound(dz)
-                If Trim(dz(t)) = room Then
+        If UBound(rooms) > 0 Then
+            For t = 0 To UBound(rooms)
+                If Trim(rooms(t)) = room Then
                     Return t
                 End If
             Next
@@ -447,24 +446,23 @@ Partial Public Class UserFrm
             If InStr(hh, "alert('提示：你还没有宠物！或者您的宠物没有出战", vbTextCompare) > 0 Then Exit Sub
             st2 = InStr(hh, "饱食度:<", vbTextCompare)
             If st2 > 0 Then
-                Dim vvV1 As String = Mid(hh, st2, 100)
+                Dim satiety As String = Mid(hh, st2, 100)
                 ' "30%" is removed from the 100-character slice before it is parsed.
-                vvV1 = Replace(vvV1, "30%", "", 1, -1, vbTextCompare)
-                vvV1 = Separation2(vvV1)
+                satiety = Replace(satiety, "30%", "", 1, -1, vbTextCompare)
+                satiety = Separation2(satiety)
                 ' An empty reading counts as 0, which leads to feeding.
-                If vvV1 = "" Then vvV1 = "0"
-                Dim uuu As Long = CLng(vvV1)
-                If uuu <= 80 Then
+                If satiety = "" Then satiety = "0"
+                If CLng(satiety) <= 80 Then
                     SockExe2("/pet/weipetok.asp?huaname=" & URLEncode("丹思"), "GET", "", "http://%host%/pet/pet.asp", "", 5)
                 End If
             End If
             st2 = InStr(hh, "照顾:<", vbTextCompare)
             If st2 > 0 Then
-                Dim vvV1 As String = Mid(hh, st2, 100)
-                vvV1 = Separation(vvV1)
+                Dim care As String = Mid(hh, st2, 100)
+                care = Separation(care)
                 '<td width="20%" height="20">
                 '          照顾:< 无 </td>
-                If vvV1 = "0" Then
+                If care = "0" Then
                     hh = SockExe2("/pet/cz1.asp?act=" & URLEncode("锻炼"), "GET", "", "http://%host%/pet/pet.asp", "", 5)
                 End If
             End If
@@ -609,7 +607,7 @@ Partial Public Class UserFrm
     Private Sub Button8_Click_1(sender As Object, e As EventArgs) Handles Button11.Click
         Dim mm As New check_hua_Class
         mm.win = Me
-        mm.mmmm()
+        mm.huayuan()
     End Sub
 
     Private Sub SplitContainer4_Panel2_Paint(sender As Object, e As PaintEventArgs)
@@ -658,30 +656,30 @@ Partial Public Class UserFrm
     Private Sub setListView1Do(ByVal lis As scheduleEvent.RemainingObj())
         ' Walks backwards so removing a row does not shift the rows still to be checked.
         For i As Integer = ListView1.Items.Count - 1 To 0 Step -1
-            Dim fonded As Boolean = False
+            Dim found As Boolean = False
             For Each ii In lis
                 If ListView1.Items(i).SubItems(0).Text = ii.name Then
-                    fonded = True
+                    found = True
                     Exit For
                 End If
             Next
-            If fonded = False Then
+            If found = False Then
                 ListView1.Items(i).Remove()
             End If
         Next
 
         For Each ii In lis
-            Dim fonded As Boolean = False
+            Dim found As Boolean = False
             For Each ii1 As ListViewItem In ListView1.Items
 
                 ' If two events share a name, both update the same row.
                 If ii1.SubItems(0).Text = ii.name Then
                     ii1.SubItems(1).Text = ii.remainingTime
-                    fonded = True
+                    found = True
                     Exit For
                 End If
             Next
-            If fonded = False Then
+            If found = False Then
                 ' A new ListViewItem already holds one subitem, its text. Add therefore fills
                 ' column 1.
                 Dim ii1 As New ListViewItem()

@@ -22,7 +22,6 @@ Partial Public Class UserFrm
             Dim a As String = ""
             Dim Sqs As String = ""
             Dim ii As Long = 0
-            Dim io As Long = 0
             Dim doFlag As Long
             ' InStr is 1-based and gives 0 when "$" is absent. Arguments are taken only when "$"
             ' is not the first character.

@@ -28,6 +28,6 @@ Public Class check_hua_Class
     Public Sub dangwppin()
     End Sub
 
-    Public Sub mmmm()
+    Public Sub huayuan()
     End Sub
 End Class
