@@ -5,7 +5,7 @@ Imports System.Net.Dns
 #Region "类定义"
 ''' <summary>
 ''' WpJianClass accepts items offered in chat text on a background thread. It serves tallenix's
-''' chat window and lanvidex's account window (lanvidex links this file; its WpJianClass.2.vb gives
+''' chat window and lanvidex's account window (lanvidex links this file; its WpJianClass.AccountWindow.vb gives
 ''' the account window's own OL), so the window is taken late bound.
 ''' </summary>
 Partial Public Class WpJianClass
