@@ -245,10 +245,10 @@ xz:
             ' byte count only while the body is ASCII text.
             strFetchContent = _
                H_A & ReFerer & _
-            "Accept-Language: zh-cn" & vbCrLf & _
-            "Content-Type: application/x-www-form-urlencoded" & vbCrLf & _
-            "Accept-Encoding: gzip, deflate" & vbCrLf & _
-            "User-Agent: Mozilla/4.0 (compatible; MSIE 7.0; Windows NT 5.2; .NET CLR 1.1.4322; .NET4.0C; .NET4.0E; .NET CLR 2.0.50727)" & vbCrLf & _
+            H_G & _
+            H_type & _
+            H_encode & _
+            H_user & _
             hs & _
             "Content-Length: " & Len(InputData) & vbCrLf & _
                H_C & _
@@ -259,9 +259,9 @@ xz:
         Else
             strFetchContent = _
                H_A & ReFerer & _
-                "Accept-Language: zh-cn" & vbCrLf & _
-                "Accept-Encoding: gzip, deflate" & vbCrLf & _
-               "User-Agent: Mozilla/4.0 (compatible; MSIE 7.0; Windows NT 5.2; .NET CLR 1.1.4322; .NET4.0C; .NET4.0E; .NET CLR 2.0.50727)" & vbCrLf & _
+                H_G & _
+                H_encode & _
+               H_user & _
                hs & H_C & _
                Http_hh & _
                cookies
