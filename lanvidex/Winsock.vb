@@ -86,7 +86,7 @@ Public Class Winsock
             SockCont.Wiat += 1
         End SyncLock
 
-        Dim tji As Long = 0
+        Dim waitPolls As Long = 0
         ' Waits while the number of running requests is at the shared limit. It polls every 50 ms,
         ' so 400 polls give up after about 20 s. Every way out of this loop has to undo the Wiat
         ' increment above.
@@ -104,8 +104,8 @@ wt:
                 Exit Sub
             End If
             Console.Write(userfrmwh.OL.name & "-->等待连接: " & Url & vbCrLf)
-            tji = tji + 1
-            If tji > 400 Then '20秒超过马上退出线程
+            waitPolls = waitPolls + 1
+            If waitPolls > 400 Then '20秒超过马上退出线程
                 SyncLock SockCont.Lock
                     SockCont.Wiat -= 1
                 End SyncLock
@@ -141,14 +141,14 @@ wt:
         Dim t1 As System.Threading.Thread
         t1 = New System.Threading.Thread(AddressOf SockExe2)
         t1.Start()
-        Dim tt As Long
-        tt = 0
+        Dim runPolls As Long
+        runPolls = 0
         ' Polls the flag set by SockExe2 every 100 ms. After 600 polls (about 60 s) the worker is
         ' aborted and its connection closed.
         While Not _finished
             System.Threading.Thread.Sleep(100)  '结束 超时1分钟
-            tt += 1
-            If tt >= 600 Then
+            runPolls += 1
+            If runPolls >= 600 Then
                 Try
                     t1.Abort() '强制结束子线程
                     client.Close()
@@ -165,20 +165,18 @@ xz:
         End SyncLock
     End Sub
 
-    Public Function geturl(ByVal uuu As String) As String
-        Dim tpp As Long
-        Dim tpp2 As Long
-        Dim tty As String
+    Public Function geturl(ByVal head As String) As String
+        Dim labelPos As Long
+        Dim lineEnd As Long
         geturl = ""
         Try
-            tpp = InStr(uuu, "Location:", CompareMethod.Text)
-            If tpp > 0 Then
-                tpp2 = InStr(tpp, uuu, vbCrLf, CompareMethod.Text)
-                If tpp2 > tpp Then
+            labelPos = InStr(head, "Location:", CompareMethod.Text)
+            If labelPos > 0 Then
+                lineEnd = InStr(labelPos, head, vbCrLf, CompareMethod.Text)
+                If lineEnd > labelPos Then
                     ' The returned text starts at "Location:" and includes that label. It is empty
                     ' when there is no label or no CRLF after it.
-                    tty = Mid(uuu, tpp, tpp2 - tpp)
-                    geturl = tty
+                    geturl = Mid(head, labelPos, lineEnd - labelPos)
                     Exit Function
                 End If
             End If
@@ -233,7 +231,7 @@ xz:
         ' prefix is added.
         ReFerer = Replace(ReFerer, "%host%", Host, , -1, CompareMethod.Text)
 
-        Dim ggg As String = ""
+        Dim request As String = ""
 
         ' Url is overwritten with the full request line. Later checks for "/action.asp" search
         ' this line, and calling this method again would wrap it a second time.
@@ -267,12 +265,11 @@ xz:
                cookies
         End If
 
-        ggg = Url & strFetchContent
+        request = Url & strFetchContent
         Dim encoding As Encoding = System.Text.Encoding.ASCII
         Dim thedata() As Byte
         '封装命令字符串
-        thedata = encoding.GetBytes(ggg)
-        Dim st As Date = Now
+        thedata = encoding.GetBytes(request)
         client = New TcpClient '创建TcpClient实例
         client.LingerState = New LingerOption(True, 3) '立即关闭
         client.ReceiveTimeout = 20000
@@ -310,8 +307,8 @@ xz:
             GoTo xxxxccc
         End If
 
-        Dim cxjh As New ClassEncode '解jh
-        cxjh.url = Url
+        Dim replyDecoder As New ClassEncode '解jh
+        replyDecoder.url = Url
 
         If client.Connected Then
             Addmsg("连接成功")
@@ -321,12 +318,11 @@ xz:
             ' Through a proxy, a CONNECT tunnel is opened first. Its reply is read once into its
             ' own decoder and accepted on an HTTP 200 status line or "Connection established".
             If proxyEnable Then
-                Dim encoding2 As Encoding = System.Text.Encoding.ASCII
-                Dim pxjh As New ClassEncode
-                Dim str1 As String = "CONNECT " + Host + ":" + CStr(jhport) + " HTTP/1.1" + vbCrLf + vbCrLf
-                Dim ccc() As Byte = encoding2.GetBytes(str1)
+                Dim proxyDecoder As New ClassEncode
+                Dim connectRequest As String = "CONNECT " + Host + ":" + CStr(jhport) + " HTTP/1.1" + vbCrLf + vbCrLf
+                Dim connectBytes() As Byte = encoding.GetBytes(connectRequest)
                 Try
-                    stream.Write(ccc, 0, ccc.Length) '发生
+                    stream.Write(connectBytes, 0, connectBytes.Length) '发生
                 Catch ex As Exception
                     errtext = ex.Source() + "Message : " + ex.Message
                     Addmsg("发送错误")
@@ -341,9 +337,9 @@ xz:
                     srd = 0
                 End Try
                 If srd > 0 Then
-                    pxjh.Add(Ret, srd)
+                    proxyDecoder.Add(Ret, srd)
                 End If
-                strRetPage = CStr(pxjh.GetbufString()) '自动解码
+                strRetPage = proxyDecoder.GetbufString() '自动解码
                 If InStr(strRetPage, "HTTP/1.1 200", CompareMethod.Text) <= 0 And InStr(strRetPage, "HTTP/1.0 200", CompareMethod.Text) <= 0 And InStr(strRetPage, "Connection established", CompareMethod.Text) <= 0 Then
                     Addmsg("代理连接失败")
                     client.Close()
@@ -363,18 +359,12 @@ xz:
                 _finished = True
                 GoTo xxxxccc
             End Try
-            Dim hhj As Long = 0
-            Dim zzb As Integer = 0
-            Dim kkjj As String = ""
-            Dim listXG() As String
+            Dim keywordList() As String
             ' Keywords are separated by "##". Empty entries are skipped, so an empty KeyWord never
             ' matches.
-            listXG = Split(KeyWord, "##")
+            keywordList = Split(KeyWord, "##")
             Dim stCont As Long = 0
-            Dim stCont2 As Long = 0
-            Dim el As Date = Now ' 查是超时
-            Dim ggll As String = ""
-            Dim ttvv As Long = 1
+            Dim readStart As Date = Now ' 查是超时
             Addmsg("开始接收数据")
 
             ' srd starts at 1 so the loop runs at least once. A read error or a closed stream sets
@@ -387,17 +377,17 @@ xz:
                     srd = 0
                 End Try
                 If srd > 0 Then
-                    cxjh.Add(Ret, srd)
+                    replyDecoder.Add(Ret, srd)
                 End If
                 stCont = stCont + srd
-                strRetPage = cxjh.GetbufString()
-                http_h = cxjh.httphead
+                strRetPage = replyDecoder.GetbufString()
+                http_h = replyDecoder.httphead
                 ' Keyword and "</html>" matches end the read only once the reply declares chunked
-                ' transfer. Otherwise the read ends on cxjh.Finish, a closed stream or the 90 s
+                ' transfer. Otherwise the read ends on replyDecoder.Finish, a closed stream or the 90 s
                 ' limit.
                 If InStr(strRetPage, "Transfer-Encoding: chunked", CompareMethod.Text) > 0 Then
-                    For i As Long = 0 To UBound(listXG)
-                        If InStr(strRetPage, listXG(i), CompareMethod.Text) > 0 And listXG(i) <> "" Then
+                    For i As Long = 0 To UBound(keywordList)
+                        If InStr(strRetPage, keywordList(i), CompareMethod.Text) > 0 And keywordList(i) <> "" Then
                             GoTo jssj
                         End If
                     Next
@@ -405,16 +395,16 @@ xz:
                         GoTo jssj
                     End If
                 End If
-                If cxjh.Finish Then GoTo jssj
+                If replyDecoder.Finish Then GoTo jssj
                 ' For action.asp, Finish is set after the first pass, so the next pass ends the
                 ' read at the Finish check.
                 If InStr(Url, "/action.asp", CompareMethod.Text) > 0 Then
-                    cxjh.Finish = True
+                    replyDecoder.Finish = True
                 End If
 
                 ' 90 s counted from the first receive, independent of the 60 s watchdog in
                 ' SockExe.
-                If DateDiff(DateInterval.Second, el, Now) > 90 Then '90秒强制退出
+                If DateDiff(DateInterval.Second, readStart, Now) > 90 Then '90秒强制退出
                     GoTo jssj
                 End If
 
@@ -433,7 +423,7 @@ jssj:
 
         End Try
 
-        cxjh = Nothing
+        replyDecoder = Nothing
         Addmsg("完成")
         _finished = True
 ' Every exit path reaches here. Early exits set _finished themselves before jumping.
@@ -443,14 +433,13 @@ xxxxccc:
 
     '测试函数
     Private Sub test(ByVal st As String)
-        Dim encoding2 As Encoding = System.Text.Encoding.ASCII
-        Dim str1 As String = "CONNECT " + Host + ":80 HTTP/1.1" + vbCrLf + vbCrLf
+        Dim connectRequest As String = "CONNECT " + Host + ":80 HTTP/1.1" + vbCrLf + vbCrLf
 
 
         Dim encoding As Encoding = System.Text.Encoding.ASCII
         Dim thedata() As Byte
         '封装命令字符串
-        thedata = encoding.GetBytes(str1)
+        thedata = encoding.GetBytes(connectRequest)
         Dim client As New TcpClient '创建TcpClient实例
         client.LingerState = New LingerOption(True, 3) '立即关闭
         client.ReceiveTimeout = 20000
@@ -472,7 +461,7 @@ xxxxccc:
         Catch ex As Exception
             client = Nothing
         End Try
-        Dim cxjh As New ClassEncode '解jh
+        Dim replyDecoder As New ClassEncode '解jh
         Dim Ret(20000) As Byte '接受缓冲
         Dim strRetPage As String
         Dim http_h As String
@@ -482,12 +471,12 @@ xxxxccc:
             srd = 0
         End Try
         If srd > 0 Then
-            cxjh.Add(Ret, srd)
+            replyDecoder.Add(Ret, srd)
         End If
-        strRetPage = CStr(cxjh.GetbufString()) '自动解码
-        http_h = cxjh.httphead
+        strRetPage = replyDecoder.GetbufString() '自动解码
+        http_h = replyDecoder.httphead
 
-        thedata = encoding2.GetBytes(st)
+        thedata = encoding.GetBytes(st)
         Try
             stream.Write(thedata, 0, thedata.Length)
         Catch ex As Exception
@@ -499,11 +488,11 @@ nod1:   Try
             srd = 0
         End Try
         If srd > 0 Then
-            cxjh.Add(Ret, srd)
+            replyDecoder.Add(Ret, srd)
 
         End If
-        strRetPage = CStr(cxjh.GetbufString()) '自动解码
-        http_h = cxjh.httphead
+        strRetPage = replyDecoder.GetbufString() '自动解码
+        http_h = replyDecoder.httphead
     End Sub
 
 End Class
