@@ -46,23 +46,23 @@ Public Class JHserver2
                 conn.Open()
                 ' Only rows flagged 'up' with a real user name are commands; '' and '无' mark free
                 ' rows that AddSend may claim.
-                Dim imgdp1 As OleDbDataAdapter = New OleDbDataAdapter("select * from teltable where sw='up' and jhname<>'' and jhname<>'无'", conn)
-                Dim dttop As New DataTable()
-                imgdp1.Fill(dttop)
-                ' The rows are already in dttop, so the connection can close here; AddSend,
+                Dim adapter As OleDbDataAdapter = New OleDbDataAdapter("select * from teltable where sw='up' and jhname<>'' and jhname<>'无'", conn)
+                Dim table As New DataTable()
+                adapter.Fill(table)
+                ' The rows are already in table, so the connection can close here; AddSend,
                 ' reached through DoCmd, opens its own.
                 conn.Close()
-                If dttop.Rows.Count > 0 Then
-                    For Each ff As DataRow In dttop.Rows
+                If table.Rows.Count > 0 Then
+                    For Each row As DataRow In table.Rows
                         Try
-                            Dim jhname As String = ff("jhname").ToString
-                            Dim cmd As String = ff("cmd").ToString
-                            Dim dat As String = ff("dat").ToString
+                            Dim jhname As String = row("jhname").ToString
+                            Dim cmd As String = row("cmd").ToString
+                            Dim dat As String = row("dat").ToString
                             DoCmd(jhname, cmd, dat)
                             ' The flag is cleared only after DoCmd returns; if DoCmd throws, its
                             ' error is written out, this row stays 'up' to run again on the next
                             ' poll, and the rows after it are still handled.
-                            SqlFunc("update teltable set sw='' where id=" & ff("id").ToString)
+                            SqlFunc("update teltable set sw='' where id=" & row("id").ToString)
                         Catch ex As Exception
                             Console.Write(ex.Message)
                         End Try
@@ -127,32 +127,32 @@ ret1:
         Dim conn As OleDbConnection = New OleDbConnection(connstr)
         Try
             conn.Open()
-            Dim imgdp1 As OleDbDataAdapter
-            imgdp1 = New OleDbDataAdapter("select * from teltable where jhname=?", conn)
-            imgdp1.SelectCommand.Parameters.AddWithValue("?", If(towho, ""))
-            Dim dttop As New DataTable()
-            imgdp1.Fill(dttop)
-            Dim sqll As String = ""
+            Dim adapter As OleDbDataAdapter
+            adapter = New OleDbDataAdapter("select * from teltable where jhname=?", conn)
+            adapter.SelectCommand.Parameters.AddWithValue("?", If(towho, ""))
+            Dim table As New DataTable()
+            adapter.Fill(table)
+            Dim sql As String = ""
             Dim pars As New List(Of String)
-            If dttop.Rows.Count > 0 Then
-                sqll = "update teltable set cmd=?,dat=?,sw='down' where jhname=?"
+            If table.Rows.Count > 0 Then
+                sql = "update teltable set cmd=?,dat=?,sw='down' where jhname=?"
                 pars.AddRange({cmd, dat, towho})
             Else
-                imgdp1 = New OleDbDataAdapter("select * from teltable where jhname='' or jhname='无' ", conn)
-                dttop = New DataTable()
-                imgdp1.Fill(dttop)
-                If dttop.Rows.Count > 0 Then
-                    Dim ff As DataRow = dttop.Rows(0)
-                    sqll = "update teltable set cmd=?,dat=?,sw='down',jhname=? where id=" & ff("id").ToString
+                adapter = New OleDbDataAdapter("select * from teltable where jhname='' or jhname='无' ", conn)
+                table = New DataTable()
+                adapter.Fill(table)
+                If table.Rows.Count > 0 Then
+                    Dim row As DataRow = table.Rows(0)
+                    sql = "update teltable set cmd=?,dat=?,sw='down',jhname=? where id=" & row("id").ToString
                     pars.AddRange({cmd, dat, towho})
                 Else
                     ' OLE DB parameters are positional, so pars must follow the order of the ?
                     ' marks; for the insert, towho comes first.
-                    sqll = "insert into teltable(jhname,cmd,dat,sw,xlock) values(?,?,?,'down',0)"
+                    sql = "insert into teltable(jhname,cmd,dat,sw,xlock) values(?,?,?,'down',0)"
                     pars.AddRange({towho, cmd, dat})
                 End If
             End If
-            Dim cmd1 As OleDbCommand = New OleDbCommand(sqll, conn)
+            Dim cmd1 As OleDbCommand = New OleDbCommand(sql, conn)
             For Each p As String In pars
                 cmd1.Parameters.AddWithValue("?", If(p, ""))
             Next
@@ -182,16 +182,16 @@ Public Class JHserverClass
     ''' <summary>
     ''' 准备仙剑服务
     ''' </summary>
-    ''' <param name="dd">主窗体</param>
+    ''' <param name="disp">主窗体</param>
     ''' <param name="port">端口</param>
     ''' <remarks></remarks>
-    Public Sub JHServer(ByVal dd As dispFrm, ByVal port As Long)
+    Public Sub JHServer(ByVal disp As dispFrm, ByVal port As Long)
         ' Binds to loopback only, so only local connections are accepted. Start depends on this
         ' having run.
-        Dim serv_hd As IPAddress = IPAddress.Parse(server_ip)
+        Dim address As IPAddress = IPAddress.Parse(server_ip)
         server_port = port
-        Server = New TcpListener(serv_hd, CInt(port))
-        DispFrmWh = dd
+        Server = New TcpListener(address, CInt(port))
+        DispFrmWh = disp
     End Sub
     ''' <summary>
     ''' 启动
