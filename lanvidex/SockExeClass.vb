@@ -19,15 +19,15 @@ Public Class SockExeClass
     ''' <returns>返回响应体页面，字符串</returns>
     Public Function SockExe(ByVal Url As String, ByVal method As String, ByVal InputData As String, ByVal ReFerer As String, ByVal keywords As String, ByVal timeout As Short) As String
         SockExe = ""
-        Dim sss As New Winsock
-        sss.cookies = ""
-        sss.ReFerer = ReFerer
-        sss.method = method
-        sss.InputData = InputData
-        sss.Url = Url : sss.KeyWord = keywords : sss.timeout = timeout
+        Dim sock As New Winsock
+        sock.cookies = ""
+        sock.ReFerer = ReFerer
+        sock.method = method
+        sock.InputData = InputData
+        sock.Url = Url : sock.KeyWord = keywords : sock.timeout = timeout
         ' Each call uses a new Winsock with empty cookies.
-        sss.jhip = ip : sss.jhport = CInt(port) : sss.Host = host : sss.wait = False
-        sss.SockExe() : SockExe = sss.strRetPage : sss = Nothing
+        sock.jhip = ip : sock.jhport = CInt(port) : sock.Host = host : sock.wait = False
+        sock.SockExe() : SockExe = sock.strRetPage : sock = Nothing
     End Function
 
 End Class
