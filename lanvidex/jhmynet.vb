@@ -37,11 +37,11 @@ Public Class UserClass
         If Datalist.Count > 0 Then
             Datalist.Clear()
         End If
-        Dim str As String = "select * from sjjh_jhuser where jh_name=?"
+        Dim sql As String = "select * from sjjh_jhuser where jh_name=?"
         Dim sqlconn As New Data.OleDb.OleDbConnection(connstr)
         Try
             sqlconn.Open()
-            Dim sc As New Data.OleDb.OleDbCommand(str, sqlconn)
+            Dim sc As New Data.OleDb.OleDbCommand(sql, sqlconn)
             ' OleDb binds "?" placeholders by position and ignores the parameter name, so the
             ' order of AddWithValue calls must match the order of "?" in the SQL.
             sc.Parameters.AddWithValue("@jh_name", jh_name)
@@ -154,11 +154,9 @@ Public Class UserClass
     ''' 设置数值内存中
     ''' </summary>
     Public Sub SetValue(ByVal key As String, ByVal value As String)
-        Dim dt As UserDataTypeClass = Nothing
         For Each dd As UserDataTypeClass In Datalist
             If LCase(key) = LCase(dd.sname) Then
                 dd.svalue = value
-                dt = dd
                 Exit For
             End If
         Next
@@ -267,7 +265,6 @@ Public Class WorkClass
     ''' 获得脚本所有语句的字符串
     ''' </summary>
     Public Function Get_all_ss() As String
-        Dim s As String = ""
         Dim ss As String = ""
         Try
             For i As Long = 0 To worklist.Count - 1
@@ -276,8 +273,7 @@ Public Class WorkClass
         Catch ex As Exception
 
         End Try
-        s = ss
-        Return s
+        Return ss
     End Function
     Public Sub _Add(ByVal ww As String)
         ' Blank lines are dropped, so worklist indexes count only non-empty lines.
@@ -327,13 +323,13 @@ Public Class WorkDataType
         ' A line has the form "/cmd$arg". For "/rem$start", comm is "rem" and sy is "start".
         comm = Trim(Getcmdforstr(ww))
         WorkString = ww
-        Dim intx As Long = InStr(ww, "$", vbBinaryCompare)
+        Dim dollarPos As Long = InStr(ww, "$", vbBinaryCompare)
         ' sy is taken after the first "$" in the whole line and is set only when a command was
         ' found.
-        If comm <> "" And intx > 1 Then
+        If comm <> "" And dollarPos > 1 Then
 
-            If Len(ww) > intx Then
-                sy = Trim(Mid(ww, intx + 1, Len(ww) - intx))
+            If Len(ww) > dollarPos Then
+                sy = Trim(Mid(ww, dollarPos + 1, Len(ww) - dollarPos))
             End If
         End If
     End Sub
@@ -424,7 +420,7 @@ Public Class WriteLogCls
         Dim s As String = ""
 
         Try
-            Dim sw As FileStream
+            Dim stream As FileStream
             Dim pos As Long
             Dim pathname As String = ""
             pos = InStrRev(filename, "/")
@@ -447,14 +443,14 @@ Public Class WriteLogCls
             Else
                 ' ReadWrite access is requested. If the file cannot be opened for writing, the
                 ' catch returns "".
-                sw = New FileStream(filename, FileMode.Open, FileAccess.ReadWrite)
+                stream = New FileStream(filename, FileMode.Open, FileAccess.ReadWrite)
             End If
 
-            Dim str As New System.IO.StreamReader(sw)
+            Dim reader As New System.IO.StreamReader(stream)
             Dim reads As String = ""
-            reads = str.ReadToEnd
-            str.Close()
-            sw.Close()
+            reads = reader.ReadToEnd
+            reader.Close()
+            stream.Close()
             s = reads
         Catch ex As Exception
             Console.Write(ex.Message)
