@@ -46,11 +46,10 @@ Partial Public Class ConTrForm
                     Next
                     ListBox3.Items.Add(Trim(s))
                     Dim list As String = ""
-                    Dim i2 As Long
-                    For i2 = 0 To ListBox3.Items.Count - 1
+                    For i = 0 To ListBox3.Items.Count - 1
                         ' Every entry gets a leading "||". For example, names a and b are saved as
                         ' "||a||b", which the load code splits back apart.
-                        list = list & "||" & Trim(ListBox3.Items(i2))
+                        list = list & "||" & Trim(ListBox3.Items(i))
                     Next
                     ini_r_w("", "control_towho_list1", OPT_TYPE_NUM.system, Trim(list), 1)
                     ini_r_w("", "control_towho_text1", OPT_TYPE_NUM.system, Trim(s), 1)
@@ -72,9 +71,8 @@ Partial Public Class ConTrForm
                         End If
                     Next
                     Dim list As String = ""
-                    Dim i2 As Long
-                    For i2 = 0 To ListBox3.Items.Count - 1
-                        list = list & "||" & Trim(ListBox3.Items(i2))
+                    For i = 0 To ListBox3.Items.Count - 1
+                        list = list & "||" & Trim(ListBox3.Items(i))
                     Next
                     ini_r_w("", "control_towho_list1", OPT_TYPE_NUM.system, Trim(list), 1)
                     ' After a removal the stored current text is blanked to match the cleared box.
@@ -104,13 +102,13 @@ Partial Public Class ConTrForm
     Private Sub ConTrForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
-            Dim i2 As Int16
-            For i2 = 0 To Application.OpenForms.Count - 1
+            Dim formIndex As Int16
+            For formIndex = 0 To Application.OpenForms.Count - 1
                 ' The title must start with this prefix, not merely contain it.
-                If InStr(Application.OpenForms(i2).Text, "我爱江湖用户交互--") = 1 Then
+                If InStr(Application.OpenForms(formIndex).Text, "我爱江湖用户交互--") = 1 Then
                     ' A matching form is assumed to be a UserFrm. Any failure jumps to the Catch
                     ' and skips the rest of the open forms.
-                    Dim myfrm As UserFrm = Application.OpenForms(i2)
+                    Dim myfrm As UserFrm = Application.OpenForms(formIndex)
                     ' Both pools start with the same session names. Adding a name to either
                     ' controlled group removes it from both pools, so a session belongs to at most
                     ' one group.
@@ -172,10 +170,9 @@ Partial Public Class ConTrForm
         ' Saved lists are written as "||a||b", so even one name splits into two parts ("", "a").
         ' An empty setting splits to a single empty part and loads nothing.
         If UBound(d) > 0 Then
-            Dim i2 As Long
-            For i2 = 0 To UBound(d)
-                If Trim(d(i2)) <> "" Then
-                    ListBox3.Items.Add(Trim(d(i2)))
+            For i = 0 To UBound(d)
+                If Trim(d(i)) <> "" Then
+                    ListBox3.Items.Add(Trim(d(i)))
                 End If
             Next
         End If
@@ -186,10 +183,9 @@ Partial Public Class ConTrForm
         s = ini_r_w("", "control_towho_list2", OPT_TYPE_NUM.system, "", 0)
         d = Split(s, "||")
         If UBound(d) > 0 Then
-            Dim i2 As Long
-            For i2 = 0 To UBound(d)
-                If Trim(d(i2)) <> "" Then
-                    ListBox4.Items.Add(Trim(d(i2)))
+            For i = 0 To UBound(d)
+                If Trim(d(i)) <> "" Then
+                    ListBox4.Items.Add(Trim(d(i)))
                 End If
             Next
         End If
@@ -379,9 +375,8 @@ Partial Public Class ConTrForm
                     Next
                     ListBox4.Items.Add(Trim(s))
                     Dim list As String = ""
-                    Dim i2 As Long
-                    For i2 = 0 To ListBox4.Items.Count - 1
-                        list = list & "||" & Trim(ListBox4.Items(i2))
+                    For i = 0 To ListBox4.Items.Count - 1
+                        list = list & "||" & Trim(ListBox4.Items(i))
                     Next
                     ' These keys are the second-list counterparts of control_towho_list1 and
                     ' control_towho_text1, and are read back in ConTrForm_Load.
@@ -403,9 +398,8 @@ Partial Public Class ConTrForm
                         End If
                     Next
                     Dim list As String = ""
-                    Dim i2 As Long
-                    For i2 = 0 To ListBox4.Items.Count - 1
-                        list = list & "||" & Trim(ListBox4.Items(i2))
+                    For i = 0 To ListBox4.Items.Count - 1
+                        list = list & "||" & Trim(ListBox4.Items(i))
                     Next
                     ini_r_w("", "control_towho_list2", OPT_TYPE_NUM.system, Trim(list), 1)
                     ini_r_w("", "control_towho_text2", OPT_TYPE_NUM.system, "", 1)
