@@ -387,14 +387,13 @@ Partial Public Class ConTrForm
         If e.KeyCode = Keys.Enter Then
             Dim tstr As String
             Dim i As Long
-            Dim iii As String
+            Dim savedCommands As String
 
             tstr = Trim(TextBox5.Text)
 
-            iii = ""
             ' The stored list is read before the duplicate check, so the write below starts from
             ' what is saved, not from ListBox7.
-            iii = ini_r_w("", "control_comm", PBModule1.OPT_TYPE_NUM.system, "", 0)
+            savedCommands = ini_r_w("", "control_comm", PBModule1.OPT_TYPE_NUM.system, "", 0)
 
             If tstr <> "" Then
 
@@ -413,11 +412,11 @@ Partial Public Class ConTrForm
                 ' The new command is put in front of the stored text, joined by "&&". For example,
                 ' stored "b&&c" becomes "x&&b&&c". With nothing stored it becomes "x&&". ListBox7
                 ' appends at the end, so the list order and the stored order are reversed.
-                iii = tstr & "&&" & iii
+                savedCommands = tstr & "&&" & savedCommands
 
                 ListBox7.Items.Add(tstr)
 
-                ini_r_w("", "control_comm", PBModule1.OPT_TYPE_NUM.system, iii, 1)
+                ini_r_w("", "control_comm", PBModule1.OPT_TYPE_NUM.system, savedCommands, 1)
             End If
         End If
     End Sub
@@ -599,22 +598,18 @@ Partial Public Class ConTrForm
     Private Sub Show_mess(ByVal comm As Button)
         ' Show_mess puts a button's Tag in ToolStripStatusLabel2. It is used by the buttons that
         ' call DanFa_PK12. Show_mess2 uses ToolStripStatusLabel4 for the DanFa_PK11 buttons.
-        Dim strpre As String = ""
         Try
 
             ' If the Tag is missing, this throws before the label or timer changes.
-            strpre = comm.Tag.ToString()
-            ToolStripStatusLabel2.Text = strpre
+            ToolStripStatusLabel2.Text = comm.Tag.ToString()
             Timer1.Enabled = True
         Catch ex As Exception
         End Try
     End Sub
     Private Sub Show_mess2(ByVal comm As Button)
-        Dim strpre As String = ""
         Try
 
-            strpre = comm.Tag.ToString()
-            ToolStripStatusLabel4.Text = strpre
+            ToolStripStatusLabel4.Text = comm.Tag.ToString()
             Timer1.Enabled = True
         Catch ex As Exception
         End Try
@@ -743,7 +738,7 @@ Partial Public Class ConTrForm
     End Sub
 
     Private Sub Button39_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button39.Click
-        Dim fff As String      '控制中心
+        Dim account As String      '控制中心
         Dim a As String        '控制中心
         Dim i As Integer       '控制中心
 
@@ -764,9 +759,9 @@ Partial Public Class ConTrForm
             If ListBox5.Items.Count <= 0 Then Exit Sub
 
             For i = 0 To ListBox5.Items.Count - 1
-                fff = Trim(ListBox5.Items(i))
-                If fff <> "" Then
-                    SetWork(fff, a & vbCrLf & "/休息$ 2000", 0)
+                account = Trim(ListBox5.Items(i))
+                If account <> "" Then
+                    SetWork(account, a & vbCrLf & "/休息$ 2000", 0)
                 End If
             Next
 
@@ -776,7 +771,7 @@ Partial Public Class ConTrForm
     End Sub
 
     Private Sub Button40_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button40.Click
-        Dim fff As String      '控制中心
+        Dim account As String      '控制中心
         Dim a As String        '控制中心
         Dim i As Integer       '控制中心
 
@@ -793,9 +788,9 @@ Partial Public Class ConTrForm
             If ListBox2.Items.Count <= 0 Then Exit Sub
 
             For i = 0 To ListBox2.Items.Count - 1
-                fff = Trim(ListBox2.Items(i))
-                If fff <> "" Then
-                    SetWork(fff, a & vbCrLf & "/休息$ 2000", 0)
+                account = Trim(ListBox2.Items(i))
+                If account <> "" Then
+                    SetWork(account, a & vbCrLf & "/休息$ 2000", 0)
                 End If
             Next
 
