@@ -165,71 +165,71 @@ Module PBModule1
     ''' Returns the first run of ASCII digits, so "HP 120/300" gives "120"; a text with no digits
     ''' gives "".
     ''' </summary>
-    Public Function Separation(ByVal str1 As String) As String
+    Public Function Separation(ByVal text As String) As String
         Dim i, nAsc As Long
         Try
-            str1 = Trim(str1)
-            If Len(str1) = 0 Then Return ""
-            For i = 1 To Len(str1)
-                nAsc = Asc(Mid(str1, i, 1))
+            text = Trim(text)
+            If Len(text) = 0 Then Return ""
+            For i = 1 To Len(text)
+                nAsc = Asc(Mid(text, i, 1))
                 If nAsc > 47 And nAsc < 58 Then
-                    str1 = Mid(str1, i, Len(str1) - i + 1)
+                    text = Mid(text, i, Len(text) - i + 1)
                     Exit For
                 End If
             Next
-            For i = 1 To Len(str1)
-                nAsc = Asc(Mid(str1, i, 1))
+            For i = 1 To Len(text)
+                nAsc = Asc(Mid(text, i, 1))
                 If nAsc < 48 Or nAsc > 57 Then
-                    str1 = Mid(str1, 1, i - 1)
+                    text = Mid(text, 1, i - 1)
                     Exit For
                 End If
             Next
         Catch ex As Exception
         End Try
-        Return str1
+        Return text
     End Function
 
-    Public Function Separation2(ByVal str1 As String) As String
+    Public Function Separation2(ByVal text As String) As String
         Dim nStart, nEnd As Long
         nEnd = 0
         ' Every <...> tag is removed before the digits are searched; an unclosed "<" stops the
         ' stripping and leaves the rest as is.
-        nStart = InStr(str1, "<", CompareMethod.Text)
+        nStart = InStr(text, "<", CompareMethod.Text)
         Do While nStart > 0
-            nEnd = InStr(nStart, str1, ">", CompareMethod.Text)
+            nEnd = InStr(nStart, text, ">", CompareMethod.Text)
             If nEnd > 0 Then
-                Dim strTag As String = Mid(str1, nStart, nEnd - nStart + 1)
+                Dim strTag As String = Mid(text, nStart, nEnd - nStart + 1)
                 ' Replace removes every copy of the same tag, not just the one found.
-                str1 = Replace(str1, strTag, "", 1, -1, CompareMethod.Text)
+                text = Replace(text, strTag, "", 1, -1, CompareMethod.Text)
             Else
                 Exit Do
             End If
-            nStart = InStr(str1, "<", CompareMethod.Text)
+            nStart = InStr(text, "<", CompareMethod.Text)
         Loop
         Dim i, nAsc As Long
         Try
-            If Len(str1) = 0 Then Return ""
-            str1 = Trim(str1)
-            For i = 1 To Len(str1)
-                nAsc = Asc(Mid(str1, i, 1))
+            If Len(text) = 0 Then Return ""
+            text = Trim(text)
+            For i = 1 To Len(text)
+                nAsc = Asc(Mid(text, i, 1))
                 If nAsc > 47 And nAsc < 58 Then
                     If i > 1 Then
-                        If Mid(str1, i - 1, 1) = "-" And i > 1 Then i = i - 1
+                        If Mid(text, i - 1, 1) = "-" And i > 1 Then i = i - 1
                     End If
-                    str1 = Mid(str1, i, Len(str1) - i + 1)
+                    text = Mid(text, i, Len(text) - i + 1)
                     Exit For
                 End If
             Next
-            For i = 1 To Len(str1)
-                nAsc = Asc(Mid(str1, i, 1))
+            For i = 1 To Len(text)
+                nAsc = Asc(Mid(text, i, 1))
                 If (nAsc < 48 Or nAsc > 57) And Not (i = 1 And nAsc = 45) Then
-                    str1 = Mid(str1, 1, i - 1)
+                    text = Mid(text, 1, i - 1)
                     Exit For
                 End If
             Next
         Catch ex As Exception
         End Try
-        Return str1
+        Return text
     End Function
 
     Public Sub SqlFunc(ByVal sql As String)
