@@ -177,19 +177,19 @@ Public Class UserClass
         ' Keys that Load_userdata did not load are dropped here, so only those column names reach
         ' the update statement.
         If IsNothing(dt) Then Exit Sub
-        Dim str As String = ""
+        Dim sql As String = ""
         Select Case dt.stype
             Case Stype_type.str
-                str = "update sjjh_jhuser set " & key & "=? where jh_name=?"
+                sql = "update sjjh_jhuser set " & key & "=? where jh_name=?"
             Case Stype_type.b
-                str = "update sjjh_jhuser set " & key & "=? where jh_name=?"
+                sql = "update sjjh_jhuser set " & key & "=? where jh_name=?"
             Case Else
-                str = "update sjjh_jhuser set " & key & "=? where jh_name=?"
+                sql = "update sjjh_jhuser set " & key & "=? where jh_name=?"
         End Select
         Dim myconn As New Data.OleDb.OleDbConnection(connstr)
         Try
             myconn.Open()
-            Dim mysc As New Data.OleDb.OleDbCommand(str, myconn)
+            Dim mysc As New Data.OleDb.OleDbCommand(sql, myconn)
             ' Value must be added before jh_name because the statement's first "?" is the new
             ' value and the second is the row key.
             mysc.Parameters.AddWithValue("@value", value)
