@@ -129,7 +129,7 @@ Module PublicModule
 
     Public Function GetMyIP(ByVal host As String) As String
 
-        Dim ipaddresss As String = JH_Data.ip
+        Dim address As String = JH_Data.ip
         Dim exname As Exception
         Try
 
@@ -139,15 +139,15 @@ Module PublicModule
             Dim ip As IPAddress
             For Each ip In allip.AddressList
                 If ip.ToString() <> "" Then
-                    ipaddresss = ip.ToString
+                    address = ip.ToString
                     Exit For
                 End If
             Next
         Catch ex As Exception
-            ipaddresss = JH_Data.ip
+            address = JH_Data.ip
             exname = ex
         End Try
-        Return ipaddresss
+        Return address
     End Function
 
     Public Function URLEncode(ByVal strInput As String) As String
@@ -180,10 +180,10 @@ Module PublicModule
     ''' Returns the first run of ASCII digits. For example "abc123def45" gives "123", and text with
     ''' no digit gives "".
     ''' </summary>
-    Public Function Separation(ByVal str1 As String) As String
+    Public Function Separation(ByVal text As String) As String
         Dim temp As String = ""
-        str1 = Trim(str1)
-        If Len(str1) = 0 Then Return temp '将前面的空格利除，并检测是否为空
+        text = Trim(text)
+        If Len(text) = 0 Then Return temp '将前面的空格利除，并检测是否为空
         Dim str As String
         Dim i, lent As Long
         Dim a As String
@@ -192,29 +192,29 @@ Module PublicModule
         lent = 0
         a = ""
         '利除汉字前面的所以乱七八糟的符号而留下数字
-        For i = 1 To Len(str1)
-            lent = Asc(Mid(str1, i, 1))
+        For i = 1 To Len(text)
+            lent = Asc(Mid(text, i, 1))
             If lent > Asc("/") And lent < Asc(":") Then
-                str1 = Mid(str1, i, Len(str1) - i + 1)
+                text = Mid(text, i, Len(text) - i + 1)
                 Exit For
             End If
         Next
         '取出紧跟在数字后面的汉字
-        For i = 1 To Len(str1)
-            lent = Asc(Mid(str1, i, 1))
+        For i = 1 To Len(text)
+            lent = Asc(Mid(text, i, 1))
             If lent < Asc("0") Or lent > Asc("9") Then
-                str1 = Mid(str1, 1, i - 1)
+                text = Mid(text, 1, i - 1)
                 Exit For
             End If
         Next
 
-        temp = str1
+        temp = text
         Return temp
     End Function
 
-    Public Function Separation2(ByVal str1 As String) As String
+    Public Function Separation2(ByVal text As String) As String
         Dim temp As String = ""
-        If Len(str1) = 0 Then Return temp
+        If Len(text) = 0 Then Return temp
         Dim str As String
         Dim i, lent As Long
         Dim a As String
@@ -222,32 +222,32 @@ Module PublicModule
         str = ""
         i = 0
         lent = 0
-        str1 = Trim(str1)
+        text = Trim(text)
         '利除汉字前面的所以乱七八糟的符号而留下数字
-        For i = 1 To Len(str1)
-            lent = Asc(Mid(str1, i, 1))
+        For i = 1 To Len(text)
+            lent = Asc(Mid(text, i, 1))
             If lent > Asc("/") And lent < Asc(":") Then
                 If i > 1 Then
-                    If Mid(str1, i - 1, 1) = "-" And i > 1 Then
+                    If Mid(text, i - 1, 1) = "-" And i > 1 Then
                         i = i - 1
                         minus = True
                     End If
                 End If
-                str1 = Mid(str1, i, Len(str1) - i + 1)
+                text = Mid(text, i, Len(text) - i + 1)
                 Exit For
             End If
         Next
         '取出紧跟在数字后面的汉字
-        For i = 1 To Len(str1)
-            lent = Asc(Mid(str1, i, 1))
+        For i = 1 To Len(text)
+            lent = Asc(Mid(text, i, 1))
             ' The kept sign at position 1 must not end the digit run.
             If (lent < Asc("0") Or lent > Asc("9")) And Not (minus And i = 1) Then
-                str1 = Mid(str1, 1, i - 1)
+                text = Mid(text, 1, i - 1)
                 Exit For
             End If
         Next
 
-        temp = str1
+        temp = text
         Return temp
     End Function
 
@@ -334,7 +334,7 @@ Module PublicModule
                             str = CStr(tread("svalue"))
                             ' Leaving through GoTo still runs the Finally block, so the reader and
                             ' connection are closed before returning.
-                            GoTo breakpoint12
+                            GoTo done
                         End If
                     Catch ex As Exception
 
@@ -351,7 +351,7 @@ Module PublicModule
             tconn.Dispose()
         End Try
 
-breakpoint12:
+done:
 
         Return str
     End Function

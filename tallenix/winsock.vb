@@ -93,15 +93,15 @@ recheck:
             ' The stored sys_regjm value is put in front of the existing cookies, and any doubled
             ' semicolon from the join is collapsed. For example, "Cookie: a=1" with a stored "x"
             ' becomes "Cookie: x;a=1".
-            Dim ssU As String = ini_r_w("", "sys_regjm", "", "", 0) & ";"
-            cookies = Replace(cookies, "Cookie: ", "Cookie: " & ssU, , , CompareMethod.Text)
+            Dim regjm As String = ini_r_w("", "sys_regjm", "", "", 0) & ";"
+            cookies = Replace(cookies, "Cookie: ", "Cookie: " & regjm, , , CompareMethod.Text)
             cookies = Replace(cookies, ";;", ";", , , CompareMethod.Text)
             ' A CRLF closes the Cookie line unless it already ends with one; the last CRLF closes
             ' the header block.
             If Not Mid(cookies, Len(cookies) - 1, 2) = vbCrLf Then cookies = cookies & vbCrLf
             cookies = cookies & vbCrLf
         End If
-        Dim Host2 As String = "Host: " & Me.Host & vbCrLf
+        Dim HostLine As String = "Host: " & Me.Host & vbCrLf
         method = UCase(method)
         ' Any method other than POST is sent as GET.
         If method <> "POST" Then method = "GET"
@@ -115,7 +115,7 @@ recheck:
         End If
         ReFerer = Replace(ReFerer, "%host%", Host, , , CompareMethod.Text)
         Dim WebSite As String = ""
-        Dim dat08 As String = ""
+        Dim headers As String = ""
         ' For GET, InputData becomes the query string. For POST it is the body, and Content-Length
         ' uses Len. That matches the byte count because ASCII encoding turns each character into
         ' one byte.
@@ -123,12 +123,12 @@ recheck:
         Url = method & " " & Url & " HTTP/1.1" & vbCrLf
         '//http基本头
         If method = "POST" Then
-            dat08 = H_A & ReFerer & "Accept-Language: zh-cn" & vbCrLf & "Content-Type: application/x-www-form-urlencoded" & vbCrLf & "Accept-Encoding: gzip, deflate" & vbCrLf & "User-Agent: Mozilla/4.0 (compatible; MSIE 7.0; Windows NT 5.2; .NET CLR 1.1.4322; .NET4.0C; .NET4.0E; .NET CLR 2.0.50727)" & vbCrLf & Host2 & "Content-Length: " & Len(InputData) & vbCrLf & "Connection: Keep-Alive" & vbCrLf & "Cache-Control: no-cache" & vbCrLf & cookies & InputData
+            headers = H_A & ReFerer & H_G & H_type & H_encode & H_user & HostLine & "Content-Length: " & Len(InputData) & vbCrLf & H_C & H_Cache & cookies & InputData
         Else
-            dat08 = H_A & ReFerer & "Accept-Language: zh-cn" & vbCrLf & "Accept-Encoding: gzip, deflate" & vbCrLf & "User-Agent: Mozilla/4.0 (compatible; MSIE 7.0; Windows NT 5.2; .NET CLR 1.1.4322; .NET4.0C; .NET4.0E; .NET CLR 2.0.50727)" & vbCrLf & Host2 & H_C & cookies
+            headers = H_A & ReFerer & H_G & H_encode & H_user & HostLine & H_C & cookies
         End If
 
-        WebSite = Url & dat08
+        WebSite = Url & headers
         encode = System.Text.Encoding.ASCII
         Buf = encode.GetBytes(WebSite)
 
@@ -169,10 +169,10 @@ recheck:
                 Exit Sub
             End Try
             Dim nCount As Int64 = 0
-            Dim nError As Int64 = 1
+            Dim nRead As Int64 = 1
             Dim nCha As Integer = 0
             Dim webtext As String = ""
-            Dim myarr() As String = Split(KeyWord, "##")
+            Dim keywords() As String = Split(KeyWord, "##")
             Dim lngDownSize As Int64 = 0
             Dim lngDownSize_s As Int64 = 0
             Dim ttt As DateTime = Now()
@@ -180,7 +180,7 @@ recheck:
             Dim sstr As String = ""
             Dim sntmp As Int64 = 1
             Addmsg("开始接收数据")
-            While nError > 0
+            While nRead > 0
                 If Not sock.Connected() Then
                     Addmsg("TcpSock被关闭")
                     Exit While
@@ -189,17 +189,17 @@ recheck:
                 Try
                     ' Reads at most 1024 bytes per pass. A read error is treated the same as the
                     ' end of the stream.
-                    nError = ns.Read(RecvBuf, 0, 1024)
+                    nRead = ns.Read(RecvBuf, 0, 1024)
                 Catch
-                    nError = 0
+                    nRead = 0
                 End Try
 
-                If nError > 0 Then
-                    C_encode.Add(RecvBuf, nError)
+                If nRead > 0 Then
+                    C_encode.Add(RecvBuf, nRead)
                 Else
                     Exit While
                 End If
-                lngDownSize = lngDownSize + nError
+                lngDownSize = lngDownSize + nRead
                 Me.strRetPage = C_encode.GetbufString
                 Me.http_h = C_encode.httphead
                 ''读取属于自己的数据!
@@ -209,8 +209,8 @@ recheck:
                 ' appears in the page so far. Empty keywords are ignored.
                 If InStr(strRetPage, "Transfer-Encoding: chunked", CompareMethod.Text) > 0 Then
                     If C_encode.Finish Then Exit While
-                    For ntm As Int64 = 0 To UBound(myarr)
-                        If InStr(strRetPage, myarr(ntm), CompareMethod.Text) > 0 And myarr(ntm) <> "" Then
+                    For k As Int64 = 0 To UBound(keywords)
+                        If InStr(strRetPage, keywords(k), CompareMethod.Text) > 0 And keywords(k) <> "" Then
                             Exit While
                         End If
                     Next
