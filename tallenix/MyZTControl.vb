@@ -31,12 +31,12 @@ Public Class MyZTControl
     End Sub
 
 
-    Private Sub PictureBox1_DoubleClick(sender As Object, e As System.EventArgs) Handles Me.DoubleClick
+    Private Sub MyZTControl_DoubleClick(sender As Object, e As System.EventArgs) Handles Me.DoubleClick
         ZtHide()
     End Sub
 
 
-    Private Sub PKform_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub MyZTControl_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         '鼠标按下了，记录当前的按下状态，以及该位置。
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Me.isMouseDown = True
@@ -45,7 +45,7 @@ Public Class MyZTControl
         End If
     End Sub
 
-    Private Sub PKform_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub MyZTControl_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         '窗体移动的方法。
         Dim offsetX As Integer = 0
         Dim offsetY As Integer = 0
@@ -63,7 +63,7 @@ Public Class MyZTControl
         End If
     End Sub
 
-    Private Sub PKform_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub MyZTControl_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         '鼠标松开，停止移动。
         isMouseDown = False
     End Sub

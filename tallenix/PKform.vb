@@ -9,11 +9,11 @@ Public Class PKform
     ' drugs, throws, magic, attacks and poison are said to the target chosen in the chat window;
     ' the others are sent as they are.
     Private Sub Button13_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button9.Click, Button10.Click, Button11.Click, Button12.Click, Button13.Click
-        Dim a As String = Trim(sender.Tag)
-        If InStr(",发招,用卡,配药,投掷,魔法,法器,攻击,下毒,", "," & formchat.Getcmdforstr(a) & ",") > 0 Then
-            a = "/说话$ " & Trim(formchat.ComboBox1.Text) & "&" & a
+        Dim cmd As String = Trim(sender.Tag)
+        If InStr(",发招,用卡,配药,投掷,魔法,法器,攻击,下毒,", "," & formchat.Getcmdforstr(cmd) & ",") > 0 Then
+            cmd = "/说话$ " & Trim(formchat.ComboBox1.Text) & "&" & cmd
         End If
-        formchat.BackWork(a)
+        formchat.BackWork(cmd)
         Button13.Focus()
     End Sub
 

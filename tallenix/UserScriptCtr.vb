@@ -19,7 +19,7 @@ Public Class UserScriptCtr
 
     Public WindowStutse As String = "底部"
 
-    Private Sub PKform_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, GroupBox1.MouseDown
+    Private Sub UserScriptCtr_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, GroupBox1.MouseDown
 
         If e.Button = MouseButtons.Left Then
             isMouseDown = True
@@ -27,7 +27,7 @@ Public Class UserScriptCtr
             mouseOffset = Control.MousePosition
         End If
     End Sub
-    Private Sub PKform_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, GroupBox1.MouseMove
+    Private Sub UserScriptCtr_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, GroupBox1.MouseMove
         Dim xOffset As Integer = 0
         Dim yOffset As Integer = 0
         If isMouseDown Then
@@ -43,7 +43,7 @@ Public Class UserScriptCtr
         End If
     End Sub
 
-    Private Sub PKform_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, GroupBox1.MouseUp
+    Private Sub UserScriptCtr_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, GroupBox1.MouseUp
         isMouseDown = False
     End Sub
 
@@ -99,12 +99,12 @@ Public Class UserScriptCtr
         Addkey(HostKey_ActValue8, HostKey_Use8, HostKey_KeyCode8)
         Addkey(HostKey_ActValue9, HostKey_Use9, HostKey_KeyCode9)
         ' The list is comma-separated, and blank or space-only names are skipped.
-        Dim aalname As String = ini_r_w("", "jhchat_act_name_list", "", "", 0)
-        Dim aal() As String = Split(aalname, ",")
+        Dim nameList As String = ini_r_w("", "jhchat_act_name_list", "", "", 0)
+        Dim names() As String = Split(nameList, ",")
         Dim i As Long
-        For i = 0 To UBound(aal)
-            If Trim(aal(i)) <> "" Then
-                Me.ComboBoxTowho.Items.Add(Trim(aal(i)))
+        For i = 0 To UBound(names)
+            If Trim(names(i)) <> "" Then
+                Me.ComboBoxTowho.Items.Add(Trim(names(i)))
             End If
         Next
 
@@ -156,18 +156,18 @@ Public Class UserScriptCtr
 
 
     Public Sub readtext(ByVal text As TextBox)
-        Dim auid As String = ini_r_w("", OL.name & "_" & text.Name, "", "", 0)
+        Dim saved As String = ini_r_w("", OL.name & "_" & text.Name, "", "", 0)
         ' An empty or missing value keeps the designer default text.
-        If auid <> "" Then
-            text.Text = auid
+        If saved <> "" Then
+            text.Text = saved
         End If
     End Sub
 
     Public Sub readcheck(ByVal text As CheckBox)
-        Dim auid As String = Trim(LCase(ini_r_w("", OL.name & "_" & text.Name, "", "", 0)))
+        Dim saved As String = Trim(LCase(ini_r_w("", OL.name & "_" & text.Name, "", "", 0)))
         ' Only "true" or "1" (trimmed, any case) count as checked, and a missing value means
         ' unchecked. Boolean.ToString writes "True", which reads back as checked.
-        If auid <> "true" And auid <> "1" Then
+        If saved <> "true" And saved <> "1" Then
             text.Checked = False
         Else
             text.Checked = True
@@ -235,11 +235,11 @@ Public Class UserScriptCtr
             Dim doc As mshtml.IHTMLDocument2 = formchat.webbe.Document
             Dim ff As mshtml.FramesCollection
             ff = doc.frames
-            Dim aaa = ff.Document.frames
+            Dim frames = ff.Document.frames
             ' Index 6 is read, so at least seven frames are required. Any lookup failure returns
             ' "".
-            If aaa.length > 5 Then
-                Dim doc_frm As mshtml.IHTMLDocument2 = aaa(6).Document
+            If frames.length > 5 Then
+                Dim doc_frm As mshtml.IHTMLDocument2 = frames(6).Document
                 ' Only the first INPUT named "towho" (case-insensitive) is used.
                 For Each t As mshtml.IHTMLInputElement In doc_frm.all.tags("INPUT")
                     If LCase(t.name) = "towho" Then
@@ -275,35 +275,35 @@ Public Class UserScriptCtr
     End Sub
 
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim d5 As RadioButton = sender
-        Me.KillMainINroom = d5.Tag
+        Dim radio As RadioButton = sender
+        Me.KillMainINroom = radio.Tag
     End Sub
 
     Private Sub RadioButton10_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim d5 As RadioButton = sender
-        Me.KillMainOnline = d5.Tag
+        Dim radio As RadioButton = sender
+        Me.KillMainOnline = radio.Tag
     End Sub
 
     Private Sub RadioButton21_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim d5 As RadioButton = sender
-        Me.qongtu = LCase(Trim(d5.Tag))
+        Dim radio As RadioButton = sender
+        Me.qongtu = LCase(Trim(radio.Tag))
     End Sub
     Sub Addkey(ByVal text As TextBox, ByVal check As CheckBox, ByVal keycode As TextBox)
-        Dim th1 As New hostkeyClassType
+        Dim entry As New hostkeyClassType
         ' The key text boxes are read-only, so this letter is fixed for the life of the entry.
         ' Setkey never changes it.
-        th1.Hostkey = Replace(keycode.Text, "Alt+", "")
-        th1.sname = text.Name
-        th1.svalue = text.Text
-        th1.suse = check.Checked
-        HostList.Add(th1)
+        entry.Hostkey = Replace(keycode.Text, "Alt+", "")
+        entry.sname = text.Name
+        entry.svalue = text.Text
+        entry.suse = check.Checked
+        HostList.Add(entry)
     End Sub
     Sub Setkey(ByVal text As TextBox, ByVal check As CheckBox, ByVal keycode As TextBox)
-        For Each xh As hostkeyClassType In HostList
-            If xh.sname = text.Name Then
-                xh.sname = text.Name
-                xh.svalue = text.Text
-                xh.suse = check.Checked
+        For Each entry As hostkeyClassType In HostList
+            If entry.sname = text.Name Then
+                entry.sname = text.Name
+                entry.svalue = text.Text
+                entry.suse = check.Checked
                 Exit For
             End If
         Next
@@ -311,10 +311,10 @@ Public Class UserScriptCtr
     Function readKeyText(ByVal keycode As String) As String
         Dim rs As String = ""
 
-        For Each xh As hostkeyClassType In HostList
+        For Each entry As hostkeyClassType In HostList
             ' The first enabled entry with this key wins. Unchecked entries never fire.
-            If xh.Hostkey = keycode And xh.suse Then
-                rs = xh.svalue
+            If entry.Hostkey = keycode And entry.suse Then
+                rs = entry.svalue
                 Exit For
             End If
         Next

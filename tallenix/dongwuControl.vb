@@ -184,12 +184,12 @@ Public Class dongwuControl
         ' Rows are walked from last to first so removing one does not shift the rows still to be
         ' checked.
         For i As Integer = ListView1.Items.Count - 1 To 0 Step -1
-            Dim a As String = ListView1.Items(i).SubItems(0).Text
-            Dim c As Boolean = False
+            Dim player As String = ListView1.Items(i).SubItems(0).Text
+            Dim kept As Boolean = False
             For Each arr_item In arr
-                If a = arr_item Then c = True : Exit For
+                If player = arr_item Then kept = True : Exit For
             Next
-            If c = False Then
+            If kept = False Then
                 Me.ListView1.Items.Remove(ListView1.Items(i))
             End If
         Next
@@ -221,34 +221,34 @@ Public Class dongwuControl
     End Sub
 
     Public Function getOnlineNameList() As String()
-        Dim str1 As String
-        Dim i2 As Integer
+        Dim html As String
+        Dim start As Integer
         Dim i As Integer
-        Dim c As String
+        Dim player As String
         Dim names() As String = {}
         '{parent.sw('(菇凉)')}
         Randomize()
         i = Int(Rnd() * 1000000)
 
         ' The random query value makes each request URL differ, for example online.asp?482913.
-        str1 = formchat.SockExe2("/chat/online.asp?" & i, "GET", "", "http://%host%/chat/jhchat.asp", "", 5)
+        html = formchat.SockExe2("/chat/online.asp?" & i, "GET", "", "http://%host%/chat/jhchat.asp", "", 5)
 
-        i2 = 1
+        start = 1
         ' Each match of parent.sw('(name)') adds "name" to the result; the loop ends when InStr
         ' returns 0, so a page with no match gives an empty array.
-        Do While i2 > 0
-            i2 = InStr(i2, str1, "parent.sw('(", CompareMethod.Binary)
-            If i2 > 0 Then
-                i = InStr(i2, str1, ")')", CompareMethod.Binary)
+        Do While start > 0
+            start = InStr(start, html, "parent.sw('(", CompareMethod.Binary)
+            If start > 0 Then
+                i = InStr(start, html, ")')", CompareMethod.Binary)
                 ' A cut-off reply with no closing marker ends the list at the names already read.
                 If i <= 0 Then Exit Do
-                c = Mid(str1, i2 + "parent.sw('(".Length, i - (i2 + "parent.sw('(".Length))
+                player = Mid(html, start + "parent.sw('(".Length, i - (start + "parent.sw('(".Length))
 
                 ReDim Preserve names(names.Length)
-                names(UBound(names)) = c
+                names(UBound(names)) = player
                 ' The next search starts at the closing marker just found, so each name is read
                 ' once.
-                i2 = i
+                start = i
             End If
         Loop
         getOnlineNameList = names
