@@ -5,7 +5,7 @@ Public Class JSEscapeUnescape
 
         Dim sb As New StringBuilder
         For i As Integer = 0 To src.Length - 1
-            Dim ch As Char = CChar(src(i))
+            Dim ch As Char = src(i)
             ' Any Unicode letter or digit passes through unchanged, not only ASCII ones.
             If Char.IsDigit(ch) Or Char.IsLower(ch) Or Char.IsUpper(ch) Then
                 sb.Append(ch)

@@ -27,12 +27,12 @@ Partial Public Class WpJianClass
 
     Sub _run()
 
-        Dim bb() As String
+        Dim args() As String
         Dim i As Int64 = 0
         Dim m As Int64 = 0
         Dim fun As Int64 = 0
-        Dim fun0 As String = ""
-        Dim fun1 As String = ""
+        Dim callText As String = ""
+        Dim excluded As String = ""
         i = 0
         ' Waits up to about 20 seconds (200 × 100 ms) for another run to clear _sys_wupinrun, then
         ' proceeds anyway. The lock lets one run at a time wait and take the flag, so two runs
@@ -52,10 +52,10 @@ Partial Public Class WpJianClass
         While i > 0
             ''//分析是否一值物品
             If InStr(says, ",'" & OL.name & "','一键物品','物品',", CompareMethod.Text) > 0 Then
-                bb = Split("不知道," & OL.name & ",一键物品,物品,1,1,,", ",")
-                Dim s1 As String = "s1=" & escape(bb(0)) & "&s2=" & escape(bb(1)) & "&s3=" & escape(bb(2)) & "&s4=" & escape(bb(3)) & "&s5=" & escape(bb(4)) & "&s6=" & escape(bb(5)) & "&s7=" & escape(bb(6))
+                args = Split("不知道," & OL.name & ",一键物品,物品,1,1,,", ",")
+                Dim query As String = "s1=" & escape(args(0)) & "&s2=" & escape(args(1)) & "&s3=" & escape(args(2)) & "&s4=" & escape(args(3)) & "&s5=" & escape(args(4)) & "&s6=" & escape(args(5)) & "&s7=" & escape(args(6))
 
-                Dim strRetPage As String = formchat.SockExe2("/chat/action.asp?" & s1, "POST", "submit=" & URLEncode("确定"), "http://%host%/chat/jhchat.asp", "", 3)
+                Dim strRetPage As String = formchat.SockExe2("/chat/action.asp?" & query, "POST", "submit=" & URLEncode("确定"), "http://%host%/chat/jhchat.asp", "", 3)
                 Exit While
             End If
 
@@ -63,26 +63,26 @@ Partial Public Class WpJianClass
             m = InStr(i, says, ")", CompareMethod.Text)
             ' Stops at a call that has no closing bracket after it.
             If m <= i Then Exit While
-            fun0 = Mid(says, i, m - i)
-            fun0 = Replace(fun0, "'", "") '//解析返回
-            bb = Split(fun0, ",")
+            callText = Mid(says, i, m - i)
+            callText = Replace(callText, "'", "") '//解析返回
+            args = Split(callText, ",")
             ' Only calls with exactly seven arguments, addressed to this player or to 大家, are
             ' handled. The fourth argument is the item name.
-            If UBound(bb) = 6 Then
-                If bb(1) = OL.name Or bb(1) = "大家" Then
-                    fun1 = ""
+            If UBound(args) = 6 Then
+                If args(1) = OL.name Or args(1) = "大家" Then
+                    excluded = ""
                     ' Exclusion list. Items named here are never accepted, and the optional groups
                     ' are added unless their OL flags are set.
-                    fun1 = "1级会员卡,3级会员卡,4级会员卡,2级会员卡,5级会员卡,"
-                    fun1 = fun1 & "精制当归,米酒,金创药,桃酥,仙芝草,大补丸,灵葫仙丹,药王圣水,天仙玉露,"
-                    If Not OL.jian_xiantian Then fun1 = fun1 & "圣战,天魔,战神,玄天,"
-                    If Not OL.jian_hudei Then fun1 = fun1 & "镇天,蝴蝶,极品灵芝草,小鲤鱼,大草鱼,冰水,矿石,铁块,金币,硝酸,"
+                    excluded = "1级会员卡,3级会员卡,4级会员卡,2级会员卡,5级会员卡,"
+                    excluded = excluded & "精制当归,米酒,金创药,桃酥,仙芝草,大补丸,灵葫仙丹,药王圣水,天仙玉露,"
+                    If Not OL.jian_xiantian Then excluded = excluded & "圣战,天魔,战神,玄天,"
+                    If Not OL.jian_hudei Then excluded = excluded & "镇天,蝴蝶,极品灵芝草,小鲤鱼,大草鱼,冰水,矿石,铁块,金币,硝酸,"
                     ' Matching is by substring, so an item whose name contains an excluded name is
                     ' also skipped.
-                    If Not find_wu(bb(3), fun1) Then
-                        Dim s1 As String = "s1=" & escape(bb(0)) & "&s2=" & escape(bb(1)) & "&s3=" & escape(bb(2)) & "&s4=" & escape(bb(3)) & "&s5=" & escape(bb(4)) & "&s6=" & escape(bb(5)) & "&s7=" & escape(bb(6))
+                    If Not find_wu(args(3), excluded) Then
+                        Dim query As String = "s1=" & escape(args(0)) & "&s2=" & escape(args(1)) & "&s3=" & escape(args(2)) & "&s4=" & escape(args(3)) & "&s5=" & escape(args(4)) & "&s6=" & escape(args(5)) & "&s7=" & escape(args(6))
 
-                        Dim strRetPage As String = formchat.SockExe2("/chat/action.asp?" & s1, "POST", "submit=" & URLEncode("确定"), "http://%host%/chat/jhchat.asp", "", 3)
+                        Dim strRetPage As String = formchat.SockExe2("/chat/action.asp?" & query, "POST", "submit=" & URLEncode("确定"), "http://%host%/chat/jhchat.asp", "", 3)
                         fun = 0
                         Threading.Thread.Sleep(200)
                     End If

@@ -88,7 +88,7 @@ Public Class WriteLogCls
     Public Function ReadFile(ByVal filename As String) As String
         Dim rlt As String
         Dim filepath As String = ""
-        Dim sw As FileStream
+        Dim fs As FileStream
         Dim sr As StreamReader
         Dim newrlt As String
         Dim ipos As Long
@@ -113,12 +113,12 @@ Public Class WriteLogCls
                 rlt = ""
             Else
                 ' The file is opened for ReadWrite, so reading fails where write access is denied.
-                sw = New FileStream(filename, FileMode.Open, FileAccess.ReadWrite)
-                sr = New StreamReader(sw)
+                fs = New FileStream(filename, FileMode.Open, FileAccess.ReadWrite)
+                sr = New StreamReader(fs)
                 newrlt = ""
                 newrlt = sr.ReadToEnd()
                 sr.Close()
-                sw.Close()
+                fs.Close()
                 rlt = newrlt
             End If
         End If

@@ -142,23 +142,23 @@ Public Class UserClass
     ''' changes nothing, in memory or in the database.
     ''' </summary>
     Public Sub WriteData(ByVal key As String, ByVal value As String)
-        Dim uu As UserDataTypeClass = Nothing
+        Dim entry As UserDataTypeClass = Nothing
         For Each u As UserDataTypeClass In Datalist
             If LCase(key) = LCase(u.sname) Then
                 ' The cache is changed before the value is checked, so a value rejected below
                 ' stays in memory while the database keeps the old one.
                 u.svalue = value
-                uu = u
+                entry = u
                 Exit For
             End If
         Next
-        If IsNothing(uu) Then
+        If IsNothing(entry) Then
 
         Else
             Dim sql As String = ""
             Dim useParam As Boolean = False
 
-            Select Case uu.stype
+            Select Case entry.stype
                 Case Stype_type.str
                     ' OleDb binds "?" by position, so the value parameter must be added before the
                     ' jh_name parameter.
