@@ -153,7 +153,7 @@ Module PublicModule
     Public Function URLEncode(ByVal strInput As String) As String
         Dim strRet As String = ""
         Dim ASC As Short = 0
-        Dim HEX2 As String = ""
+        Dim hexCode As String = ""
         Dim I As Short = 0
         If Len(strInput) <= 0 Then Return ""
         For I = 1 To Len(strInput)
@@ -168,9 +168,9 @@ Module PublicModule
                 ' Asc gives the code-page value. A double-byte character comes back as a negative
                 ' Short, and Hex prints it as four digits, so it becomes two %XX pairs, lead byte
                 ' first. A single byte below 16 gets a leading zero, so code 10 becomes "%0A".
-                HEX2 = Trim(Hex(ASC))
-                strRet = strRet & IIf(Math.Abs(ASC) < 16, "%0", "%") & Mid(HEX2, 1, 2)
-                If Len(HEX2) >= 4 Then strRet &= "%" & Mid(HEX2, 3, 2)
+                hexCode = Trim(Hex(ASC))
+                strRet = strRet & IIf(Math.Abs(ASC) < 16, "%0", "%") & Mid(hexCode, 1, 2)
+                If Len(hexCode) >= 4 Then strRet &= "%" & Mid(hexCode, 3, 2)
             End If
         Next
         Return strRet
