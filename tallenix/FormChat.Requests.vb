@@ -1,37 +1,36 @@
 Partial Class FormChat
     Public Function SockExe2(ByVal Url As String, ByVal method As String, ByVal InputData As String, ByVal ReFerer As String, ByVal keywords As String, ByVal timeout As Short) As String
-        Dim sss As New Winsock
-        sss.cookies = OL.cookies
-        sss.ReFerer = ReFerer : sss.method = method : sss.InputData = InputData
-        sss.Url = Url : sss.KeyWord = keywords : sss.timeout = timeout
-        sss.jhip = JH_Data.ip : sss.jhport = JH_Data.port : sss.Host = JH_Data.host
-        sss.SockExe()
-        Return sss.strRetPage
+        Dim sock As New Winsock
+        sock.cookies = OL.cookies
+        sock.ReFerer = ReFerer : sock.method = method : sock.InputData = InputData
+        sock.Url = Url : sock.KeyWord = keywords : sock.timeout = timeout
+        sock.jhip = JH_Data.ip : sock.jhport = JH_Data.port : sock.Host = JH_Data.host
+        sock.SockExe()
+        Return sock.strRetPage
     End Function
 
     '解除定身, then back to room 1 whatever the first reply said.
     Public Sub CldsOk()
-        Dim reqf As String
-        Dim reString As String
-        reqf = "name=" & URLEncode(Trim(OL.name)) & "&" & "pass=" & URLEncode(Trim(userdata.ReadData("jh_pass"))) & "&" & "submit=" & URLEncode("解除定身")
-        reString = SockExe2("/YAMEN/cldsok.asp", "POST", reqf, "http://%host%/yamen/clds.htm", "<script Language=Javascript>alert('提示##</script>##", 5)
-        If InStr(reString, "<script Language=Javascript>alert('", CompareMethod.Text) > 0 Then
-            Show_alertMess(reString)
+        Dim postData As String
+        Dim reply As String
+        postData = "name=" & URLEncode(Trim(OL.name)) & "&" & "pass=" & URLEncode(Trim(userdata.ReadData("jh_pass"))) & "&" & "submit=" & URLEncode("解除定身")
+        reply = SockExe2("/YAMEN/cldsok.asp", "POST", postData, "http://%host%/yamen/clds.htm", "<script Language=Javascript>alert('提示##</script>##", 5)
+        If InStr(reply, "<script Language=Javascript>alert('", CompareMethod.Text) > 0 Then
+            Show_alertMess(reply)
         End If
-        reString = "/chat/changeroom.asp?roomsn=1" & "&" & "chatroomname=" & URLEncode("泡点专区")
-        SockExe2(reString, "GET", "", "", "欢迎##请等##条件是##重复进入##", 8)
+        SockExe2("/chat/changeroom.asp?roomsn=1" & "&" & "chatroomname=" & URLEncode("泡点专区"), "GET", "", "", "欢迎##请等##条件是##重复进入##", 8)
     End Sub
 
     '掉线自救: the close form, its fields filled from the inputs of the page before it.
     Public Sub Close1()
-        Dim urlReferer, tempstr As String
-        tempstr = GetINI("jh_CloseRefererurl", "")
-        urlReferer = SockExe2(tempstr, "GET", "", "", "", 5)
+        Dim refererPage, refererPath As String
+        refererPath = GetINI("jh_CloseRefererurl", "")
+        refererPage = SockExe2(refererPath, "GET", "", "", "", 5)
         Dim closeData As String = GetINI("jh_CloseData", "")
-        Dim tempChatClass As New ChatClass
-        closeData = tempChatClass.GetInputValue(urlReferer, closeData)
+        Dim chat As New ChatClass
+        closeData = chat.GetInputValue(refererPage, closeData)
         closeData = DataForMat(closeData)
-        SockExe2(GetINI("jh_CloseUrl", ""), GetINI("jh_CloseMethon", ""), closeData, "http://%host%" & tempstr, "", 5)
+        SockExe2(GetINI("jh_CloseUrl", ""), GetINI("jh_CloseMethon", ""), closeData, "http://%host%" & refererPath, "", 5)
         OL.timeout = 3
     End Sub
 
@@ -41,34 +40,34 @@ Partial Class FormChat
     ''' </summary>
     Public Function GetRoom_ID(ByVal room As String) As Long
         GetRoom_ID = 0
-        Dim ss As String = SockExe2("/chat/selectchatroom.asp", "GET", "", "", "document.write('</select>');##</html>##</body>##", 10)
-        Dim i, t, dzz As Long
-        Dim dd As String = ""
-        Dim zz As String = ""
-        i = InStr(ss, "' selected>", vbBinaryCompare)
+        Dim page As String = SockExe2("/chat/selectchatroom.asp", "GET", "", "", "document.write('</select>');##</html>##</body>##", 10)
+        Dim i, t, k As Long
+        Dim rooms As String = ""
+        Dim roomName As String = ""
+        i = InStr(page, "' selected>", vbBinaryCompare)
         Do While i > 0
             i = i + Len("' selected>")
-            t = InStr(i, ss, "</option>", vbTextCompare)
+            t = InStr(i, page, "</option>", vbTextCompare)
             If t <= 0 Then Exit Do
-            zz = Mid(ss, i, t - i)
-            If zz = "" Then Exit Do
+            roomName = Mid(page, i, t - i)
+            If roomName = "" Then Exit Do
             ' The name ends at the first digit or "【" (-24130 in code page 936).
-            For dzz = 1 To Len(zz)
-                Select Case Asc(Mid(zz, dzz, 1))
+            For k = 1 To Len(roomName)
+                Select Case Asc(Mid(roomName, k, 1))
                     Case 48 To 57, -24130
-                        zz = Mid(zz, 1, dzz - 1)
+                        roomName = Mid(roomName, 1, k - 1)
                         Exit For
                 End Select
             Next
-            If dd <> "" Then dd = dd & "&&"
-            dd = dd & zz
-            i = InStr(t, ss, "' selected>", vbTextCompare)
+            If rooms <> "" Then rooms = rooms & "&&"
+            rooms = rooms & roomName
+            i = InStr(t, page, "' selected>", vbTextCompare)
         Loop
-        If dd = "" Then dd = ini_r_w("", "sjjh_room")
-        Dim dz() As String = Split(dd, "&&")
-        If UBound(dz) > 0 Then
-            For t = 0 To UBound(dz)
-                If Trim(dz(t)) = room Then Return t
+        If rooms = "" Then rooms = ini_r_w("", "sjjh_room")
+        Dim roomNames() As String = Split(rooms, "&&")
+        If UBound(roomNames) > 0 Then
+            For t = 0 To UBound(roomNames)
+                If Trim(roomNames(t)) = room Then Return t
             Next
         End If
     End Function
@@ -84,17 +83,17 @@ Partial Class FormChat
         Dim line As String = ""
         Try
             If Mid(record, Len(record), 1) = "1" Then line = "【私聊】"
-            Dim sayer() As String = Split(Mid(record, 1, Len(record) - 3), """,""")
-            If UBound(sayer) < 6 Then Return ""
-            sayer(6) = JSremoveUnicode(sayer(6))
-            If InStr(sayer(6), "parent.chatfunc(", CompareMethod.Text) > 0 Then
-                Dim mywp As New WpJianClass
-                mywp.rndsj_pro(sayer(3), sayer(5), sayer(6), Me)
+            Dim fields() As String = Split(Mid(record, 1, Len(record) - 3), """,""")
+            If UBound(fields) < 6 Then Return ""
+            fields(6) = JSremoveUnicode(fields(6))
+            If InStr(fields(6), "parent.chatfunc(", CompareMethod.Text) > 0 Then
+                Dim wpJian As New WpJianClass
+                wpJian.rndsj_pro(fields(3), fields(5), fields(6), Me)
             End If
-            Dim says As String = Replace(Replace(sayer(6), "##", "[" & sayer(3) & "]"), "%%", "[" & sayer(5) & "]")
+            Dim message As String = Replace(Replace(fields(6), "##", "[" & fields(3) & "]"), "%%", "[" & fields(5) & "]")
             ' Only the normal channel gets the "[sender]verb[target]说:" prefix.
-            If sayer(2) = "正常" Then says = "[" & sayer(3) & "]" & sayer(4) & "[" & sayer(5) & "]说:" & says
-            line = line & says
+            If fields(2) = "正常" Then message = "[" & fields(3) & "]" & fields(4) & "[" & fields(5) & "]说:" & message
+            line = line & message
             If Me.IsHandleCreated Then Me.Invoke(New WritetoMsg0(AddressOf WritetoMsg1OK), New Object() {line & "<br>"})
         Catch ex As Exception
             Return ""
