@@ -75,13 +75,13 @@ Partial Public Class FormChat
 
         start = InStr(htm, "Expires:", CompareMethod.Text)
         If start > 0 Then
-            endpo = InStr(CInt(start), htm, "GMT", CompareMethod.Text)
+            endpo = InStr(start, htm, "GMT", CompareMethod.Text)
             If endpo > 0 Then
-                getstr = Mid(htm, CInt(start), CInt(endpo - start + 3))
+                getstr = Mid(htm, start, endpo - start + 3)
                 startnew = InStrRev(getstr, ":", -1, CompareMethod.Text)
                 If startnew > 0 Then
 
-                    secs = Mid(getstr, CInt(startnew + 1), 2)
+                    secs = Mid(getstr, startnew + 1, 2)
                     Try
                         OL.time_Second = CLng(Trim(secs))
                     Catch ex As Exception
@@ -127,24 +127,24 @@ Partial Public Class FormChat
 
             Exit Sub
         End If
-        Dim tcount As Long
-        Dim eMonth As Long
-        tcount = 0
-        eMonth = 0
-        tcount = InStr(htmlstr, "parent.sh(", CompareMethod.Text)
+        Dim recordStart As Long
+        Dim recordEnd As Long
+        recordStart = 0
+        recordEnd = 0
+        recordStart = InStr(htmlstr, "parent.sh(", CompareMethod.Text)
 
         Dim getsay As String
-        While tcount > 0
+        While recordStart > 0
 
-            tcount += Len("parent.sh(")
-            eMonth = InStr(CInt(tcount), htmlstr, ");</script>", CompareMethod.Text)
-            If eMonth > 0 Then
-                getsay = Mid(htmlstr, CInt(tcount + 1), CInt(eMonth - tcount - 1))
+            recordStart += Len("parent.sh(")
+            recordEnd = InStr(recordStart, htmlstr, ");</script>", CompareMethod.Text)
+            If recordEnd > 0 Then
+                getsay = Mid(htmlstr, recordStart + 1, recordEnd - recordStart - 1)
                 Addchatsay(getsay)
             Else
                 Exit While
             End If
-            tcount = InStr(CInt(eMonth), htmlstr, "parent.sh(", CompareMethod.Text)
+            recordStart = InStr(recordEnd, htmlstr, "parent.sh(", CompareMethod.Text)
 
         End While
 
@@ -158,23 +158,23 @@ Partial Public Class FormChat
     Sub Addtotitle(ByVal title As String)
 
         Try
-            Dim mydoc2 As mshtml.IHTMLDocument2
-            Dim mydoc_tmp2 As mshtml.IHTMLDocument2
-            Dim mframe2 As mshtml.FramesCollection
-            Dim mframe3 As Object
-            mydoc2 = webbe.Document
-            mframe2 = mydoc2.frames
-            mframe3 = mframe2.Document.frames
+            Dim doc As mshtml.IHTMLDocument2
+            Dim frameDoc As mshtml.IHTMLDocument2
+            Dim topFrames As mshtml.FramesCollection
+            Dim frames As Object
+            doc = webbe.Document
+            topFrames = doc.frames
+            frames = topFrames.Document.frames
 
-            If mframe3.length < 3 Then
+            If frames.length < 3 Then
                 Exit Sub
             End If
 
-            mydoc_tmp2 = mframe3(3).Document
-            Dim mall2 As mshtml.IHTMLElementCollection
-            mall2 = mydoc_tmp2.all
+            frameDoc = frames(3).Document
+            Dim elements As mshtml.IHTMLElementCollection
+            elements = frameDoc.all
 
-            For Each obj As mshtml.IHTMLElement In mall2
+            For Each obj As mshtml.IHTMLElement In elements
 
                 If obj.id = "zt" Then
                     obj.innerHTML = title
@@ -186,29 +186,29 @@ Partial Public Class FormChat
     End Sub
     Sub WritetoMsg0OK(ByVal msg As String)
         Try
-            Dim mydoc2 As mshtml.IHTMLDocument2
-            Dim mydoc_tmp2 As mshtml.IHTMLDocument2
-            Dim mframe2 As mshtml.FramesCollection
-            Dim mframe3 As Object
+            Dim doc As mshtml.IHTMLDocument2
+            Dim frameDoc As mshtml.IHTMLDocument2
+            Dim topFrames As mshtml.FramesCollection
+            Dim frames As Object
 
-            mydoc2 = webbe.Document
-            mframe2 = mydoc2.frames
-            mframe3 = mframe2.Document.frames
+            doc = webbe.Document
+            topFrames = doc.frames
+            frames = topFrames.Document.frames
 
-            If mframe3.length < 3 Then
+            If frames.length < 3 Then
                 Exit Sub
             End If
-            mydoc_tmp2 = mframe3(1).Document
+            frameDoc = frames(1).Document
             HTM_HANG += 1
             ' Waits up to about 5 seconds (250 × 20 ms) for the frame's marker, then writes anyway.
             Dim w As Long = 0
-            While Not InStr(mydoc_tmp2.body.outerHTML, "【浏览器刷新】</FONT>", CompareMethod.Text) > 0 And w < 250
+            While Not InStr(frameDoc.body.outerHTML, "【浏览器刷新】</FONT>", CompareMethod.Text) > 0 And w < 250
                 w += 1
                 System.Threading.Thread.Sleep(20)
                 Application.DoEvents()
             End While
 
-            mydoc_tmp2.writeln(msg)
+            frameDoc.writeln(msg)
         Catch ex As Exception
         End Try
     End Sub
@@ -216,30 +216,30 @@ Partial Public Class FormChat
     Sub WritetoMsg1OK(ByVal msg As String)
 
         Try
-            Dim mydoc2 As mshtml.IHTMLDocument2
-            Dim mydoc_tmp2 As mshtml.IHTMLDocument2
-            Dim mframe2 As mshtml.FramesCollection
-            Dim mframe3 As Object
+            Dim doc As mshtml.IHTMLDocument2
+            Dim frameDoc As mshtml.IHTMLDocument2
+            Dim topFrames As mshtml.FramesCollection
+            Dim frames As Object
             Dim ifra As Long
 
-            mydoc2 = webbe.Document
-            mframe2 = mydoc2.frames
-            mframe3 = mframe2.Document.frames
+            doc = webbe.Document
+            topFrames = doc.frames
+            frames = topFrames.Document.frames
 
-            If mframe3.length < 3 Then
+            If frames.length < 3 Then
                 Exit Sub
             End If
             ifra = 3
             HTM_HANG += 1
             If HTM_HANG > 100 Then HTM_HANG = 1
-            mydoc_tmp2 = mframe3(ifra).Document
+            frameDoc = frames(ifra).Document
             System.Threading.Thread.Sleep(100)
-            While InStr(mydoc_tmp2.body.outerHTML, "<BODY></BODY>", CompareMethod.Text) <> 0
+            While InStr(frameDoc.body.outerHTML, "<BODY></BODY>", CompareMethod.Text) <> 0
                 System.Threading.Thread.Sleep(20)
                 Application.DoEvents()
             End While
 
-            mydoc_tmp2.writeln(msg)
+            frameDoc.writeln(msg)
         Catch ex As Exception
         End Try
     End Sub
