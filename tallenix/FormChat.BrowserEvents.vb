@@ -318,7 +318,7 @@ Partial Public Class FormChat
         SetFrameFSValue = oldValue
     End Function
 
-    Public say_xxxx_data As say_xxxx_type
+    Public autosay_data As autosay_type
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         If ComboBox1.Text = "" Or ComboBox3.Text = "" Then
             addmsg("发言内容不能为空！")
@@ -360,8 +360,8 @@ Partial Public Class FormChat
         Me.Invoke(New AutoSay_func(AddressOf AutoSay_func22), New Object() {"disp"})
         ' The towho and sy fields are cleared each tick. The "say" step refills them only when
         ' send_to_bg is on.
-        say_xxxx_data.towho = ""
-        say_xxxx_data.sy = ""
+        autosay_data.towho = ""
+        autosay_data.sy = ""
         If OL.autosay_time = 0 Then
             OL.autosay_time = OL.autosay_time_max
             OL.autosay_cs -= 1
@@ -374,7 +374,7 @@ Partial Public Class FormChat
                 ' 新同步处理
                 Dim bgworkter As BrakWorkClass = New BrakWorkClass
                 bgworkter.winchat = Me
-                bgworkter.BackWork("/说话$ " & say_xxxx_data.towho & "&" & say_xxxx_data.sy)
+                bgworkter.BackWork("/说话$ " & autosay_data.towho & "&" & autosay_data.sy)
                 Do Until bgworkter.finished
                     System.Windows.Forms.Application.DoEvents()
                     System.Threading.Thread.Sleep(50)
@@ -405,9 +405,9 @@ Partial Public Class FormChat
                 ' An empty target becomes "大家". That is then replaced by the current towho value
                 ' read from the chat frame.
                 If sy2 = "大家" Then sy2 = SetFrameFSValue("towho", "")
-                SyncLock say_xxxx_data.towho
-                    say_xxxx_data.towho = sy2
-                    say_xxxx_data.sy = ComboBox3.Text
+                SyncLock autosay_data.towho
+                    autosay_data.towho = sy2
+                    autosay_data.sy = ComboBox3.Text
                 End SyncLock
             End If
         End If

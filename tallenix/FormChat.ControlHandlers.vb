@@ -165,16 +165,16 @@ Partial Public Class FormChat
     End Sub
 
     Public Sub keyDownDo(ByVal e As System.Windows.Forms.KeyEventArgs)
-        Dim kfh As System.Windows.Forms.Keys
+        Dim keyCode As System.Windows.Forms.Keys
         ' Shortcuts fire only while this form is the foreground window, so keys pressed in
         ' other windows are ignored.
         If GetForegroundWindow() = Me.Handle Then
-            kfh = e.KeyCode
-            ' Keys 112 to 123 are F1 to F12, so F1 maps to TextBox1 and F12 to TextBox12 in
+            keyCode = e.KeyCode
+            ' F1 maps to TextBox1 and F12 to TextBox12 in
             ' GroupBox2, and the first matching box's text runs as the command.
-            If kfh > 111 And kfh < 124 Then
+            If keyCode >= Keys.F1 And keyCode <= Keys.F12 Then
                 For Each ctl As Object In DongwuControl1.GroupBox2.Controls
-                    If ctl.name = "TextBox" & (kfh - 111) Then
+                    If ctl.name = "TextBox" & (keyCode - Keys.F1 + 1) Then
                         DongwuControl1.UserDongwuLock1.kjmlTask(ctl.text)
                         Exit For
                     End If
@@ -207,7 +207,7 @@ Partial Public Class FormChat
     ''' <summary>
     ''' This pairs a recipient with the text to say.
     ''' </summary>
-    Public Structure say_xxxx_type
+    Public Structure autosay_type
         Public towho As String
         Public sy As String
     End Structure
