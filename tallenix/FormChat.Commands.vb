@@ -182,17 +182,17 @@ Partial Public Class FormChat
     Public Sub ShowAddrToIE()
         Dim ss As String = Trim(ComboBoxAddr.Text)
         If ComboBoxAddr.Items.Count > 0 Then
-            Dim XS As Boolean = False
+            Dim found As Boolean = False
             Dim i As Int16
 
             For i = 0 To ComboBoxAddr.Items.Count - 1
                 If ComboBoxAddr.Items(i) = ss Then
-                    XS = True
+                    found = True
                     Exit For
                 End If
             Next
 
-            If XS = False Then
+            If found = False Then
                 ComboBoxAddr.Items.Add(ss)
             End If
         Else
@@ -252,14 +252,14 @@ Partial Public Class FormChat
         '处理 xxx $休息$ 方式
         If (InStr(work, "/休息$") > 0) Then
             work = Trim(Replace(work, "/休息$", ""))
-            Dim xi As Long = 0
+            Dim seconds As Long = 0
             Try
-                xi = CLng(work)
+                seconds = CLng(work)
             Catch ex As Exception
-                xi = -1
+                seconds = -1
             End Try
-            If xi > 0 Then
-                backdelay(xi)
+            If seconds > 0 Then
+                backdelay(seconds)
             End If
             Return
         End If
@@ -280,23 +280,23 @@ Partial Public Class FormChat
         Dim sock As String = ""
         sy = LCase(Trim(sy))
         Dim getcmdstr As String = Getcmdforstr(sy)
-        Dim xs As String = ""
+        Dim line As String = ""
         Dim tmp As String = ""
         Dim toName As String = ""
         Dim spaceI As Long = 0
-        Dim sayi As Long = 0
-        Dim Si As Long = 0
+        Dim ampPos As Long = 0
+        Dim dollarPos As Long = 0
         ' The argument after "$" is kept only when a command name was found and "$" is not the
         ' first character. For "/say$bob&hi", getcmdstr is "say" and sy becomes "bob&hi".
         ' Otherwise sy is empty.
-        Si = InStr(sy, "$")
-        If getcmdstr <> "" And Si > 1 Then
-            If Len(sy) > Si Then
-                tmp = Mid(sy, Si + 1, Len(sy) - Si)
+        dollarPos = InStr(sy, "$")
+        If getcmdstr <> "" And dollarPos > 1 Then
+            If Len(sy) > dollarPos Then
+                tmp = Mid(sy, dollarPos + 1, Len(sy) - dollarPos)
 
             End If
         End If
-        xs = sy
+        line = sy
         sy = tmp
         sy = Replace(Replace(sy, vbCr, ""), vbLf, "")
 
@@ -325,19 +325,19 @@ Partial Public Class FormChat
 
                 ' The text before "&" names the recipient. "bob&hi" says "hi" to bob. With no "&",
                 ' or "&" first, the recipient is 大家 and the rest is the message.
-                sayi = InStr(sy, "&")
+                ampPos = InStr(sy, "&")
 
 
                 toName = ""
-                If sayi > 1 Then
-                    toName = Mid(sy, 1, sayi - 1)
+                If ampPos > 1 Then
+                    toName = Mid(sy, 1, ampPos - 1)
 
                 End If
 
                 If toName = "" Then
                     toName = "大家"
                 End If
-                sy = Mid(sy, sayi + 1, Len(sy) - sayi)
+                sy = Mid(sy, ampPos + 1, Len(sy) - ampPos)
                 Say(sy, toName, 0)
             Case "存点"
                 ' A failed save reports error 001 to the server and sets the timeout to 3.
@@ -378,7 +378,7 @@ Partial Public Class FormChat
                 Close1()
             Case Else
                 If OL.towho = "" Then OL.towho = "大家"
-                sock = Say(xs, OL.towho, 0)
+                sock = Say(line, OL.towho, 0)
 
         End Select
         Return sock
@@ -391,12 +391,11 @@ Partial Public Class FormChat
     Public Sub Case_todo(ByVal Sy As String)
         Dim si As Long = 0
         Dim ei As Long = 0
-        Dim Zhuman As Long = 0
-        Dim xx As Long = 0
+        Dim opPos As Long = 0
+        Dim bound As Long = 0
         Dim wx As Double = 0
         Dim wname As String = ""
         Dim op As String = ""
-        Dim MM As String = ""
         Dim SayMm As String = ""
 
         si = InStr(Sy, "(")
@@ -406,20 +405,20 @@ Partial Public Class FormChat
             ei = InStr(si, Sy, ")", CompareMethod.Text)
             ' "<" is looked for first, so ">" is used only when no "<" follows "(". The operator
             ' must lie before ")".
-            Zhuman = InStr(si, Sy, "<", CompareMethod.Text)
+            opPos = InStr(si, Sy, "<", CompareMethod.Text)
 
-            If Zhuman <= 0 Then
-                Zhuman = InStr(si, Sy, ">", CompareMethod.Text)
+            If opPos <= 0 Then
+                opPos = InStr(si, Sy, ">", CompareMethod.Text)
             End If
-            If Zhuman <= 0 Or Zhuman > ei Then
+            If opPos <= 0 Or opPos > ei Then
                 Return
             End If
-            op = Mid(Sy, Zhuman, 1)
-            wname = Mid(Sy, si + 1, Zhuman - si - 1)
+            op = Mid(Sy, opPos, 1)
+            wname = Mid(Sy, si + 1, opPos - si - 1)
             ' Val reads the leading number only, so non-numeric thresholds become 0 and negative
             ' ones are clamped to 0.
-            xx = Val(Mid(Sy, Zhuman + 1, ei - Zhuman - 1))
-            If xx < 0 Then xx = 0
+            bound = Val(Mid(Sy, opPos + 1, ei - opPos - 1))
+            If bound < 0 Then bound = 0
             si = InStr(Sy, "{")
             ei = InStr(Sy, "}")
             If ei <= si Then
@@ -454,11 +453,11 @@ Partial Public Class FormChat
                     Return
             End Select
             If op = ">" Then
-                If wx > xx And wx <> 0 Then
+                If wx > bound And wx <> 0 Then
                     Say(SayMm, "大家", 0)
                 End If
             Else
-                If wx < xx And wx <> 0 Then
+                If wx < bound And wx <> 0 Then
                     Say(SayMm, "大家", 0)
                 End If
 
@@ -492,23 +491,21 @@ Partial Public Class FormChat
         Return True
     End Function
     ''' <summary>
-    ''' Returns the text between the first "/" and the next "$". For "/say$hi", i1 = 1 and i2 = 5,
-    ''' giving Mid(str, 2, 3) = "say". Returns "" when there is no "/", no "$", or "$" directly
-    ''' follows "/".
+    ''' Returns the text between the first "/" and the next "$". For "/say$hi", start = 1 and
+    ''' dollarPos = 5, giving Mid(str, 2, 3) = "say". Returns "" when there is no "/", no "$", or "$"
+    ''' directly follows "/".
     ''' </summary>
     Function Getcmdforstr(ByVal str As String) As String
-        Dim str1 As String = ""
-        Dim i1 As Int16 = 0
-        Dim i2 As Int16 = 0
-        i1 = InStr(str, "/")
-        If i1 <= 0 Then
+        Dim start As Int16 = 0
+        Dim dollarPos As Int16 = 0
+        start = InStr(str, "/")
+        If start <= 0 Then
             Return ""
         End If
-        i2 = InStr(i1, str, "$", CompareMethod.Text)
-        i1 = i1 + 1
-        If i2 <= i1 Then Return ""
-        str1 = Mid(str, i1, i2 - i1)
-        Return str1
+        dollarPos = InStr(start, str, "$", CompareMethod.Text)
+        start = start + 1
+        If dollarPos <= start Then Return ""
+        Return Mid(str, start, dollarPos - start)
     End Function
     Sub SET_windowname(ByVal name As String)
         Try
@@ -538,12 +535,12 @@ Partial Public Class FormChat
         Dim tmp As String = ""
         Dim my As String = ""
         my = Trim(OL.name)
-        Dim getcmLen As Int32
+        Dim dollarPos As Int32
         ' Each background line runs on a new thread, whose Rnd starts the same sequence unless seeded.
         Randomize()
-        Dim retxx As Int16 = Int(Rnd() * 10)
+        Dim pick As Int16 = Int(Rnd() * 10)
         Dim mess As String
-        If retxx >= 5 Then
+        If pick >= 5 Then
             mess = ini_r_w("", "att_str1", "system", "", 0)
         Else
             mess = ini_r_w("", "att_str2", "system", "", 0)
@@ -552,7 +549,7 @@ Partial Public Class FormChat
             mess = "对"
         End If
         toWho = Trim(toWho)
-        Dim Sock2 As String = ""
+        Dim roomReply As String = ""
         If toWho = "" Then
             toWho = "大家"
         End If
@@ -563,12 +560,12 @@ Partial Public Class FormChat
         ' Only a single leading "/" marks a command. Text starting with "//" is spoken as is.
         If Mid(SayTmp, 1, 1) = "/" And Mid(SayTmp, 2, 1) <> "/" Then
             '是命令
-            getcmLen = InStr(SayTmp, "$")
+            dollarPos = InStr(SayTmp, "$")
             ' No "$", or "$" right after "/", leaves no command name, so nothing is sent.
-            If getcmLen <= 2 Then Return sock
-            tmp = Trim(Mid(SayTmp, 2, getcmLen - 2))
-            If getcmLen < Len(SayTmp) Then
-                catchstr = Trim(Mid(SayTmp, getcmLen + 1, Len(SayTmp) - getcmLen))
+            If dollarPos <= 2 Then Return sock
+            tmp = Trim(Mid(SayTmp, 2, dollarPos - 2))
+            If dollarPos < Len(SayTmp) Then
+                catchstr = Trim(Mid(SayTmp, dollarPos + 1, Len(SayTmp) - dollarPos))
             End If
 
             Select Case tmp
@@ -585,12 +582,12 @@ Partial Public Class FormChat
                     Return sock
                 Case "更换房间" '房间名称
                     tmp = Trim(Mid(SayTmp, 7, Len(SayTmp) - 6))
-                    Dim idfj As Int64 = GetRoom_ID(Trim(tmp))
-                    If idfj >= 0 Then
-                        Url = "/chat/changeroom.asp?roomsn=" & idfj & "&chatroomname=" & URLEncode(tmp)
-                        Sock2 = SockExe2(Url, "GET", "", "", "", 5)
-                        Show_alertMess(Sock2)
-                        Sock2 = ReplaceAlertMess(Sock2)
+                    Dim roomId As Int64 = GetRoom_ID(Trim(tmp))
+                    If roomId >= 0 Then
+                        Url = "/chat/changeroom.asp?roomsn=" & roomId & "&chatroomname=" & URLEncode(tmp)
+                        roomReply = SockExe2(Url, "GET", "", "", "", 5)
+                        Show_alertMess(roomReply)
+                        roomReply = ReplaceAlertMess(roomReply)
                     End If
                     Return sock
                 Case "掉线自救"
@@ -617,32 +614,29 @@ Partial Public Class FormChat
         Return sock
     End Function
     Function ReplaceAlertMess(ByVal msg As String) As String
-        Dim retstr As String = ""
-        Dim II As Long = 0
-        Dim EE As Long = 0
-        Dim getlianjie As String = ""
+        Dim alertStart As Long = 0
+        Dim alertEnd As Long = 0
         Dim mes_str As String = ""
         ' Removes the text from each "alert('" up to its "');" and stops at the first "alert('"
         ' without one. Replace drops every copy of that text, so the search restarts from the
         ' start.
-        II = InStr(msg, "alert('", CompareMethod.Text)
-        Do While II > 0
-            EE = InStr(II, msg, "');", CompareMethod.Text)
-            If EE > 0 Then
+        alertStart = InStr(msg, "alert('", CompareMethod.Text)
+        Do While alertStart > 0
+            alertEnd = InStr(alertStart, msg, "');", CompareMethod.Text)
+            If alertEnd > 0 Then
                 Try
-                    mes_str = Mid(msg, II, EE - II)
+                    mes_str = Mid(msg, alertStart, alertEnd - alertStart)
                     msg = Replace(msg, mes_str, "")
                 Catch ex As Exception
                 End Try
             Else
                 Exit Do
             End If
-            II = InStr(msg, "alert('", CompareMethod.Text)
+            alertStart = InStr(msg, "alert('", CompareMethod.Text)
 
         Loop
 
         Console.Write(msg)
-        retstr = msg
-        Return retstr
+        Return msg
     End Function
 End Class
