@@ -248,22 +248,22 @@ Partial Public Class FormChat
 
     Dim frameIndex As Integer
     Public Sub SayASP(ByVal towho As String, ByVal sy As String)
-        Dim bbvb As String = ini_r_w("", "sjjh_edition")
+        Dim edition As String = ini_r_w("", "sjjh_edition")
 
         Try
             Dim htmlDocument As IHTMLDocument2
             htmlDocument = webbe.Document()
             Dim F As FramesCollection = htmlDocument.frames
-            Dim aa = F.Document.frames
+            Dim chatFrames = F.Document.frames
             ' Only acts once the nested frameset has more than five frames, i.e. the chat page is
             ' fully built.
-            If aa.length > 5 Then
+            If chatFrames.length > 5 Then
                 ' The cached index is reused. Because findframe also returns 0 when nothing is
                 ' found, a result of 0 means the search repeats on every call.
                 If frameIndex = 0 Then frameIndex = findframe()
-                Dim ntm As IHTMLDocument2 = aa(frameIndex).Document
+                Dim sayDoc As IHTMLDocument2 = chatFrames(frameIndex).Document
                 Dim sytempInput As IHTMLInputElement
-                For Each element As IHTMLInputElement In ntm.all.tags("INPUT")
+                For Each element As IHTMLInputElement In sayDoc.all.tags("INPUT")
                     Select Case Trim(LCase(element.name))
                         Case "towho"
                             '清空
@@ -287,14 +287,14 @@ Partial Public Class FormChat
                 ' With an empty message the fields are refreshed but nothing is submitted.
                 ' FnosayOK relies on this as a silent keep-alive.
                 If sy = "" Then Exit Sub
-                Dim temp As String
-                temp = "subsay"
+                Dim submitName As String
+                submitName = "subsay"
                 ' The edition setting picks which submit button name the page uses.
-                If bbvb = "天地江湖" Then
-                    temp = "subhowsay"
+                If edition = "天地江湖" Then
+                    submitName = "subhowsay"
                 End If
-                For Each element As IHTMLInputElement In ntm.all.tags("INPUT")
-                    If Trim(LCase(element.name)) = temp Then
+                For Each element As IHTMLInputElement In sayDoc.all.tags("INPUT")
+                    If Trim(LCase(element.name)) = submitName Then
                         element.click()
                     End If
                 Next
@@ -311,11 +311,11 @@ Partial Public Class FormChat
         Dim htmlDocument As IHTMLDocument2
         htmlDocument = webbe.Document()
         Dim F1 As FramesCollection = htmlDocument.frames
-        Dim aa = F1.Document.frames
+        Dim chatFrames = F1.Document.frames
 
-        For k As Integer = 0 To aa.length - 1
-            Dim ntm As IHTMLDocument2 = aa(k).Document
-            For Each element As IHTMLInputElement In ntm.all.tags("INPUT")
+        For k As Integer = 0 To chatFrames.length - 1
+            Dim frameDoc As IHTMLDocument2 = chatFrames(k).Document
+            For Each element As IHTMLInputElement In frameDoc.all.tags("INPUT")
                 Select Case Trim(LCase(element.name))
                     Case "sytemp"
                         f = k
@@ -467,23 +467,22 @@ Partial Public Class FormChat
         Dim myscript As IHTMLElementCollection = html.all.tags("SCRIPT")
         Dim F As FramesCollection = html.frames
         Dim aa = F.Document.frames
-        Dim ooststring = Trim(LCase(ini_r_w("", "sjjh_nogetttnew")))
+        Dim noGetSetting = Trim(LCase(ini_r_w("", "sjjh_nogetttnew")))
         Dim ttshow, msg1 As String
         ttshow = "this.ttshow.location.href=""about:blank"";"
         msg1 = "this.msg1.document.writeln(""</style></head>"");"
         Dim i, j As Long
         i = 0 : j = 0
         Dim inkkky As Boolean = False
-        Dim xxxxx As Boolean = False
         Dim cs As IHTMLScriptElement
         For Each cs In myscript
-            Dim temptemp = cs.text
+            Dim scriptText = cs.text
 
             ' With the setting on, the page no longer loads its own poll pages, and the GetTTnew
             ' thread started below polls in their place.
-            If ooststring = "true" Then
-                temptemp = Replace(temptemp, "xajhttnew.asp", "about:blank", 1, -1, CompareMethod.Text)
-                temptemp = Replace(temptemp, "xajhtt.asp", "about:blank", 1, -1, CompareMethod.Text)
+            If noGetSetting = "true" Then
+                scriptText = Replace(scriptText, "xajhttnew.asp", "about:blank", 1, -1, CompareMethod.Text)
+                scriptText = Replace(scriptText, "xajhtt.asp", "about:blank", 1, -1, CompareMethod.Text)
             End If
 
             If Not inkkky Then
@@ -493,13 +492,13 @@ Partial Public Class FormChat
 
             ' Rewrites the page's message-filter condition so it follows the jhxx checkbox in the
             ' talk frame's form af.
-            temptemp = Replace(temptemp, "if (s3!=myn && s5!=myn && s7 ==1 && slbox==0)", "if (s3!=myn && s5!=myn && this.talk.document.af.jhxx.checked == true)", 1, -1, CompareMethod.Text)
+            scriptText = Replace(scriptText, "if (s3!=myn && s5!=myn && s7 ==1 && slbox==0)", "if (s3!=myn && s5!=myn && this.talk.document.af.jhxx.checked == true)", 1, -1, CompareMethod.Text)
 
 
             ' Assigning the edited text back is what applies the patch to the live page.
-            cs.text = temptemp
+            cs.text = scriptText
         Next
-        If ooststring = "true" Then
+        If noGetSetting = "true" Then
             TTnewThrad = New Threading.Thread(AddressOf GetTTnew)
             TTnewThrad.Start()
         End If
