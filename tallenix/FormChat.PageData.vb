@@ -73,17 +73,17 @@ Partial Public Class FormChat
     ''' </summary>
     Public Function GetSUBBstring(ByVal html As String, ByVal starts As String, ByVal ends As String) As String
         Dim str As String
-        Dim num1, num2 As Long
+        Dim startPos, endPos As Long
         str = ""
-        num1 = 0
-        num2 = 0
+        startPos = 0
+        endPos = 0
         GetSUBBstring = ""
-        num1 = InStr(html, starts, CompareMethod.Text)
-        If num1 > 0 Then
-            num1 = num1 + Len(starts)
-            num2 = InStr(num1, html, ends, CompareMethod.Text)
-            If num2 > 0 Then
-                str = Mid(html, num1, num2 - num1)
+        startPos = InStr(html, starts, CompareMethod.Text)
+        If startPos > 0 Then
+            startPos = startPos + Len(starts)
+            endPos = InStr(startPos, html, ends, CompareMethod.Text)
+            If endPos > 0 Then
+                str = Mid(html, startPos, endPos - startPos)
             End If
         End If
         GetSUBBstring = str
@@ -96,17 +96,17 @@ Partial Public Class FormChat
     ''' </summary>
     Public Function Get_Str_html(ByVal html As String, ByVal finds As String, ByVal starts As String, ByVal ends As String, ByVal lens As Integer) As String
         Dim str As String
-        Dim num2 As Long
-        num2 = 0
+        Dim pos As Long
+        pos = 0
         Get_Str_html = ""
-        num2 = InStr(html, finds, CompareMethod.Text)
-        If num2 <= 0 Then Exit Function
+        pos = InStr(html, finds, CompareMethod.Text)
+        If pos <= 0 Then Exit Function
         If starts = "" Then starts = finds
-        str = Mid(html, num2, lens)
-        num2 = InStr(str, starts, CompareMethod.Text)
-        If num2 > 1 Then str = Mid(str, num2 + Len(starts), Len(str) - (num2 + Len(starts)) + 1)
-        num2 = InStr(str, ends, CompareMethod.Text)
-        If num2 >= 1 Then str = Mid(str, 1, num2 - 1)
+        str = Mid(html, pos, lens)
+        pos = InStr(str, starts, CompareMethod.Text)
+        If pos > 1 Then str = Mid(str, pos + Len(starts), Len(str) - (pos + Len(starts)) + 1)
+        pos = InStr(str, ends, CompareMethod.Text)
+        If pos >= 1 Then str = Mid(str, 1, pos - 1)
         Get_Str_html = str
     End Function
 
@@ -141,18 +141,18 @@ Partial Public Class FormChat
     End Sub
 
     Sub Show_alertMess(ByVal msg As String)
-        Dim num1, num2 As Long
-        num1 = InStr(msg, "alert('", CompareMethod.Text)
-        If num1 > 0 Then
-            num2 = InStr(num1, msg, "</script>", CompareMethod.Text)
-            If num2 > 0 Then
+        Dim alertStart, scriptEnd As Long
+        alertStart = InStr(msg, "alert('", CompareMethod.Text)
+        If alertStart > 0 Then
+            scriptEnd = InStr(alertStart, msg, "</script>", CompareMethod.Text)
+            If scriptEnd > 0 Then
                 Try
-                    num1 = num1 + Len("alert('")
+                    alertStart = alertStart + Len("alert('")
                     Dim str As String
                     ' The "- 3" drops the three characters before "</script>". For
                     ' "alert('hi');</script>", the text between the markers is "hi');" (5 chars),
                     ' and 5 - 3 leaves "hi".
-                    str = "【消息】" & Mid(msg, num1, num2 - num1 - 3)
+                    str = "【消息】" & Mid(msg, alertStart, scriptEnd - alertStart - 3)
                     ' Invoke blocks until the UI thread has shown the message. Any exception,
                     ' including one from Mid, drops the message silently.
                     Invoke(New Show_alertMessOK(AddressOf Show_alertMessOK2), New Object() {str})
@@ -208,18 +208,18 @@ Partial Public Class FormChat
     Public Function DataForMat(ByVal str As String) As String
         str = ReplaceMyData(str)
         Dim str2 As String
-        Dim num1 As Long
-        num1 = 0
+        Dim tokenStart As Long
+        tokenStart = 0
         str2 = str
-        num1 = InStr(str, "%rnd")
-        Do While num1 > 0
-            Dim num2 As Long
+        tokenStart = InStr(str, "%rnd")
+        Do While tokenStart > 0
+            Dim tokenEnd As Long
             ' Positions are searched in str2, a snapshot taken before any replacement. This keeps
             ' offsets valid while str changes length.
-            num2 = InStr(num1 + 1, str2, "%", CompareMethod.Text)
-            If num2 <= 0 Then Exit Do
+            tokenEnd = InStr(tokenStart + 1, str2, "%", CompareMethod.Text)
+            If tokenEnd <= 0 Then Exit Do
             Dim findstr As String
-            findstr = Mid(str2, num1, num2 - num1 + 1)
+            findstr = Mid(str2, tokenStart, tokenEnd - tokenStart + 1)
             Dim newstr As String
             newstr = Separation(findstr)
             If newstr = "" Then newstr = "1"
@@ -234,17 +234,17 @@ Partial Public Class FormChat
             ' Replace swaps every identical token at once, so repeated "%rnd3%" tokens all get the
             ' same digits.
             str = Replace(str, findstr, newstr, 1, -1, CompareMethod.Text)
-            num1 = InStr(num2, str2, "%rnd", CompareMethod.Text)
+            tokenStart = InStr(tokenEnd, str2, "%rnd", CompareMethod.Text)
         Loop
 
         str2 = str
-        num1 = InStr(str, "%chr")
-        Do While num1 > 0
-            Dim num3 As Long
-            num3 = InStr(num1 + 1, str2, "%", CompareMethod.Text)
-            If num3 <= 0 Then Exit Do
+        tokenStart = InStr(str, "%chr")
+        Do While tokenStart > 0
+            Dim tokenEnd As Long
+            tokenEnd = InStr(tokenStart + 1, str2, "%", CompareMethod.Text)
+            If tokenEnd <= 0 Then Exit Do
             Dim findstr2 As String
-            findstr2 = Mid(str2, num1, num3 - num1 + 1)
+            findstr2 = Mid(str2, tokenStart, tokenEnd - tokenStart + 1)
             Dim newstr2 As String
             newstr2 = Separation(findstr2)
             If newstr2 = "" Then newstr2 = "1"
@@ -258,7 +258,7 @@ Partial Public Class FormChat
                 newstr2 = newstr2 & Chr(CInt(Int(Rnd() * 26 + 97)))
             Next
             str = Replace(str, findstr2, newstr2, 1, -1, CompareMethod.Text)
-            num1 = InStr(num3, str2, "%chr", CompareMethod.Text)
+            tokenStart = InStr(tokenEnd, str2, "%chr", CompareMethod.Text)
         Loop
 
         DataForMat = UrlEncodeData(str)
@@ -455,18 +455,18 @@ Partial Public Class FormChat
 
     Private Sub webbe_BeforeNavigate2(ByVal sender As Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_BeforeNavigate2Event) Handles webbe.BeforeNavigate2
 
-        Dim str1, str2 As String
-        str1 = e.uRL
-        str2 = Trim(LCase(ini_r_w("", "sjjh_nogetttnew")))
+        Dim url, noGetSetting As String
+        url = e.uRL
+        noGetSetting = Trim(LCase(ini_r_w("", "sjjh_nogetttnew")))
 
         ' ttnew.asp is blocked only when the setting is "true" and OL.GET_TT_SW is False.
-        If str2 = "true" Then
-            If InStr(str1, "ttnew.asp", CompareMethod.Text) > 0 And OL.GET_TT_SW = False Then
+        If noGetSetting = "true" Then
+            If InStr(url, "ttnew.asp", CompareMethod.Text) > 0 And OL.GET_TT_SW = False Then
                 e.cancel = True
             End If
         End If
 
-        If InStr(str1, "/chat/talk1.asp", CompareMethod.Text) > 0 Then
+        If InStr(url, "/chat/talk1.asp", CompareMethod.Text) > 0 Then
             ' The lock guards say_timeout because it is shared through OL.Say_timeoutLock.
             SyncLock OL.Say_timeoutLock
                 OL.say_timeout = 0
@@ -476,7 +476,7 @@ Partial Public Class FormChat
 
         ' Unlike ttnew.asp, this is blocked whenever OL.GET_TT_SW is False, whatever the setting
         ' says.
-        If InStr(str1, "jhchata.asp?t=", CompareMethod.Text) > 0 And OL.GET_TT_SW = False Then
+        If InStr(url, "jhchata.asp?t=", CompareMethod.Text) > 0 And OL.GET_TT_SW = False Then
             e.cancel = True
         End If
 
