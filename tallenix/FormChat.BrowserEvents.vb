@@ -93,19 +93,19 @@ Partial Public Class FormChat
     Sub zbjianding()
         Try
             Dim doc As IHTMLDocument2 = webbe.Document
-            Dim colDivs As IHTMLElementCollection = doc.all.tags("A")
-            Dim objDiv As IHTMLAnchorElement
-            Dim tt As String, href As String
+            Dim links As IHTMLElementCollection = doc.all.tags("A")
+            Dim link As IHTMLAnchorElement
+            Dim hrefs As String, href As String
             ' 遍历body
-            tt = ""
-            For Each objDiv In colDivs
-                href = objDiv.href
+            hrefs = ""
+            For Each link In links
+                href = link.href
                 ' The host prefix is stripped so each link becomes a path that SockExe2 sends
                 ' against %host%.
                 href = Replace(href, "http://" & JH_Data.host, "", 1, -1, vbTextCompare)
-                tt &= "|" & href
+                hrefs &= "|" & href
             Next
-            If tt <> "" Then
+            If hrefs <> "" Then
                 Dim x As MsgBoxResult = MsgBox("现在需要自动鉴定吗？按[确定]开始自动鉴定！", MsgBoxStyle.OkCancel)
                 ' The switch is set before the Cancel check. Cancelling therefore also stops the
                 ' prompt on later loads of the appraisal page.
@@ -115,7 +115,7 @@ Partial Public Class FormChat
                 End If
 
                 ' 开始进入鉴定
-                zb_href = tt
+                zb_href = hrefs
                 Dim xt As New Thread(AddressOf Szbjianding_main)
                 xt.Start()
             End If
@@ -134,23 +134,23 @@ Partial Public Class FormChat
 
     ' 鉴定
     Sub Szbjianding_main()
-        Dim pp() As String, po As Int64, xt As String, k As Int64
-        pp = Split(zb_href, "|")
+        Dim links() As String, i As Int64, url As String, queryPos As Int64
+        links = Split(zb_href, "|")
         ' zb_href always starts with "|", so element 0 is empty. A single link gives UBound 1.
-        If UBound(pp) <= 0 Then Exit Sub
-        For po = 0 To UBound(pp)
-            pp(po) = Trim(pp(po))
-            If Trim(pp(po)) <> "" Then
+        If UBound(links) <= 0 Then Exit Sub
+        For i = 0 To UBound(links)
+            links(i) = Trim(links(i))
+            If Trim(links(i)) <> "" Then
                 ' This runs on a worker thread, so every title change goes through Invoke.
-                Me.Invoke(New me_set_text(AddressOf me_set_textOK), "正在鉴定：" & pp(po))
-                k = InStr(pp(po), "?", vbTextCompare)
-                xt = pp(po)
+                Me.Invoke(New me_set_text(AddressOf me_set_textOK), "正在鉴定：" & links(i))
+                queryPos = InStr(links(i), "?", vbTextCompare)
+                url = links(i)
                 ' Only the text after "?" goes through UrlEncodeData, and only when a path comes
                 ' before it and a query follows it. For "/a.asp?id=5", the part "id=5" is encoded.
-                If k > 1 And Len(pp(po)) > k Then
-                    xt = Mid(pp(po), 1, k - 1) & "?" & UrlEncodeData(Mid(pp(po), k + 1, Len(pp(po)) - k))
+                If queryPos > 1 And Len(links(i)) > queryPos Then
+                    url = Mid(links(i), 1, queryPos - 1) & "?" & UrlEncodeData(Mid(links(i), queryPos + 1, Len(links(i)) - queryPos))
                 End If
-                SockExe2(xt, "GET", "", "http://%host%/zbjd/index.asp", "", 5)
+                SockExe2(url, "GET", "", "http://%host%/zbjd/index.asp", "", 5)
                 ' Requests are spaced one second apart.
                 Thread.Sleep(1000)
             End If
