@@ -68,12 +68,12 @@ Partial Public Class FormChat
 
                     uu = uu - Panel3.Height - 10
                     If pkcontrol.Visible Then
-                        Dim w1 As String
-                        w1 = pkcontrol.WindowStutse
+                        Dim pkPlace As String
+                        pkPlace = pkcontrol.WindowStutse
                         ' 顶部 places pkcontrol as a 38-pixel strip at the top and pushes the
                         ' browser down. 左边 and 右边 place it as a 50-pixel column and narrow the
                         ' browser. Any other value puts it as a 38-pixel strip above Panel3.
-                        If w1 = "顶部" Then
+                        If pkPlace = "顶部" Then
                             pkcontrol.Location = New Point(0, 0)
                             pkcontrol.Width = w
                             pkcontrol.Height = 38
@@ -82,7 +82,7 @@ Partial Public Class FormChat
                             Panel3.Width = w
                             uu = uu - 38
                             y = y + 38
-                        ElseIf w1 = "左边" Then
+                        ElseIf pkPlace = "左边" Then
 
                             pkcontrol.Location = New Point(0, 0)
                             pkcontrol.Width = 50
@@ -92,7 +92,7 @@ Partial Public Class FormChat
                             x = x + 50
                             w = w - 50
 
-                        ElseIf w1 = "右边" Then
+                        ElseIf pkPlace = "右边" Then
                             pkcontrol.Location = New Point(w - 50, 0)
                             pkcontrol.Width = 50
                             pkcontrol.Height = uu
@@ -394,7 +394,7 @@ Partial Public Class FormChat
         Dim opPos As Long = 0
         Dim bound As Long = 0
         Dim wx As Double = 0
-        Dim wname As String = ""
+        Dim statName As String = ""
         Dim op As String = ""
         Dim SayMm As String = ""
 
@@ -414,7 +414,7 @@ Partial Public Class FormChat
                 Return
             End If
             op = Mid(Sy, opPos, 1)
-            wname = Mid(Sy, si + 1, opPos - si - 1)
+            statName = Mid(Sy, si + 1, opPos - si - 1)
             ' Val reads the leading number only, so non-numeric thresholds become 0 and negative
             ' ones are clamped to 0.
             bound = Val(Mid(Sy, opPos + 1, ei - opPos - 1))
@@ -429,7 +429,7 @@ Partial Public Class FormChat
 
                 Return
             End If
-            Select Case wname
+            Select Case statName
                 Case "体力"
                     wx = JHZT.Tl
                 Case "内力"
