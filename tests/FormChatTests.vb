@@ -414,8 +414,8 @@ Public Class FormChatTests
     Public Sub A_key_pressed_while_the_main_form_has_the_focus_sends_nothing()
         TestDb.Fresh()
         tallenix.StartModule.Start("测试一")
-        ' The chat page it opens starts no poll of its own that would outlive the test.
-        tallenix.PublicModule.ini_r_w("", "sjjh_nogetttnew", "", "false", 1)
+        ' The chat page is not opened: its keep-alive loops have no end and would outlive the test.
+        tallenix.PublicModule.ini_r_w("", "jh_loginchaturl", "", "/index.asp", 1)
         Dim site As New TestSite
         Dim ico As New tallenix.FormIco
         ico.Show()
