@@ -170,8 +170,8 @@ Partial Public Class FormChat
         ' other windows are ignored.
         If GetForegroundWindow() = Me.Handle Then
             keyCode = e.KeyCode
-            ' F1 maps to TextBox1 and F12 to TextBox12 in
-            ' GroupBox2, and the first matching box's text runs as the command.
+            ' F1 maps to TextBox1 and F12 to TextBox12 in GroupBox2, and the first matching
+            ' box's text runs as the command.
             If keyCode >= Keys.F1 And keyCode <= Keys.F12 Then
                 For Each ctl As Object In DongwuControl1.GroupBox2.Controls
                     If ctl.name = "TextBox" & (keyCode - Keys.F1 + 1) Then
