@@ -226,7 +226,7 @@ Exit1:
             Say = ""
             Dim Josn_cmd As String = ""
             Dim Josn_Name As String = ""
-            Dim Josn_str As String = ""
+            Dim Josn_url As String = ""
             Dim Josn_arg As String = ""
             Dim toWho_bak, toWho_User As String
             toWho_User = ""
@@ -262,19 +262,19 @@ Exit1:
                         ' "/加入门派$" is 6 characters, so the argument starts at character 7. The
                         ' same holds for 更换房间 and 更换职业.
                         Josn_Name = Trim(Mid(SayTmp, 7, Len(SayTmp) - 6))
-                        Josn_str = "/jhmp/mp1.asp?my=" & URLEncode(Trim(OL.name)) & "&id=" & URLEncode(Josn_Name)
-                        Say = SockExe2(Josn_str, "GET", "", "", "", 5)
+                        Josn_url = "/jhmp/mp1.asp?my=" & URLEncode(Trim(OL.name)) & "&id=" & URLEncode(Josn_Name)
+                        Say = SockExe2(Josn_url, "GET", "", "", "", 5)
                         Exit Function
                     Case "离派"
-                        Josn_str = "/jhmp/mp2.asp"
-                        Say = SockExe2(Josn_str, "GET", "", "", "", 5)
+                        Josn_url = "/jhmp/mp2.asp"
+                        Say = SockExe2(Josn_url, "GET", "", "", "", 5)
                         Exit Function
                     Case "更换房间"
                         Josn_Name = Trim(Mid(SayTmp, 7, Len(SayTmp) - 6))
                         Dim romid As Long = GetRoom_ID(Trim(Josn_Name))
                         If romid >= 0 Then
-                            Josn_str = "/chat/changeroom.asp?roomsn=" & romid & "&chatroomname=" & URLEncode(Josn_Name)
-                            Dim tempdwn As String = SockExe2(Josn_str, "GET", "", "", "", 5)
+                            Josn_url = "/chat/changeroom.asp?roomsn=" & romid & "&chatroomname=" & URLEncode(Josn_Name)
+                            Dim tempdwn As String = SockExe2(Josn_url, "GET", "", "", "", 5)
                             ' inroom changes only when the response carries this script marker; a
                             ' negative room id skips the request.
                             If InStr(tempdwn, "<script>parent.talk.document.af.a1.value=", CompareMethod.Text) > 0 Then

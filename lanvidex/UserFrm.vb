@@ -20,21 +20,21 @@ Partial Public Class UserFrm
         doMethon = Getcmdforstr(sy)
         Try
             Dim a As String = ""
-            Dim Sqs As String = ""
-            Dim ii As Long = 0
-            Dim doFlag As Long
+            Dim arg As String = ""
+            Dim ampPos As Long = 0
+            Dim dollarPos As Long
             ' InStr is 1-based and gives 0 when "$" is absent. Arguments are taken only when "$"
             ' is not the first character.
-            doFlag = InStr(sy, "$")
-            If doMethon <> "" And doFlag > 1 Then
-                If Len(sy) > doFlag Then
-                    Sqs = Mid(sy, doFlag + 1, Len(sy) - doFlag)
+            dollarPos = InStr(sy, "$")
+            If doMethon <> "" And dollarPos > 1 Then
+                If Len(sy) > dollarPos Then
+                    arg = Mid(sy, dollarPos + 1, Len(sy) - dollarPos)
                 End If
             End If
             ' a keeps the whole command line and sy becomes only the argument text after "$",
             ' without CR or LF.
             a = sy
-            sy = Sqs
+            sy = arg
             sy = Trim(Replace(Replace(sy, vbCr, ""), vbLf, ""))
 
             If doMethon <> "" Then
@@ -70,18 +70,18 @@ Partial Public Class UserFrm
                     sy = Separation(sy)
                     OL.timeout = Val(sy)
                 Case "say", "说话", "发言"
-                    ' Text before the first "&" is the target, defaulting to 大家. With no "&", ii
+                    ' Text before the first "&" is the target, defaulting to 大家. With no "&", ampPos
                     ' is 0 and the whole text is said. For example, "张三&你好" says "你好" to 张三.
-                    ii = InStr(sy, "&")
+                    ampPos = InStr(sy, "&")
                     a = ""
-                    If ii > 1 Then
-                        a = Mid(sy, 1, ii - 1)
+                    If ampPos > 1 Then
+                        a = Mid(sy, 1, ampPos - 1)
                     End If
                     If a = "" Then a = "大家"
-                    sy = Mid(sy, ii + 1, Len(sy) - ii)
+                    sy = Mid(sy, ampPos + 1, Len(sy) - ampPos)
                     Talk(sy, "", a, "", "", 0)
                 Case "判断门派任务"
-                    job_check(Sqs)
+                    job_check(arg)
                 Case "采冰", "采矿", "伐木", "炼铁"
                     Jobsub(doMethon)
                 Case "养猪"
@@ -134,7 +134,7 @@ Partial Public Class UserFrm
                     dangwuping()
                 Case "门派"
                     Get_zt()
-                    Check_Zt(JhZt.mp, Sqs)
+                    Check_Zt(JhZt.mp, arg)
                 Case "拜佛"
                     Dim js As String = ""
                     Dim bfgx As Long = 0
