@@ -16,7 +16,7 @@ Partial Public Class UserFrm
     Public Sub ChatShow_Says(ByVal says As String, ByVal timestr As String)
         Try
             Dim sayer() As String
-            Dim link As String, csnum As Short, fntedit As String, 私聊cc As String
+            Dim link As String, csnum As Short, displayText As String, 私聊cc As String
             Dim shows As String
             shows = ""
             If says = "" Then Exit Sub
@@ -36,7 +36,7 @@ Partial Public Class UserFrm
             ' Fields 0 to 6 are read below, so shorter records are dropped.
             If csnum < 6 Then Exit Sub
             ' The display text comes from the raw field, lowercased, before field 6 is unescaped.
-            fntedit = LCase(sayer(6))
+            displayText = LCase(sayer(6))
             sayer(6) = JSremoveUnicode(sayer(6))
             ' And binds tighter than Or: the record is logged when someone else addresses this
             ' user, or whenever the test switch is on.
@@ -141,31 +141,31 @@ Partial Public Class UserFrm
 
 
             ' Closing font tags are removed before ReplaceHtml strips the opening tags.
-            fntedit = Replace(fntedit, "</font>", "")
+            displayText = Replace(displayText, "</font>", "")
             '过滤html创造可读内容
             link = ""
-            fntedit = ReplaceHtml(fntedit, "<font")
-            fntedit = ReplaceHtml(fntedit, "<img")
-            fntedit = Replace(fntedit, "<b>", "", 1, -1, CompareMethod.Text)
-            fntedit = Replace(fntedit, "</b>", "", 1, -1, CompareMethod.Text)
-            fntedit = Replace(fntedit, "<br>", vbCrLf, 1, -1, CompareMethod.Text)
+            displayText = ReplaceHtml(displayText, "<font")
+            displayText = ReplaceHtml(displayText, "<img")
+            displayText = Replace(displayText, "<b>", "", 1, -1, CompareMethod.Text)
+            displayText = Replace(displayText, "</b>", "", 1, -1, CompareMethod.Text)
+            displayText = Replace(displayText, "<br>", vbCrLf, 1, -1, CompareMethod.Text)
 
             ' Link markup around either name is reduced to "[name]" before the "##" and "%%"
             ' placeholders are filled in.
             link = "<a href=javascript:parent.sw(\'[" & sayer(3) & "]\'); target=talk>" & sayer(3) & "</a>"
-            fntedit = Replace(fntedit, link, "[" & sayer(3) & "]", 1, -1, CompareMethod.Text)
+            displayText = Replace(displayText, link, "[" & sayer(3) & "]", 1, -1, CompareMethod.Text)
             link = "<a href=javascript:parent.sw(\'[" & sayer(3) & "]\');>" & sayer(3) & "</a>"
-            fntedit = Replace(fntedit, link, "[" & sayer(3) & "]", 1, -1, CompareMethod.Text)
+            displayText = Replace(displayText, link, "[" & sayer(3) & "]", 1, -1, CompareMethod.Text)
             link = "<a href=javascript:parent.sw(\'[" & sayer(5) & "]\'); target=talk>" & sayer(5) & "</a>"
-            fntedit = Replace(fntedit, link, "[" & sayer(5) & "]", 1, -1, CompareMethod.Text)
+            displayText = Replace(displayText, link, "[" & sayer(5) & "]", 1, -1, CompareMethod.Text)
             link = "<a href=javascript:parent.sw(\'[" & sayer(5) & "]\');>" & sayer(5) & "</a>"
-            fntedit = Replace(fntedit, link, "[" & sayer(5) & "]", 1, -1, CompareMethod.Text)
-            fntedit = Replace(fntedit, "##", "[" & sayer(3) & "]")
-            fntedit = Replace(fntedit, "%%", "[" & sayer(5) & "]")
+            displayText = Replace(displayText, link, "[" & sayer(5) & "]", 1, -1, CompareMethod.Text)
+            displayText = Replace(displayText, "##", "[" & sayer(3) & "]")
+            displayText = Replace(displayText, "%%", "[" & sayer(5) & "]")
 
             If sayer(2) = "正常" Then
                 ' Only the normal channel gets the "[sender]…[target]说:" prefix.
-                fntedit = "[" & sayer(3) & "]" & sayer(4) & "[" & sayer(5) & "]说:" & fntedit
+                displayText = "[" & sayer(3) & "]" & sayer(4) & "[" & sayer(5) & "]说:" & displayText
             End If
             If OL.AUTOPK Then
                 Try
@@ -176,11 +176,11 @@ Partial Public Class UserFrm
                     add_Text("错误:" & ex.Message & vbCrLf)
                 End Try
             End If
-            fntedit = shows & fntedit
+            displayText = shows & displayText
             If OL.Says_show Then
                 ' Invoke runs the update on the UI thread and throws if the form has no handle,
                 ' hence the check.
-                If Me.IsHandleCreated Then Me.Invoke(New Says_SHowTOtxt_OK(AddressOf Me.Says_SHowTOtxt_OK2), fntedit)
+                If Me.IsHandleCreated Then Me.Invoke(New Says_SHowTOtxt_OK(AddressOf Me.Says_SHowTOtxt_OK2), displayText)
             End If
 
 
