@@ -520,13 +520,13 @@ Partial Public Class UserFrm
         Dim cur_str As String
         cur_str = ""
 
-        Dim temp_str1 As String
-        temp_str1 = "jh_zhu"
-        hua_ref_Page = GetINI(temp_str1 + "refererurl", "")
+        Dim keyPrefix As String
+        keyPrefix = "jh_zhu"
+        hua_ref_Page = GetINI(keyPrefix + "refererurl", "")
         hua_ref_Page = Trim(LCase(hua_ref_Page))
         hua_ref_Page = Replace(hua_ref_Page, "%name%", URLEncode(OL.name))
-        hua_ref_methon = GetINI(temp_str1 + "referermethon", "")
-        hua_ref_keywords = GetINI(temp_str1 + "refererkeywords", "")
+        hua_ref_methon = GetINI(keyPrefix + "referermethon", "")
+        hua_ref_keywords = GetINI(keyPrefix + "refererkeywords", "")
 
         hua_ref_r_html = SockExe2(hua_ref_Page, hua_ref_methon, "actid=-1&flowerid=-1", "Referer: http://%host%/pig/hua.asp", "", 5)
 
@@ -537,11 +537,11 @@ Partial Public Class UserFrm
             Dim hua_data() As String
             hua_data = mychat.GetHua(hua_ref_r_html)
 
-            hua_get_Page = GetINI(temp_str1 + "url", "")
+            hua_get_Page = GetINI(keyPrefix + "url", "")
             hua_get_Page = Trim(LCase(hua_get_Page))
             hua_get_Page = Replace(hua_get_Page, "%name%", URLEncode(OL.name))
-            hua_get_methon = GetINI(temp_str1 + "methon", "")
-            hua_get_data = GetINI(temp_str1 + "data", "")
+            hua_get_methon = GetINI(keyPrefix + "methon", "")
+            hua_get_data = GetINI(keyPrefix + "data", "")
 
             ' A two-element result is treated as a single-entry page: action 8, then 7, on slot 0.
             If UBound(hua_data) = 1 Then
@@ -617,13 +617,13 @@ Partial Public Class UserFrm
         Dim cur_str As String
         cur_str = ""
 
-        Dim temp_str1 As String
-        temp_str1 = "jh_zhu"
-        hua_ref_Page = GetINI(temp_str1 + "refererurl", "")
+        Dim keyPrefix As String
+        keyPrefix = "jh_zhu"
+        hua_ref_Page = GetINI(keyPrefix + "refererurl", "")
         hua_ref_Page = Trim(LCase(hua_ref_Page))
         hua_ref_Page = Replace(hua_ref_Page, "%name%", URLEncode(OL.name))
-        hua_ref_methon = GetINI(temp_str1 + "referermethon", "")
-        hua_ref_keywords = GetINI(temp_str1 + "refererkeywords", "")
+        hua_ref_methon = GetINI(keyPrefix + "referermethon", "")
+        hua_ref_keywords = GetINI(keyPrefix + "refererkeywords", "")
 
         hua_ref_r_html = SockExe2(hua_ref_Page, hua_ref_methon, "actid=-1&flowerid=-1", "Referer: http://%host%/pig/hua.asp", "", 5)
 
@@ -634,11 +634,11 @@ Partial Public Class UserFrm
             Exit Sub
         End If
 
-        hua_get_Page = GetINI(temp_str1 + "url", "")
+        hua_get_Page = GetINI(keyPrefix + "url", "")
         hua_get_Page = Trim(LCase(hua_get_Page))
         hua_get_Page = Replace(hua_get_Page, "%name%", URLEncode(OL.name))
-        hua_get_methon = GetINI(temp_str1 + "methon", "")
-        hua_get_data = GetINI(temp_str1 + "data", "")
+        hua_get_methon = GetINI(keyPrefix + "methon", "")
+        hua_get_data = GetINI(keyPrefix + "data", "")
 
 
         cur_str = Replace(hua_get_data, "%actid%", "10")
@@ -676,13 +676,13 @@ Partial Public Class UserFrm
         Dim cur_str As String
         cur_str = ""
 
-        Dim temp_str1 As String
-        temp_str1 = "jh_hua"
-        hua_ref_Page = GetINI(temp_str1 + "refererurl", "")
+        Dim keyPrefix As String
+        keyPrefix = "jh_hua"
+        hua_ref_Page = GetINI(keyPrefix + "refererurl", "")
         hua_ref_Page = Trim(LCase(hua_ref_Page))
         hua_ref_Page = Replace(hua_ref_Page, "%name%", URLEncode(OL.name))
-        hua_ref_methon = GetINI(temp_str1 + "referermethon", "")
-        hua_ref_keywords = GetINI(temp_str1 + "refererkeywords", "")
+        hua_ref_methon = GetINI(keyPrefix + "referermethon", "")
+        hua_ref_keywords = GetINI(keyPrefix + "refererkeywords", "")
 
         hua_ref_r_html = SockExe2(hua_ref_Page, hua_ref_methon, "actid=-1&flowerid=-1", "Referer: http://%host%/garden/hua.asp", "", 5)
 
@@ -696,13 +696,13 @@ Partial Public Class UserFrm
         Dim hua_data() As String
         hua_data = mychat.GetHua(hua_ref_r_html)
 
-        hua_get_Page = GetINI(temp_str1 + "url", "")
+        hua_get_Page = GetINI(keyPrefix + "url", "")
         hua_get_Page = Trim(LCase(hua_get_Page))
         hua_get_Page = Replace(hua_get_Page, "%name%", URLEncode(OL.name))
-        hua_get_methon = GetINI(temp_str1 + "methon", "")
+        hua_get_methon = GetINI(keyPrefix + "methon", "")
         ' The whole data template is lowercased, and placeholders are replaced case-insensitively
         ' below.
-        hua_get_data = LCase(Trim(GetINI(temp_str1 + "data", "")))
+        hua_get_data = LCase(Trim(GetINI(keyPrefix + "data", "")))
 
         If UBound(hua_data) = 1 Then
             cur_str = Replace(Replace(hua_get_data, "%actid%", "8"), "%flowerid%", "0")
