@@ -29,7 +29,7 @@ Partial Public Class UserFrm
         Dim ss, cmd As String
         Dim mycmd As OleDbCommand
         Dim myconn As OleDbConnection
-        Dim i, t, lll, rr As Long
+        Dim i, t, labelStart, labelEnd As Long
         i = 0
         t = 0
         Dim tip As String = ""
@@ -42,8 +42,8 @@ Partial Public Class UserFrm
         html = Mid$(html, 1, i - 1)
 
 
-        lll = 0
-        rr = 0
+        labelStart = 0
+        labelEnd = 0
         ss = ""
         cmd = ""
         ' Only option values that start with "/" are taken.
@@ -58,15 +58,15 @@ Partial Public Class UserFrm
             cmd = Mid$(html, i, t - i)
             ' The label runs from just after the next ">" up to the next "); sequence. If either
             ' is missing, the option is skipped.
-            lll = InStr(i, html, ">", vbTextCompare) 'ss='js'>陪娃
-            If lll > 0 Then
-                rr = InStr(lll, html, Chr(34) & ");", vbTextCompare) '奉对象"); '同福财神">同福
-                lll = lll + 1
-                If rr > 0 Then
+            labelStart = InStr(i, html, ">", vbTextCompare) 'ss='js'>陪娃
+            If labelStart > 0 Then
+                labelEnd = InStr(labelStart, html, Chr(34) & ");", vbTextCompare) '奉对象"); '同福财神">同福
+                labelStart = labelStart + 1
+                If labelEnd > 0 Then
                     '<option value='/还价'>还价</option><select name='daju' onchange="daju.value=this.value;" style="font-size: 9pt">
                     '<option value='乱说话'>乱说话</option>
                     '<option value='互相追逐'>互相追逐</option>
-                    ss = Trim(Mid(html, lll, rr - lll))
+                    ss = Trim(Mid(html, labelStart, labelEnd - labelStart))
                     If ss <> "" Then
                         ' Quotes in the label and the command are backslash-escaped, and the
                         ' escaped text is what gets stored.
@@ -253,40 +253,40 @@ Partial Public Class UserFrm
     ''' </summary>
     Public Sub Showzt()
         Get_zt()
-        Dim jj As String = ""
+        Dim statusText As String = ""
         Dim zt As String = ""
-        jj = "[" & OL.name & "]的状态如下：" & vbCrLf
+        statusText = "[" & OL.name & "]的状态如下：" & vbCrLf
         zt = "体力：" & JhZt.Tl.ToString & "/" & JhZt.tl_max.ToString
         ' The left column is padded to 30 characters. A left part longer than 30 makes the count
         ' negative, and New String throws.
         zt = zt & New String(" "c, 30 - Len(zt))
-        jj = jj & zt & "内力：" & JhZt.Nl.ToString & "/" & JhZt.nl_max.ToString & vbCrLf
+        statusText = statusText & zt & "内力：" & JhZt.Nl.ToString & "/" & JhZt.nl_max.ToString & vbCrLf
         zt = "攻击：" & JhZt.gj.ToString & "/" & JhZt.gj_max.ToString
         zt = zt & New String(" "c, 30 - Len(zt))
-        jj = jj & zt & "防御：" & JhZt.fy.ToString & "/" & JhZt.fy_max.ToString & vbCrLf
+        statusText = statusText & zt & "防御：" & JhZt.fy.ToString & "/" & JhZt.fy_max.ToString & vbCrLf
         zt = "武功：" & JhZt.wg.ToString & "/" & JhZt.wg_max.ToString
         zt = zt & New String(" "c, 30 - Len(zt))
-        jj = jj & zt & "银两：" & JhZt.yl.ToString & vbCrLf
+        statusText = statusText & zt & "银两：" & JhZt.yl.ToString & vbCrLf
         zt = "金币：" & JhZt.jb.ToString
         zt = zt & New String(" "c, 30 - Len(zt))
-        jj = jj & zt & "存款：" & JhZt.ck.ToString & vbCrLf
+        statusText = statusText & zt & "存款：" & JhZt.ck.ToString & vbCrLf
 
         zt = "道德：" & JhZt.dd.ToString
         zt = zt & New String(" "c, 30 - Len(zt))
-        jj = jj & zt & "魅力：" & JhZt.ml.ToString & vbCrLf
+        statusText = statusText & zt & "魅力：" & JhZt.ml.ToString & vbCrLf
 
         zt = "职业：" & JhZt.Job
         zt = zt & New String(" "c, 30 - Len(zt))
-        jj = jj & zt
+        statusText = statusText & zt
 
 
         zt = "门派：" & JhZt.mp & vbCrLf
-        jj = jj & zt
+        statusText = statusText & zt
 
         zt = "魔法：" & JhZt.mf
         zt = zt & New String(" "c, 30 - Len(zt))
-        jj = jj & zt & "宝物：" & JhZt.baowu & vbCrLf
-        Invoke(New Says_SHowTOtxt_OK(AddressOf Says_SHowTOtxt_OK2), jj)
+        statusText = statusText & zt & "宝物：" & JhZt.baowu & vbCrLf
+        Invoke(New Says_SHowTOtxt_OK(AddressOf Says_SHowTOtxt_OK2), statusText)
     End Sub
 
     Private Sub ToolStripStatusLabel2_Click(sender As Object, e As EventArgs) Handles ToolStripStatusLabel2.Click
