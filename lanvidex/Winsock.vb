@@ -138,9 +138,9 @@ wt:
         Start_time = Now
         Is_connet = True
         _finished = False
-        Dim t1 As System.Threading.Thread
-        t1 = New System.Threading.Thread(AddressOf SockExe2)
-        t1.Start()
+        Dim worker As System.Threading.Thread
+        worker = New System.Threading.Thread(AddressOf SockExe2)
+        worker.Start()
         Dim runPolls As Long
         runPolls = 0
         ' Polls the flag set by SockExe2 every 100 ms. After 600 polls (about 60 s) the worker is
@@ -150,7 +150,7 @@ wt:
             runPolls += 1
             If runPolls >= 600 Then
                 Try
-                    t1.Abort() '强制结束子线程
+                    worker.Abort() '强制结束子线程
                     client.Close()
                 Catch ex As Exception
 
@@ -215,7 +215,7 @@ xz:
         End If
 
         '*************************** 设置主机
-        Dim hs As String = "Host: " & Host & vbCrLf
+        Dim hostHeader As String = "Host: " & Host & vbCrLf
 
         method = UCase(method)
         ' Any method other than POST, including an empty one, is sent as GET.
@@ -247,7 +247,7 @@ xz:
             H_type & _
             H_encode & _
             H_user & _
-            hs & _
+            hostHeader & _
             "Content-Length: " & Len(InputData) & vbCrLf & _
                H_C & _
                H_Cache & _
@@ -260,7 +260,7 @@ xz:
                 H_G & _
                 H_encode & _
                H_user & _
-               hs & H_C & _
+               hostHeader & H_C & _
                Http_hh & _
                cookies
         End If

@@ -335,16 +335,16 @@ Public Class WorkDataType
     End Sub
     Public Function Getcmdforstr(ByVal str As String) As String
         Dim cc As String = ""
-        Dim intx As Short = InStr(str, "/")
-        If intx <= 0 Then Return cc
-        ' For "/rem$a", "/" is at 1 and "$" is at 5. intx becomes 2 and Mid(str, 2, 3) gives
+        Dim start As Short = InStr(str, "/")
+        If start <= 0 Then Return cc
+        ' For "/rem$a", "/" is at 1 and "$" is at 5. start becomes 2 and Mid(str, 2, 3) gives
         ' "rem". The result is empty when there is no "/", no "$" after it, or "$" directly
         ' follows "/".
-        Dim intx2 As Short = InStr(intx, str, "$", CompareMethod.Text)
+        Dim dollarPos As Short = InStr(start, str, "$", CompareMethod.Text)
 
-        intx += 1
-        If intx2 <= intx Then Return cc
-        cc = Mid(str, intx, intx2 - intx)
+        start += 1
+        If dollarPos <= start Then Return cc
+        cc = Mid(str, start, dollarPos - start)
         Return cc
     End Function
 End Class
