@@ -44,7 +44,7 @@ Partial Public Class FormChat
                 heights = Me.Height - 29
             End If
             Me.Panel1.Width = Me.Width - 5
-            Dim uu As Long = heights
+            Dim browserHeight As Long = heights
             Panel1.Height = heights
             Dim x As Long = 0
             Dim y As Long = 0
@@ -66,7 +66,7 @@ Partial Public Class FormChat
                 DongwuControl1.Location = New Point(xx, yy)
                 If Not IsNothing(pkcontrol) Then
 
-                    uu = uu - Panel3.Height - 10
+                    browserHeight = browserHeight - Panel3.Height - 10
                     If pkcontrol.Visible Then
                         Dim pkPlace As String
                         pkPlace = pkcontrol.WindowStutse
@@ -77,17 +77,17 @@ Partial Public Class FormChat
                             pkcontrol.Location = New Point(0, 0)
                             pkcontrol.Width = w
                             pkcontrol.Height = 38
-                            Panel3.Location = New Point(0, uu)
+                            Panel3.Location = New Point(0, browserHeight)
 
                             Panel3.Width = w
-                            uu = uu - 38
+                            browserHeight = browserHeight - 38
                             y = y + 38
                         ElseIf pkPlace = "左边" Then
 
                             pkcontrol.Location = New Point(0, 0)
                             pkcontrol.Width = 50
-                            pkcontrol.Height = uu
-                            Panel3.Location = New Point(0, uu)
+                            pkcontrol.Height = browserHeight
+                            Panel3.Location = New Point(0, browserHeight)
                             Panel3.Width = Panel1.Width + 50
                             x = x + 50
                             w = w - 50
@@ -95,17 +95,17 @@ Partial Public Class FormChat
                         ElseIf pkPlace = "右边" Then
                             pkcontrol.Location = New Point(w - 50, 0)
                             pkcontrol.Width = 50
-                            pkcontrol.Height = uu
-                            Panel3.Location = New Point(0, uu)
+                            pkcontrol.Height = browserHeight
+                            Panel3.Location = New Point(0, browserHeight)
                             Panel3.Width = Panel1.Width + 50
 
                             w = w - 50
                         Else
 
                             pkcontrol.Height = 38
-                            uu = heights - pkcontrol.Height - Panel3.Height - 10
-                            pkcontrol.Location = New Point(0, uu)
-                            Panel3.Location = New Point(0, uu + pkcontrol.Height)
+                            browserHeight = heights - pkcontrol.Height - Panel3.Height - 10
+                            pkcontrol.Location = New Point(0, browserHeight)
+                            Panel3.Location = New Point(0, browserHeight + pkcontrol.Height)
                             pkcontrol.Width = w
                             Panel3.Width = w
                         End If
@@ -116,7 +116,7 @@ Partial Public Class FormChat
                             LabelMsg.Width = 200
                         End Try
                     Else
-                        Panel3.Location = New Point(0, uu)
+                        Panel3.Location = New Point(0, browserHeight)
                         Panel3.Width = w
                     End If
                     ' This overrides the Panel3 width set in each branch above.
@@ -135,7 +135,7 @@ Partial Public Class FormChat
             End If
 
             PanelWeb.Width = w
-            PanelWeb.Height = uu
+            PanelWeb.Height = browserHeight
 
             webbe.Location = New Point(0, 0)
             webbe.Width = Me.PanelWeb.Width
@@ -217,16 +217,16 @@ Partial Public Class FormChat
     Public Sub PKform_Mousemove(x As Int16, y As Int16)
         Dim w As Long = Me.Location.X
         Dim h As Long = Me.Location.Y
-        Dim wx As Long = 0
-        Dim hy As Long = 0
+        Dim centreX As Long = 0
+        Dim centreY As Long = 0
         Try
-            hy = h + Me.Height / 2
-            wx = w + Me.Width / 2
+            centreY = h + Me.Height / 2
+            centreX = w + Me.Width / 2
         Catch ex As Exception
 
         End Try
 
-        If hy > 300 And wx > 400 Then
+        If centreY > 300 And centreX > 400 Then
 
         End If
 
@@ -393,7 +393,7 @@ Partial Public Class FormChat
         Dim ei As Long = 0
         Dim opPos As Long = 0
         Dim bound As Long = 0
-        Dim wx As Double = 0
+        Dim statValue As Double = 0
         Dim statName As String = ""
         Dim op As String = ""
         Dim SayMm As String = ""
@@ -431,33 +431,33 @@ Partial Public Class FormChat
             End If
             Select Case statName
                 Case "体力"
-                    wx = JHZT.Tl
+                    statValue = JHZT.Tl
                 Case "内力"
-                    wx = JHZT.Nl
+                    statValue = JHZT.Nl
                 Case "武功"
-                    wx = JHZT.wg
+                    statValue = JHZT.wg
                 Case "银两"
-                    wx = JHZT.yl
+                    statValue = JHZT.yl
                 Case "金币"
-                    wx = JHZT.jb
+                    statValue = JHZT.jb
                 Case "道德"
-                    wx = JHZT.dd
+                    statValue = JHZT.dd
                 Case "魅力"
-                    wx = JHZT.ml
+                    statValue = JHZT.ml
                 Case "存款"
-                    wx = JHZT.ck
+                    statValue = JHZT.ck
                 Case "杀人"
-                    wx = JHZT.srs
+                    statValue = JHZT.srs
                 Case Else
 
                     Return
             End Select
             If op = ">" Then
-                If wx > bound And wx <> 0 Then
+                If statValue > bound And statValue <> 0 Then
                     Say(SayMm, "大家", 0)
                 End If
             Else
-                If wx < bound And wx <> 0 Then
+                If statValue < bound And statValue <> 0 Then
                     Say(SayMm, "大家", 0)
                 End If
 
