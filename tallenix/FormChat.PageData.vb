@@ -292,61 +292,59 @@ Partial Public Class FormChat
     End Sub
 
     Private Sub ComboBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboBox1.KeyDown
-        Dim str2, str_Towho As String
+        Dim towho, names As String
         ' Names are stored trimmed and lowercased, so lookups and duplicate checks ignore case.
         ' "大家" is never stored.
-        str2 = Trim(LCase(ComboBox1.Text))
-        If str2 = "大家" Or str2 = "" Then Exit Sub
+        towho = Trim(LCase(ComboBox1.Text))
+        If towho = "大家" Or towho = "" Then Exit Sub
 
         Dim i As Short
-        Dim chk As Boolean
-        str_Towho = ""
+        names = ""
         If e.KeyCode = Keys.Enter Then
-            If str2 <> "" Then
+            If towho <> "" Then
                 Try
-                    chk = False
                     For i = 0 To ComboBox1.Items.Count - 1
                         ' A duplicate leaves both lists and the saved setting untouched.
-                        If ComboBox1.Items(i) = str2 Then Exit Sub
+                        If ComboBox1.Items(i) = towho Then Exit Sub
                     Next
-                    ComboBox1.Items.Add(str2)
-                    Me.UserScriptCtr1.ComboBoxTowho.Items.Add(str2)
-                    str_Towho = ""
+                    ComboBox1.Items.Add(towho)
+                    Me.UserScriptCtr1.ComboBoxTowho.Items.Add(towho)
+                    names = ""
                     For i = 0 To ComboBox1.Items.Count - 1
-                        Dim str3 As String
-                        str3 = Trim(ComboBox1.Items.Item(i))
+                        Dim entry As String
+                        entry = Trim(ComboBox1.Items.Item(i))
                         ' The saved list skips "大家" and duplicates, and it ends with a trailing
                         ' comma.
-                        If str3 <> "大家" And InStr("," & str_Towho & ",", "," & str3 & ",") <= 0 Then
-                            str_Towho = str_Towho & str3 & ","
+                        If entry <> "大家" And InStr("," & names & ",", "," & entry & ",") <= 0 Then
+                            names = names & entry & ","
                         End If
                     Next
-                    ini_r_w("", "jhchat_act_name_list", , str_Towho, 1)
+                    ini_r_w("", "jhchat_act_name_list", , names, 1)
                 Catch ex As Exception
 
                 End Try
             End If
         ElseIf e.KeyCode = Keys.Delete Then
-            If str2 <> "" Then
+            If towho <> "" Then
                 Try
                     For i = 0 To ComboBox1.Items.Count - 1
-                        If ComboBox1.Items(i) = str2 Then
+                        If ComboBox1.Items(i) = towho Then
                             ComboBox1.Items.RemoveAt(i)
                             Try
-                                Me.UserScriptCtr1.ComboBoxTowho.Items.Remove(str2)
+                                Me.UserScriptCtr1.ComboBoxTowho.Items.Remove(towho)
                             Catch ex As Exception
 
                             End Try
                             Exit For
                         End If
                     Next
-                    str_Towho = ""
+                    names = ""
                     For i = 0 To ComboBox1.Items.Count - 1
                         If ComboBox1.Items(i) <> "大家" Then
-                            str_Towho = str_Towho & ComboBox1.Items(i) & ","
+                            names = names & ComboBox1.Items(i) & ","
                         End If
                     Next
-                    ini_r_w("", "jhchat_act_name_list", , str_Towho, 1)
+                    ini_r_w("", "jhchat_act_name_list", , names, 1)
                 Catch ex As Exception
 
                 End Try
@@ -364,53 +362,51 @@ Partial Public Class FormChat
 
 
     Private Sub ComboBox3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboBox3.KeyDown
-        Dim str2, str_Towho As String
-        str2 = Trim(LCase(ComboBox3.Text))
-        If str2 = "" Then Exit Sub
+        Dim command, commands As String
+        command = Trim(LCase(ComboBox3.Text))
+        If command = "" Then Exit Sub
 
         Dim i As Short
-        Dim chk As Boolean
-        str_Towho = ""
+        commands = ""
         If e.KeyCode = Keys.Enter Then
             ' "/ssss" is a command, not a list entry. It reveals ButtonGetHtml, starts the NPC
             ' control and is not saved.
-            If str2 = "/ssss" Then
+            If command = "/ssss" Then
                 Me.ButtonGetHtml.Visible = True
                 Me.NpCcontrol1.StartHnpc()
                 Exit Sub
             End If
 
-            If str2 <> "" Then
+            If command <> "" Then
                 Try
 
-                    chk = False
                     For i = 0 To ComboBox3.Items.Count - 1
-                        If ComboBox3.Items(i) = str2 Then Exit Sub
+                        If ComboBox3.Items(i) = command Then Exit Sub
                     Next
-                    ComboBox3.Items.Add(str2)
-                    str_Towho = ""
+                    ComboBox3.Items.Add(command)
+                    commands = ""
                     For i = 0 To ComboBox3.Items.Count - 1
-                        str_Towho = str_Towho & ComboBox3.Items(i) & ","
+                        commands = commands & ComboBox3.Items(i) & ","
                     Next
-                    ini_r_w("", "jhchat_act_cmd_list", , str_Towho, 1)
+                    ini_r_w("", "jhchat_act_cmd_list", , commands, 1)
                 Catch ex As Exception
 
                 End Try
             End If
         ElseIf e.KeyCode = Keys.Delete Then
-            If str2 <> "" Then
+            If command <> "" Then
                 Try
                     For i = 0 To ComboBox3.Items.Count - 1
-                        If ComboBox3.Items(i) = str2 Then
+                        If ComboBox3.Items(i) = command Then
                             ComboBox3.Items.RemoveAt(i)
                             Exit For
                         End If
                     Next
-                    str_Towho = ""
+                    commands = ""
                     For i = 0 To ComboBox3.Items.Count - 1
-                        str_Towho = str_Towho & ComboBox3.Items(i) & ","
+                        commands = commands & ComboBox3.Items(i) & ","
                     Next
-                    ini_r_w("", "jhchat_act_cmd_list", , str_Towho, 1)
+                    ini_r_w("", "jhchat_act_cmd_list", , commands, 1)
                 Catch ex As Exception
 
                 End Try
