@@ -12,28 +12,28 @@ Partial Public Class FormChat
 
     Private Sub ButtonGetHtml_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonGetHtml.Click
         Try
-            Dim hd As mshtml.IHTMLDocument2
+            Dim doc As mshtml.IHTMLDocument2
             Dim fname As String
             Dim wlog As WriteLogCls
-            Dim wfs As mshtml.FramesCollection
-            Dim wf As Object
-            Dim i_case As Long
+            Dim topFrames As mshtml.FramesCollection
+            Dim frames As Object
+            Dim frameNo As Long
             Dim outhtml As String
-            hd = webbe.Document
-            wfs = hd.frames
-            wf = wfs.Document.frames
+            doc = webbe.Document
+            topFrames = doc.frames
+            frames = topFrames.Document.frames
             ' With fewer than 5 frames this exits without a message or file.
-            If wf.length < 5 Then Exit Sub
+            If frames.length < 5 Then Exit Sub
             ' Non-numeric text throws here, and the Catch shows the error.
-            i_case = TextBox1.Text
+            frameNo = TextBox1.Text
             outhtml = ""
             ' An index at or above the frame count saves the top document instead of a frame.
-            If i_case >= wf.length Then
-                outhtml = hd.all(0).outerHTML
+            If frameNo >= frames.length Then
+                outhtml = doc.all(0).outerHTML
             Else
-                Dim hd2 As mshtml.IHTMLDocument2
-                hd2 = wf(i_case).Document
-                outhtml = hd2.all(0).outerHTML
+                Dim frameDoc As mshtml.IHTMLDocument2
+                frameDoc = frames(frameNo).Document
+                outhtml = frameDoc.all(0).outerHTML
             End If
             fname = Application.StartupPath + "\t1.txt"
             wlog = New WriteLogCls
@@ -84,33 +84,33 @@ Partial Public Class FormChat
 
     Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
-            Dim hd As mshtml.IHTMLDocument2
+            Dim doc As mshtml.IHTMLDocument2
             Dim fname As String
             Dim wlog As WriteLogCls
-            Dim wfs As mshtml.FramesCollection
-            Dim wf As Object
-            Dim i_case As Long
+            Dim topFrames As mshtml.FramesCollection
+            Dim frames As Object
+            Dim frameNo As Long
             Dim outhtml As String
-            hd = webbe.Document
-            wfs = hd.frames
-            wf = wfs.Document.frames
+            doc = webbe.Document
+            topFrames = doc.frames
+            frames = topFrames.Document.frames
 
-            i_case = TextBox3.Text
+            frameNo = TextBox3.Text
 
             ' An index at or above the frame count stops with a message. Indexes above 11
             ' dump the top document, and lower ones dump that frame.
-            If wf.length <= i_case Then
+            If frames.length <= frameNo Then
                 MsgBox("没发那么多个框")
                 Exit Sub
             End If
 
             outhtml = ""
-            If i_case > 11 Then
-                outhtml = hd.all(0).outerHTML
+            If frameNo > 11 Then
+                outhtml = doc.all(0).outerHTML
             Else
-                Dim hd2 As mshtml.IHTMLDocument2
-                hd2 = wf(i_case).Document
-                outhtml = hd2.all(0).outerHTML
+                Dim frameDoc As mshtml.IHTMLDocument2
+                frameDoc = frames(frameNo).Document
+                outhtml = frameDoc.all(0).outerHTML
             End If
             fname = Application.StartupPath + "\t1.txt"
             wlog = New WriteLogCls
