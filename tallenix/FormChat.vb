@@ -37,9 +37,9 @@ Partial Public Class FormChat
         cookie = Replace(Replace(cookie, "Cookie:", ""), vbCrLf, "")
         arr = Split(cookie, ";")
 
-        Dim tmp, tmp1, tmp2 As String
-        Dim b, Ret As Long
-        tmp = "" : tmp1 = "" : tmp2 = "" : b = 0 : Ret = 0
+        Dim tmp, cookieName, cookieValue As String
+        Dim b As Long
+        tmp = "" : cookieName = "" : cookieValue = "" : b = 0
         If UBound(arr) >= 0 Then
             For i = 0 To UBound(arr)
                 tmp = Trim(arr(i))
@@ -48,9 +48,9 @@ Partial Public Class FormChat
                     ' Requires a non-empty name and a non-empty value. "uid=12" gives b=4, name
                     ' "uid", value "12"; "=x" and "uid=" are skipped.
                     If b > 1 And b < Len(tmp) Then
-                        tmp1 = Mid(tmp, 1, (b - 1)) '如果截取长度为负值,将出现错误 
-                        tmp2 = Mid(tmp, b + 1, Len(tmp) - b)
-                        InternetSetCookie("http://" + JH_Data.host, tmp1, tmp2)
+                        cookieName = Mid(tmp, 1, (b - 1)) '如果截取长度为负值,将出现错误 
+                        cookieValue = Mid(tmp, b + 1, Len(tmp) - b)
+                        InternetSetCookie("http://" + JH_Data.host, cookieName, cookieValue)
                     End If
                 End If
             Next
