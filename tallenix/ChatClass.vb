@@ -36,13 +36,13 @@ Public Class ChatClass
     ''' ("" when the page has no such input). %…% placeholders are left for the caller.
     ''' </summary>
     Public Function GetInputValue(ByVal html As String, ByVal template As String) As String
-        Dim i1 As Integer = InStr(template, "$")
-        Do While i1 > 0
-            Dim i2 As Integer = InStr(i1 + 1, template, "$")
-            If i2 <= 0 Then Exit Do
-            Dim v As String = InputValue(html, Mid(template, i1 + 1, i2 - i1 - 1))
-            template = Left(template, i1 - 1) & v & Mid(template, i2 + 1)
-            i1 = InStr(i1 + Len(v), template, "$")
+        Dim nameStart As Integer = InStr(template, "$")
+        Do While nameStart > 0
+            Dim nameEnd As Integer = InStr(nameStart + 1, template, "$")
+            If nameEnd <= 0 Then Exit Do
+            Dim value As String = InputValue(html, Mid(template, nameStart + 1, nameEnd - nameStart - 1))
+            template = Left(template, nameStart - 1) & value & Mid(template, nameEnd + 1)
+            nameStart = InStr(nameStart + Len(value), template, "$")
         Loop
         Return template
     End Function
