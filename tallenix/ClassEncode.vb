@@ -30,10 +30,10 @@ Public Class ClassEncode
         If httphead = "" Then Return gb.GetString(raw.ToArray())
         If IS_IMG Then Return httphead
         Dim data() As Byte = body
-        Dim ce As String = LCase(HeadValue("Content-Encoding"))
-        If InStr(ce, "gzip") > 0 Then
+        Dim contentEncoding As String = LCase(HeadValue("Content-Encoding"))
+        If InStr(contentEncoding, "gzip") > 0 Then
             data = Unzip(New GZipStream(New MemoryStream(data), CompressionMode.Decompress))
-        ElseIf InStr(ce, "deflate") > 0 Then
+        ElseIf InStr(contentEncoding, "deflate") > 0 Then
             data = Unzip(New DeflateStream(New MemoryStream(data), CompressionMode.Decompress))
         End If
         Return httphead & PageEncoding().GetString(data)
@@ -48,27 +48,27 @@ Public Class ClassEncode
         p = p + 4
         httphead = gb.GetString(bytes, 0, p)
         Dim chunked As Boolean = InStr(LCase(HeadValue("Transfer-Encoding")), "chunked") > 0
-        Dim cl As String = HeadValue("Content-Length")
+        Dim contentLength As String = HeadValue("Content-Length")
         Dim ms As New MemoryStream
         If chunked Then
             Do
-                Dim le As Integer = s.IndexOf(vbCrLf, p)
-                If le < 0 Then Exit Do
-                Dim size As Integer = Convert.ToInt32(Trim(Split(s.Substring(p, le - p), ";")(0)), 16)
+                Dim lineEnd As Integer = s.IndexOf(vbCrLf, p)
+                If lineEnd < 0 Then Exit Do
+                Dim size As Integer = Convert.ToInt32(Trim(Split(s.Substring(p, lineEnd - p), ";")(0)), 16)
                 If size = 0 Then
                     Finish = True
                     Exit Do
                 End If
-                p = le + 2
+                p = lineEnd + 2
                 ms.Write(bytes, p, Math.Min(size, bytes.Length - p))
                 p = p + size + 2
                 If p > bytes.Length Then Exit Do
             Loop
         Else
             Dim n As Integer = bytes.Length - p
-            If IsNumeric(cl) Then
-                If n >= CLng(cl) Then
-                    n = CInt(cl)
+            If IsNumeric(contentLength) Then
+                If n >= CLng(contentLength) Then
+                    n = CInt(contentLength)
                     Finish = True
                 End If
             End If
@@ -78,12 +78,12 @@ Public Class ClassEncode
     End Sub
 
     Private Function HeadValue(ByVal name As String) As String
-        Dim i1 As Integer = InStr(httphead, vbCrLf & name & ":", CompareMethod.Text)
-        If i1 <= 0 Then Return ""
-        i1 = i1 + Len(vbCrLf & name & ":")
-        Dim i2 As Integer = InStr(i1, httphead, vbCrLf)
-        If i2 <= 0 Then Return ""
-        Return Trim(Mid(httphead, i1, i2 - i1))
+        Dim valueStart As Integer = InStr(httphead, vbCrLf & name & ":", CompareMethod.Text)
+        If valueStart <= 0 Then Return ""
+        valueStart = valueStart + Len(vbCrLf & name & ":")
+        Dim valueEnd As Integer = InStr(valueStart, httphead, vbCrLf)
+        If valueEnd <= 0 Then Return ""
+        Return Trim(Mid(httphead, valueStart, valueEnd - valueStart))
     End Function
 
     ' Keeps whatever could be unzipped, so a reply still arriving gives the text so far.
